@@ -1,0 +1,361 @@
+Option Strict Off
+Option Explicit On
+Imports Steema.TeeChart
+Imports Steema.TeeChart.Drawing
+Imports Steema.TeeChart.Styles
+Imports System.Windows.Forms
+Imports System.Math
+Imports System.Drawing
+Imports System.Drawing.Imaging
+Imports System.IO
+Imports System.Drawing.Printing
+Imports System.Runtime.InteropServices
+Imports System.Drawing.Drawing2D
+Imports Steema.TeeChart.Tools
+
+Partial Public Class ContMap
+    Inherits System.Windows.Forms.Form
+
+    ' Variable declarations
+    Dim NumPoints As Integer
+    ' No of point markers
+    Dim NumAxisText As Integer
+    ' No of annotations
+    Dim NumObjects As Integer
+    ' No of lines
+    Dim AxisText() As String
+    ' array of annotation text
+    Dim ObjStartXPix() As Integer
+    ' line start x screen positions
+    Dim ObjEndXPix() As Integer
+    ' line end x screen positions
+    Dim ObjStartYPix() As Integer
+    ' line start y screen positions
+    Dim ObjEndYPix() As Integer
+    ' line end y screen positions
+    Dim AxTextX() As Single
+    ' left position of annotation
+    Dim AxTextY() As Single
+    ' vertical centre of annotation
+    Dim ObjLineWidth() As Single
+    ' Array of line widths
+    Dim ObjStartX() As Double
+    ' Array of line start x positions
+    Dim ObjEndX() As Double
+    ' Array of line end x positions
+    Dim ObjStartY() As Double
+    ' Array of line start y positions
+    Dim ObjEndY() As Double
+    ' Array of line end y positions
+    Dim ObjLineStyle() As System.Drawing.Drawing2D.DashStyle
+    ' Array of line type styles
+    Dim ObjLineText() As String
+    ' Array of line text values
+    Dim ObjLineHatchStyle() As System.Drawing.Drawing2D.HatchStyle
+    ' Array of line hatch styles
+    Dim ObjLineColor() As Color
+    ' Array of line colours
+    Dim TitleText As String
+    ' Title text
+    Dim AxTextFont() As String
+    ' annotation font names
+    Dim AxTextSize() As Single
+    ' annotation text size
+    Dim AxTextBold() As Boolean
+    ' annotation text style Bold?
+    Dim AxTextItalic() As Boolean
+    ' annotation text style italic?
+    Dim AxTextColor() As Color
+    ' array of annotation drawing colour
+    Dim CompFont() As String
+    ' point marker font names
+    Dim CompTextSize() As Single
+    ' point marker text size
+    Dim CompBold() As Boolean
+    ' point marker bold?
+    Dim CompItalic() As Boolean
+    ' point marker italic?
+    Dim CompObjectColor() As Color
+    ' point marker colour array
+    Dim CompRound() As Single
+    ' point marker rounding value
+    ' Axes colour
+    Dim TitleColor As Color
+    ' Title colour
+    Dim PlanLimit1 As Single
+    Dim PlanLimit2 As Single
+    Dim PlanLimit3 As Single
+    Dim PlanLimit4 As Single
+    ' plot limits
+    Dim CompPointObject() As Single
+    ' point marker value array
+    Dim NumCompPoints As Integer
+    ' No of point markers in plan
+    'CODE VARIABLES
+    Dim PointCount As Integer
+    'No of tools
+    Dim LocalX() As Single
+    ' Array of annotation x values
+    Dim LocalY() As Single
+    ' Array of annotation y values
+    Dim VarRec() As RectangleTool
+    'Rectangle variables
+    Dim ContPoint() As RectangleTool
+    'Countour point variables
+    Dim CompX() As Single
+    'CO-ORDINATES
+    Dim CompY() As Single
+    'CO-ORDINATES
+
+    Private Sub ToolStripMenuItem33_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem33.Click
+        ' Any parse or read error jumps to L0. That closes channel 1 and restores the cursor, but
+        ' RedrawPlan is not called, so whatever was read before the error stays in the arrays.
+        On Error GoTo L0
+        OpenFileDialog1.Filter = "Plan file (*.pln)|*.pln|All Files (*.*)|*.*"
+        If OpenFileDialog1.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then
+            Exit Sub
+        End If
+        OpenFileDialog1.FileName = OpenFileDialog1.FileName
+        Module1.Filter1 = OpenFileDialog1.FilterIndex
+        Dim FileName As String
+        Dim LineNo As Integer
+        Dim TextLine As String, Msg As String
+        Dim gr As Integer
+        Dim wp As Integer
+        Dim xd As Integer
+        ' Filter index 2 is All Files. Anything chosen under that filter is refused, whatever its
+        ' extension.
+        If Module1.Filter1 = 2 Then
+            Msg = "Unable to Open this File Format"
+            MsgBox(Msg, MsgBoxStyle.Exclamation, "Open File Error")
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
+        FileName = OpenFileDialog1.FileName
+        LineNo = 0
+        FileOpen(1, FileName, OpenMode.Input)
+        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+        Dim ColorConv As New ColorConverter()
+        UnDoStatus()
+        ClearPlan()
+        ' ClearPlan reports a cancel as -1. The flag is reset so it does not block the next load.
+        If Module1.Cancel1 = -1 Then
+            Module1.Cancel1 = 0
+            Exit Sub
+        End If
+        ' Each pass reads one complete plan. Every section begins with skipped label lines
+        ' followed by a count line.
+        Do While Not EOF(1)
+            TextLine = LineInput(1)
+            TextLine = LineInput(1)
+            TextLine = LineInput(1)
+            TextLine = LineInput(1)
+            ' Val gives 0 for blank or non-numeric text, which skips the line loop.
+            NumObjects = CInt(Val(TextLine))
+            For gr = 1 To NumObjects
+                ' Arrays are 1-based and grow by one per record; element 0 is never filled here.
+                ReDim Preserve ObjStartX(gr)
+                ReDim Preserve ObjStartY(gr)
+                ReDim Preserve ObjEndX(gr)
+                ReDim Preserve ObjEndY(gr)
+                ReDim Preserve ObjLineWidth(gr)
+                ReDim Preserve ObjLineColor(gr)
+                ReDim Preserve ObjLineStyle(gr)
+                ReDim Preserve ObjLineText(gr)
+                ReDim Preserve ObjLineHatchStyle(gr)
+                TextLine = LineInput(1)
+                ObjStartX(gr) = Val(TextLine)
+                TextLine = LineInput(1)
+                ObjStartY(gr) = Val(TextLine)
+                TextLine = LineInput(1)
+                ObjEndX(gr) = Val(TextLine)
+                TextLine = LineInput(1)
+                ObjEndY(gr) = Val(TextLine)
+                TextLine = LineInput(1)
+                ObjLineWidth(gr) = CSng(Val(TextLine))
+                TextLine = LineInput(1)
+                ' ConvertFromString accepts colour names or #RRGGBB text and raises an error on
+                ' anything else.
+                ObjLineColor(gr) = ColorConv.ConvertFromString(TextLine)
+                TextLine = LineInput(1)
+                ObjLineStyle(gr) = CInt(Val(TextLine))
+                TextLine = LineInput(1)
+                ObjLineText(gr) = TextLine
+                TextLine = LineInput(1)
+                ' CInt is applied to the raw text here, not to Val, so a non-numeric hatch style
+                ' raises an error and abandons the load through L0. The Val-based fields just
+                ' become 0.
+                ObjLineHatchStyle(gr) = CInt(TextLine)
+            Next
+            TextLine = LineInput(1)
+            TextLine = LineInput(1)
+            NumAxisText = CInt(Val(TextLine))
+            For wp = 1 To NumAxisText
+                ReDim Preserve LocalX(wp)
+                ReDim Preserve LocalY(wp)
+                ReDim Preserve AxisText(wp)
+                ReDim Preserve AxTextFont(wp)
+                ReDim Preserve AxTextColor(wp)
+                ReDim Preserve AxTextBold(wp)
+                ReDim Preserve AxTextSize(wp)
+                ReDim Preserve AxTextItalic(wp)
+                TextLine = LineInput(1)
+                ' LocalX and LocalY are chart coordinates, not pixels.
+                LocalX(wp) = CSng(TextLine)
+                TextLine = LineInput(1)
+                LocalY(wp) = CSng(TextLine)
+                TextLine = LineInput(1)
+                AxisText(wp) = TextLine
+                TextLine = LineInput(1)
+                AxTextColor(wp) = ColorConv.ConvertFromString(TextLine)
+                TextLine = LineInput(1)
+                AxTextFont(wp) = TextLine
+                TextLine = LineInput(1)
+                ' CBool accepts True/False or a number, where 0 is False.
+                AxTextBold(wp) = CBool(TextLine)
+                TextLine = LineInput(1)
+                AxTextSize(wp) = CSng(Val(TextLine))
+                TextLine = LineInput(1)
+                AxTextItalic(wp) = CBool(TextLine)
+            Next
+            TextLine = LineInput(1)
+            TextLine = LineInput(1)
+            NumCompPoints = CInt(Val(TextLine))
+            For xd = 1 To NumCompPoints
+                ReDim Preserve CompX(xd)
+                ReDim Preserve CompY(xd)
+                ReDim Preserve CompPointObject(xd)
+                ReDim Preserve CompFont(xd)
+                ReDim Preserve CompObjectColor(xd)
+                ReDim Preserve CompBold(xd)
+                ReDim Preserve CompTextSize(xd)
+                ReDim Preserve CompItalic(xd)
+                ReDim Preserve CompRound(xd)
+                TextLine = LineInput(1)
+                CompX(xd) = CSng(Val(TextLine))
+                TextLine = LineInput(1)
+                CompY(xd) = CSng(Val(TextLine))
+                TextLine = LineInput(1)
+                CompPointObject(xd) = CSng(Val(TextLine))
+                TextLine = LineInput(1)
+                CompObjectColor(xd) = ColorConv.ConvertFromString(TextLine)
+                TextLine = LineInput(1)
+                CompFont(xd) = TextLine
+                TextLine = LineInput(1)
+                CompBold(xd) = CBool(TextLine)
+                TextLine = LineInput(1)
+                CompTextSize(xd) = CSng(Val(TextLine))
+                TextLine = LineInput(1)
+                CompItalic(xd) = CBool(TextLine)
+                TextLine = LineInput(1)
+                CompRound(xd) = CSng(Val(TextLine))
+            Next
+            TextLine = LineInput(1)
+            TextLine = LineInput(1)
+            Module1.AxesTFont1 = TextLine
+            TextLine = LineInput(1)
+            Module1.AxesTFontSize1 = CSng(Val(TextLine))
+            TextLine = LineInput(1)
+            Module1.AxesTFontBold1 = CBool(TextLine)
+            TextLine = LineInput(1)
+            Module1.AxesTFontItalic1 = CBool(TextLine)
+            TextLine = LineInput(1)
+            Me.AxesColor = ColorConv.ConvertFromString(TextLine)
+            TextLine = LineInput(1)
+            TextLine = LineInput(1)
+            TitleText = TextLine
+            TextLine = LineInput(1)
+            Module1.TitleFont1 = TextLine
+            TextLine = LineInput(1)
+            Module1.TitleFontSize1 = CSng(Val(TextLine))
+            TextLine = LineInput(1)
+            Module1.TitleFontBold1 = CBool(TextLine)
+            TextLine = LineInput(1)
+            Module1.TitleFontItalic1 = CBool(TextLine)
+            TextLine = LineInput(1)
+            Me.TitleColor = ColorConv.ConvertFromString(TextLine)
+            TextLine = LineInput(1)
+            TextLine = LineInput(1)
+            PlanLimit1 = CSng(Val(TextLine))
+            TextLine = LineInput(1)
+            PlanLimit2 = CSng(Val(TextLine))
+            TextLine = LineInput(1)
+            PlanLimit3 = CSng(Val(TextLine))
+            TextLine = LineInput(1)
+            PlanLimit4 = CSng(Val(TextLine))
+            ' If more lines follow, the loop reads another full plan over the one just loaded.
+            TextLine = LineInput(1)
+        Loop
+        FileClose(1)
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+        RedrawPlan()
+        Exit Sub
+L0:
+        FileClose(1)
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Converts the on-screen annotation rectangles and drawn lines back into chart values. The
+    ''' annotation and Obj arrays must already hold at least NumAxisText and NumObjects + 1
+    ''' elements.
+    ''' </summary>
+    Public Sub GetPositions()
+        Dim d As Integer
+        For d = 1 To NumAxisText
+            AxTextX(d) = VarRec(d).Left
+            ' Annotations are anchored by their left edge and vertical centre, e.g. Top 100 and
+            ' Height 20 give a Y of 110.
+            AxTextY(d) = VarRec(d).Top + VarRec(d).Height / 2
+            LocalX(d) = Contour1.XScreenToValue(CInt(AxTextX(d)))
+            LocalY(d) = Contour1.YScreenToValue(CInt(AxTextY(d)))
+        Next
+        ' The count comes from the DrawLine tool, so lines added or removed since loading are
+        ' picked up.
+        NumObjects = DrawLine1.Lines.Count
+        For d = 1 To NumObjects
+            ' DrawLine1.Lines is zero-based while the Obj arrays start at 1, hence d - 1.
+            ObjStartX(d) = DrawLine1.Lines(d - 1).StartPos.X
+            ObjStartY(d) = DrawLine1.Lines(d - 1).StartPos.Y
+            ' Chart values are turned back into whole pixels, so a round trip can shift a point by
+            ' up to one pixel.
+            ObjStartXPix(d) = Contour1.CalcXPosValue(ObjStartX(d))
+            ObjStartYPix(d) = Contour1.CalcYPosValue(ObjStartY(d))
+            ObjEndX(d) = DrawLine1.Lines(d - 1).EndPos.X
+            ObjEndY(d) = DrawLine1.Lines(d - 1).EndPos.Y
+            ObjEndXPix(d) = Contour1.CalcXPosValue(ObjEndX(d))
+            ObjEndYPix(d) = Contour1.CalcYPosValue(ObjEndY(d))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Replaces every point rectangle with a fresh inactive tool, then redraws the plan.
+    ''' </summary>
+    Public Sub RedrawPlan()
+        On Error GoTo L0
+        Dim i As Integer
+        ' ContPoint must already be allocated; otherwise UBound raises an error and the redraw
+        ' ends at L0.
+        For i = 1 To UBound(ContPoint, 1)
+            ContPoint(i).EndEdit()
+            ContPoint(i).Active = False
+            ContPoint(i).Dispose()
+            ContPoint(i).Invalidate()
+        Next
+        ' ReDim without Preserve drops the old references and gives NumPoints + 1 slots, 0 to
+        ' NumPoints.
+        ReDim ContPoint(NumPoints)
+        For j As Integer = 0 To NumPoints
+            ContPoint(j) = New RectangleTool(TChart1.Chart)
+            ContPoint(j).Active = False
+        Next
+        SetVisible1()
+        GetPlotType()
+        RedrawPlan2()
+        PointCount = 0
+        Exit Sub
+' Errors here are swallowed with no message.
+L0:
+    End Sub
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class ContMap
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TickMarksToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RockClassificationWizardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AboutContourMSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SampleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RocknameToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StandardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton10 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton11 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintDocument2 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents ToolStripButton9 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ChartEditorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DChartToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TChart1 As Steema.TeeChart.TChart
+    Friend WithEvents DrawLine1 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine2 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine3 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents Annotation1 As Steema.TeeChart.Tools.Annotation
+    Friend WithEvents RectangleTool1 As Steema.TeeChart.Tools.RectangleTool
+    Friend WithEvents Rotate1 As Steema.TeeChart.Tools.Rotate
+    Friend WithEvents DrawLine4 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine5 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine6 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents ChartLegendToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LegendScrollBar1 As Steema.TeeChart.Tools.LegendScrollBar
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DSurfaceMapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColorGridToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

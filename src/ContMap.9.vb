@@ -1,0 +1,280 @@
+Partial Public Class ContMap
+    Inherits System.Windows.Forms.Form
+
+    Private c_par() As String
+    Private axb_clr As Color
+    Private ShowGridsBool1 As Boolean
+    Private ShowTicklbspBool1 As Boolean
+    Private ShowSCbiasVal1 As Short
+    Private LegRect() As Steema.TeeChart.Tools.RectangleTool
+
+
+    ''' <summary>
+    ''' Resets the contour chart before a redraw. It removes drawn lines, hides the legend boxes and
+    ''' applies the user's axis settings. Axis steps come from the axis ranges at the time of the
+    ''' call.
+    ''' </summary>
+    Public Sub InitCont1()
+        ' Any runtime error jumps to label 10, which ends the routine silently. Every setting
+        ' after the failing line is then skipped, so the chart may be left only partly reset.
+        On Error GoTo 10
+
+        DrawLine1.EnableDraw = False
+
+        ' Legend boxes are used from index 1 through 20. LegRect must hold an element at index 20,
+        ' and each of these must exist, or the error handler skips everything below.
+        For i As Integer = 1 To 20
+            LegRect(i).Active = False
+        Next i
+
+        ' Only DrawLine2 and DrawLine4 lose their lines. Lines already held by DrawLine1 are kept.
+        DrawLine2.Lines.Clear()
+        DrawLine4.Lines.Clear()
+
+        TChart1.Chart.Axes.Bottom.Labels.RoundFirstLabel = True
+        TChart1.Chart.Axes.Right.Labels.RoundFirstLabel = True
+        TChart1.Chart.Axes.Left.Labels.RoundFirstLabel = True
+        TChart1.Chart.Axes.Top.Labels.RoundFirstLabel = True
+
+        TChart1.Chart.Axes.Bottom.MinimumOffset = 0
+        TChart1.Chart.Axes.Right.MinimumOffset = 0
+        TChart1.Chart.Axes.Left.MinimumOffset = 0
+        TChart1.Chart.Axes.Top.MaximumOffset = 0
+
+        TChart1.Chart.Axes.Bottom.MaximumOffset = 0
+        TChart1.Chart.Axes.Right.MaximumOffset = 0
+        TChart1.Chart.Axes.Left.MaximumOffset = 0
+        TChart1.Chart.Axes.Top.MaximumOffset = 0
+
+        ' Turning grids off hides both major and minor grids. Turning them on shows only the major
+        ' grids, so minor grid visibility keeps its earlier state.
+        Select Case ShowGridsBool1
+
+            Case False
+                TChart1.Axes.Top.Grid.Visible = False
+                TChart1.Axes.Left.Grid.Visible = False
+                TChart1.Axes.Bottom.Grid.Visible = False
+                TChart1.Axes.Right.Grid.Visible = False
+                TChart1.Axes.Depth.Grid.Visible = False
+                TChart1.Axes.DepthTop.Grid.Visible = False
+
+                TChart1.Axes.Top.MinorGrid.Visible = False
+                TChart1.Axes.Left.MinorGrid.Visible = False
+                TChart1.Axes.Bottom.MinorGrid.Visible = False
+                TChart1.Axes.Right.MinorGrid.Visible = False
+                TChart1.Axes.Depth.MinorGrid.Visible = False
+                TChart1.Axes.DepthTop.MinorGrid.Visible = False
+
+            Case True
+                TChart1.Axes.Top.Grid.Visible = True
+                TChart1.Axes.Left.Grid.Visible = True
+                TChart1.Axes.Bottom.Grid.Visible = True
+                TChart1.Axes.Right.Grid.Visible = True
+                TChart1.Axes.Depth.Grid.Visible = True
+                TChart1.Axes.DepthTop.Grid.Visible = True
+        End Select
+
+        Contour1.Chart.Axes.Bottom.Labels.Font.Name = AxesFont1
+        Contour1.Chart.Axes.Right.Labels.Font.Name = AxesFont1
+        Contour1.Chart.Axes.Left.Labels.Font.Name = AxesFont1
+        Contour1.Chart.Axes.Top.Labels.Font.Name = AxesFont1
+
+        Contour1.Chart.Axes.Bottom.Labels.Font.Size = AxesFontSize1
+        Contour1.Chart.Axes.Right.Labels.Font.Size = AxesFontSize1
+        Contour1.Chart.Axes.Left.Labels.Font.Size = AxesFontSize1
+        Contour1.Chart.Axes.Top.Labels.Font.Size = AxesFontSize1
+
+        Contour1.Chart.Axes.Bottom.Labels.Font.Bold = AxesFontBold1
+        Contour1.Chart.Axes.Right.Labels.Font.Bold = AxesFontBold1
+        Contour1.Chart.Axes.Left.Labels.Font.Bold = AxesFontBold1
+        Contour1.Chart.Axes.Top.Labels.Font.Bold = AxesFontBold1
+
+        Contour1.Chart.Axes.Bottom.Labels.Font.Italic = AxesFontItalic1
+        Contour1.Chart.Axes.Right.Labels.Font.Italic = AxesFontItalic1
+        Contour1.Chart.Axes.Left.Labels.Font.Italic = AxesFontItalic1
+        Contour1.Chart.Axes.Top.Labels.Font.Italic = AxesFontItalic1
+
+        Contour1.Chart.Axes.Bottom.Labels.Font.Underline = AxesFontUnderline1
+        Contour1.Chart.Axes.Right.Labels.Font.Underline = AxesFontUnderline1
+        Contour1.Chart.Axes.Left.Labels.Font.Underline = AxesFontUnderline1
+        Contour1.Chart.Axes.Top.Labels.Font.Underline = AxesFontUnderline1
+
+        Contour1.Chart.Axes.Bottom.Labels.Font.Strikeout = AxesFontStrikeOut1
+        Contour1.Chart.Axes.Right.Labels.Font.Strikeout = AxesFontStrikeOut1
+        Contour1.Chart.Axes.Left.Labels.Font.Strikeout = AxesFontStrikeOut1
+        Contour1.Chart.Axes.Top.Labels.Font.Strikeout = AxesFontStrikeOut1
+
+        ' Labels, titles, axis lines and ticks all share the colour axb_clr.
+        Contour1.Chart.Axes.Bottom.Labels.Font.Color = axb_clr
+        Contour1.Chart.Axes.Right.Labels.Font.Color = axb_clr
+        Contour1.Chart.Axes.Left.Labels.Font.Color = axb_clr
+        Contour1.Chart.Axes.Top.Labels.Font.Color = axb_clr
+
+        Contour1.Chart.Axes.Bottom.Title.Font.Name = AxesTFont1
+        Contour1.Chart.Axes.Right.Title.Font.Name = AxesTFont1
+        Contour1.Chart.Axes.Left.Title.Font.Name = AxesTFont1
+        Contour1.Chart.Axes.Top.Title.Font.Name = AxesTFont1
+
+        Contour1.Chart.Axes.Bottom.Title.Font.Size = AxesTFontSize1
+        Contour1.Chart.Axes.Right.Title.Font.Size = AxesTFontSize1
+        Contour1.Chart.Axes.Left.Title.Font.Size = AxesTFontSize1
+        Contour1.Chart.Axes.Top.Title.Font.Size = AxesTFontSize1
+
+        Contour1.Chart.Axes.Bottom.Title.Font.Bold = AxesTFontBold1
+        Contour1.Chart.Axes.Right.Title.Font.Bold = AxesTFontBold1
+        Contour1.Chart.Axes.Left.Title.Font.Bold = AxesTFontBold1
+        Contour1.Chart.Axes.Top.Title.Font.Bold = AxesTFontBold1
+
+        Contour1.Chart.Axes.Bottom.Title.Font.Italic = AxesTFontItalic1
+        Contour1.Chart.Axes.Right.Title.Font.Italic = AxesTFontItalic1
+        Contour1.Chart.Axes.Left.Title.Font.Italic = AxesTFontItalic1
+        Contour1.Chart.Axes.Top.Title.Font.Italic = AxesTFontItalic1
+
+        Contour1.Chart.Axes.Bottom.Title.Font.Underline = AxesTFontUnderline1
+        Contour1.Chart.Axes.Right.Title.Font.Underline = AxesTFontUnderline1
+        Contour1.Chart.Axes.Left.Title.Font.Underline = AxesTFontUnderline1
+        Contour1.Chart.Axes.Top.Title.Font.Underline = AxesTFontUnderline1
+
+        Contour1.Chart.Axes.Bottom.Title.Font.Strikeout = AxesTFontStrikeOut1
+        Contour1.Chart.Axes.Right.Title.Font.Strikeout = AxesTFontStrikeOut1
+        Contour1.Chart.Axes.Left.Title.Font.Strikeout = AxesTFontStrikeOut1
+        Contour1.Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
+
+        Contour1.Chart.Axes.Bottom.Title.Font.Color = axb_clr
+        Contour1.Chart.Axes.Right.Title.Font.Color = axb_clr
+        Contour1.Chart.Axes.Left.Title.Font.Color = axb_clr
+        Contour1.Chart.Axes.Top.Title.Font.Color = axb_clr
+
+        Contour1.Chart.Axes.Bottom.Title.AutoSize = True
+        Contour1.Chart.Axes.Right.Title.AutoSize = True
+        Contour1.Chart.Axes.Left.Title.AutoSize = True
+        Contour1.Chart.Axes.Top.Title.AutoSize = True
+
+        Contour1.Chart.Axes.Bottom.AxisPen.Color = axb_clr
+        Contour1.Chart.Axes.Left.AxisPen.Color = axb_clr
+        Contour1.Chart.Axes.Right.AxisPen.Color = axb_clr
+        Contour1.Chart.Axes.Top.AxisPen.Color = axb_clr
+
+        ' Tick length and width are fixed values, not taken from the user's settings.
+        Contour1.Chart.Axes.Left.Ticks.Length = 7
+        Contour1.Chart.Axes.Right.Ticks.Length = 7
+        Contour1.Chart.Axes.Bottom.Ticks.Length = 7
+        Contour1.Chart.Axes.Top.Ticks.Length = 7
+
+        Contour1.Chart.Axes.Left.Ticks.Width = 1
+        Contour1.Chart.Axes.Right.Ticks.Width = 1
+        Contour1.Chart.Axes.Bottom.Ticks.Width = 1
+        Contour1.Chart.Axes.Top.Ticks.Width = 1
+
+        Contour1.Chart.Axes.Bottom.Ticks.Color = axb_clr
+        Contour1.Chart.Axes.Left.Ticks.Color = axb_clr
+        Contour1.Chart.Axes.Right.Ticks.Color = axb_clr
+        Contour1.Chart.Axes.Top.Ticks.Color = axb_clr
+
+        Contour1.Chart.Axes.Bottom.MinorTicks.Color = axb_clr
+        Contour1.Chart.Axes.Left.MinorTicks.Color = axb_clr
+        Contour1.Chart.Axes.Right.MinorTicks.Color = axb_clr
+        Contour1.Chart.Axes.Top.MinorTicks.Color = axb_clr
+
+        ' Inner ticks stay hidden whatever the tick-mark menu says.
+        Contour1.Chart.Axes.Left.TicksInner.Visible = False
+        Contour1.Chart.Axes.Right.TicksInner.Visible = False
+        Contour1.Chart.Axes.Bottom.TicksInner.Visible = False
+        Contour1.Chart.Axes.Top.TicksInner.Visible = False
+
+        Select Case TickMarksToolStripMenuItem.Checked
+
+            Case False
+                Contour1.Chart.Axes.Right.Labels.Visible = False
+                Contour1.Chart.Axes.Bottom.Labels.Visible = False
+                Contour1.Chart.Axes.Left.Labels.Visible = False
+                Contour1.Chart.Axes.Top.Labels.Visible = False
+
+
+                Contour1.Chart.Axes.Left.Ticks.Visible = False
+                Contour1.Chart.Axes.Right.Ticks.Visible = False
+                Contour1.Chart.Axes.Bottom.Ticks.Visible = False
+                Contour1.Chart.Axes.Top.Ticks.Visible = False
+
+
+                Contour1.Chart.Axes.Left.MinorTicks.Visible = False
+                Contour1.Chart.Axes.Right.MinorTicks.Visible = False
+                Contour1.Chart.Axes.Bottom.MinorTicks.Visible = False
+                Contour1.Chart.Axes.Top.MinorTicks.Visible = False
+
+            Case True
+                Contour1.Chart.Axes.Right.Labels.Visible = True
+                Contour1.Chart.Axes.Bottom.Labels.Visible = True
+                Contour1.Chart.Axes.Left.Labels.Visible = True
+                ' The top axis shows ticks but never labels, even when tick marks are switched on.
+                Contour1.Chart.Axes.Top.Labels.Visible = False
+
+
+                Contour1.Chart.Axes.Left.Ticks.Visible = True
+                Contour1.Chart.Axes.Right.Ticks.Visible = True
+                Contour1.Chart.Axes.Bottom.Ticks.Visible = True
+                Contour1.Chart.Axes.Top.Ticks.Visible = True
+
+
+                ' Minor ticks follow ShowTicklbspBool1 only while tick marks are switched on. When
+                ' they are off, minor ticks are always hidden.
+                Contour1.Chart.Axes.Left.MinorTicks.Visible = ShowTicklbspBool1
+                Contour1.Chart.Axes.Right.MinorTicks.Visible = ShowTicklbspBool1
+                Contour1.Chart.Axes.Bottom.MinorTicks.Visible = ShowTicklbspBool1
+                Contour1.Chart.Axes.Top.MinorTicks.Visible = ShowTicklbspBool1
+
+
+        End Select
+
+
+        ' Axis lines of all four sides take their width from BordSize1.
+        Contour1.Chart.Axes.Bottom.AxisPen.Width = BordSize1
+        Contour1.Chart.Axes.Right.AxisPen.Width = BordSize1
+        Contour1.Chart.Axes.Left.AxisPen.Width = BordSize1
+        Contour1.Chart.Axes.Top.AxisPen.Width = BordSize1
+
+        ' 1 shows bottom and left, 2 adds right, 3 shows all four axes. Any other value leaves
+        ' axis visibility as it was.
+        Select Case ShowSCbiasVal1
+
+            Case 1
+                Contour1.Chart.Axes.Right.Visible = False
+                Contour1.Chart.Axes.Bottom.Visible = True
+                Contour1.Chart.Axes.Left.Visible = True
+                Contour1.Chart.Axes.Top.Visible = False
+
+            Case 2
+                Contour1.Chart.Axes.Right.Visible = True
+                Contour1.Chart.Axes.Bottom.Visible = True
+                Contour1.Chart.Axes.Left.Visible = True
+                Contour1.Chart.Axes.Top.Visible = False
+
+            Case 3
+                Contour1.Chart.Axes.Right.Visible = True
+                Contour1.Chart.Axes.Bottom.Visible = True
+                Contour1.Chart.Axes.Left.Visible = True
+                Contour1.Chart.Axes.Top.Visible = True
+
+        End Select
+
+
+        ' c_par must have elements at indices 1 and 2. Otherwise the error handler exits here and
+        ' the axis steps below keep their old values.
+        Contour1.Chart.Axes.Bottom.Title.Text = c_par(1)
+        Contour1.Chart.Axes.Left.Title.Text = c_par(2)
+
+        ' Each axis gets a step of one tenth of its current range, giving about ten labelled
+        ' steps. For example, an X range of 0 to 50 gives a step of 5. Top copies the bottom axis
+        ' range and Right copies the left axis range, so paired axes share the same steps.
+        Contour1.Chart.Axes.Top.Increment = (Contour1.Chart.Axes.Bottom.MaxXValue - Contour1.Chart.Axes.Bottom.MinXValue) / 10
+        Contour1.Chart.Axes.Bottom.Increment = (Contour1.Chart.Axes.Bottom.MaxXValue - Contour1.Chart.Axes.Bottom.MinXValue) / 10
+        Contour1.Chart.Axes.Left.Increment = (Contour1.Chart.Axes.Left.MaxYValue - Contour1.Chart.Axes.Left.MinYValue) / 10
+        Contour1.Chart.Axes.Right.Increment = (Contour1.Chart.Axes.Left.MaxYValue - Contour1.Chart.Axes.Left.MinYValue) / 10
+        Exit Sub
+
+10:
+    End Sub
+
+
+
+End Class
