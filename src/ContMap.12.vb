@@ -15,7 +15,6 @@ Partial Public Class ContMap
     Dim YMaxTrueAxis As Single
     Dim Undo3() As String
     Dim Undo2 As Integer
-    Dim Undo1 As String
     Dim ShowMinorTicks1 As Boolean
     Dim BordNum1 As Short
     Dim rcText1() As RectangleTool
@@ -317,13 +316,13 @@ ErrorHandler2:
 
     End Sub
     ''' <summary>
-    ''' Restores the item last undone, chosen by Undo1, and pushes its kind onto the Undo3 stack so
-    ''' it can be undone again. If Undo1 matches neither kind, nothing is restored, but redo is
+    ''' Restores the item last undone, chosen by Mess1, and pushes its kind onto the Undo3 stack so
+    ''' it can be undone again. If Mess1 matches neither kind, nothing is restored, but redo is
     ''' still disabled.
     ''' </summary>
     Public Sub Redo1()
 
-        If Undo1 = "UndoLine" Then
+        If Mess1 = "UndoLine" Then
             Undo2 += 1
             ' The counter goes up first. Lines is zero-based, so the item shown is at index
             ' ucCountD - 1.
@@ -334,7 +333,7 @@ ErrorHandler2:
             Undo3(Undo2) = "UndoLine"
         End If
 
-        If Undo1 = "UndoText" Then
+        If Mess1 = "UndoText" Then
             ucCount += 1
             Undo2 += 1
             ' rcText1 is used from index 1, so the count after the increment is the slot to
@@ -382,6 +381,21 @@ ErrorHandler2:
         LastClick1.Active = False
         LastClick1.Left = TChart1.Left
         LastClick1.Top = TChart1.Top
+    End Sub
+
+    ''' <summary>
+    ''' Shows the callout built by InitAnnotCallout at pixel XPos, YPos, with the coordinates of
+    ''' grid point Index.
+    ''' </summary>
+    Public Sub MoveSymbol(ByVal Index As Integer, ByVal XPos As Integer, ByVal YPos As Integer)
+        LastClick1.PositionUnits = PositionUnits.Pixels
+        LastClick1.Text = "Point " & CStr(Index + 1) & vbCrLf & "X: " & Format(Kriging.XCoord3D(Index), ValueFormat1) & _
+            vbCrLf & "Y: " & Format(Kriging.YCoord3D(Index), ValueFormat1) & vbCrLf & "Z: " & Format(Kriging.ZCoord3D(Index), ValueFormat1)
+        LastClick1.Left = XPos
+        LastClick1.Top = YPos
+        LastClick1.Callout.Visible = True
+        LastClick1.Active = True
+        TChart1.Refresh()
     End Sub
 
     Private Sub Undo12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripTextBox2.Click

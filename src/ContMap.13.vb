@@ -288,7 +288,7 @@ L0:
         ' The bounding box is built from the two handles with its corner at the smaller X and Y,
         ' shifted by 4 pixels. Width and height are the absolute differences between the handles.
         If DrawLine1.Lines.Count > 0 Then
-            For i = 1 To ContNDrawingLines
+            For i = 1 To UndoLine
                 StartPoint.X = DrawLine1.Lines(i - 1).StartHandle.X
                 StartPoint.Y = DrawLine1.Lines(i - 1).StartHandle.Y
                 EndPoint.X = DrawLine1.Lines(i - 1).EndHandle.X
@@ -311,20 +311,20 @@ L0:
                 End If
                 ObjPath = New GraphicsPath()
                 ' Only the filled types are painted here, and any other type gets no fill.
-                Select Case ContDrawingType(i)
+                Select Case ShapeName(i)
                     Case "FilledEllipse"
                         ObjRect.Height = ObjHeight
                         ObjRect.Width = ObjWidth
                         ' A transparent hatch background lets the chart show between the hatch
                         ' lines.
-                        EllipseBrush = New HatchBrush(FillStyle(i), FillColor(i), Color.Transparent)
+                        EllipseBrush = New HatchBrush(ShapeHatchStyle(i), ShapeLineColor(i), Color.Transparent)
                         ObjPath.AddEllipse(ObjRect)
                         EllipseRegion = New System.Drawing.Region(ObjPath)
                         g.FillRegion(EllipseBrush, EllipseRegion)
                     Case "FilledBox"
                         ObjRect.Height = ObjHeight
                         ObjRect.Width = ObjWidth
-                        BoxBrush = New HatchBrush(FillStyle(i), FillColor(i), Color.Transparent)
+                        BoxBrush = New HatchBrush(ShapeHatchStyle(i), ShapeLineColor(i), Color.Transparent)
                         ObjPath.AddRectangle(ObjRect)
                         BoxRegion = New System.Drawing.Region(ObjPath)
                         g.FillRegion(BoxBrush, BoxRegion)

@@ -4,6 +4,34 @@ Imports VB = Microsoft.VisualBasic
 Imports System.Drawing.Drawing2D
 Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
+
+    ' Drawing state: the press position, the undo order, and one set of arrays per kind of item
+    Dim OldX, OldY As Single
+    Dim UndoIndex, UndoText, UndoSymbol, UndoLine As Integer
+    Dim UndoShape() As String
+    Dim ItemDrawn As Boolean
+    ' Text items, indexed by UndoText
+    Dim CurrText() As Steema.TeeChart.Tools.RectangleTool
+    Dim ShapeColor() As Color
+    Dim ShapeFontName(), ShapeText() As String
+    Dim ShapeFontSize(), StartLeftTextOnGrid(), StartTopTextOnGrid() As Single
+    Dim ShapeFontBold(), ShapeFontItalic(), ShapeFontUnderline(), ShapeVisible() As Boolean
+    Dim ShapeXValue(), ShapeYValue() As Double
+    ' Symbols, indexed by UndoSymbol
+    Dim CurrSymbolX(), CurrSymbolY(), ShapeSymbolSize(), SymbolFontSize(), SymbolAngle() As Single
+    Dim CurrSymbolXValue(), CurrSymbolYValue() As Double
+    Dim TextFontColor() As Color
+    Dim TextContent() As String
+    Dim SymbolFontBold(), SymbolFontItalic(), SymbolFontUnderline(), SymbolVisible() As Boolean
+    ' Lines, boxes and ellipses, indexed by UndoLine
+    Dim ShapeName() As String
+    Dim ShapeWidth(), CurrShapeX(), CurrShapeY() As Single
+    Dim ShapeLineColor() As Color
+    Dim LineStyles() As DashStyle
+    Dim ShapeHatchStyle() As HatchStyle
+    Dim CurrShapeXValue(), CurrShapeYValue() As Double
+    Dim CurrShapeDeleted() As Boolean
+
 #Region "MouseEvents"
     ''' <summary>
     ''' Handles a chart mouse press by recording one annotation for each drawing flag that is set.
@@ -19,8 +47,8 @@ Partial Public Class ContMap
         ' The press position is stored on every mouse down, even when no drawing mode is on.
         OldX = d.X
         OldY = d.Y
-        If InObjectOn1 = True Then CheckObject1(d.X, d.Y)
-        If DrawTextVar = True Then
+        If UndoClick1 = True Then CheckObject1(d.X, d.Y)
+        If TextGraph = True Then
             ' UndoIndex counts undo steps across all shape kinds, and UndoShape records which kind
             ' each step was. UndoText separately indexes the text-only arrays, so the two counters
             ' differ once other kinds are placed.
@@ -125,7 +153,7 @@ Partial Public Class ContMap
             ' The undo menu is enabled only after a text entry has been fully recorded.
             UndoDrawToolStripMenuItem.Enabled = True
         End If
-        If DrawSymbolVar = True Then
+        If ModifySymb2 = True Then
             ItemDrawn = True
             UndoIndex = UndoIndex + 1
             ReDim Preserve UndoShape(UndoIndex)
@@ -182,7 +210,7 @@ Partial Public Class ContMap
             SymbolFontUnderline(UndoSymbol) = TextFontUnderline
             TextFontColor(UndoSymbol) = TextColor
             SymbolVisible(UndoSymbol) = True
-            SymbolAngle(UndoSymbol) = SymbolAngleTemp
+            SymbolAngle(UndoSymbol) = SymbStrike
             UndoDrawToolStripMenuItem.Enabled = True
 
             ' The chart is redrawn right after the arrays are filled, so the new entry is already
@@ -192,12 +220,12 @@ Partial Public Class ContMap
         ' Only the text flag is cleared, so each activation places one text entry. The symbol,
         ' line, box and ellipse flags stay set, so every further click places another shape of
         ' that kind.
-        DrawTextVar = False
+        TextGraph = False
 
         ' Lines, boxes and ellipses share the UndoLine counter and one set of parallel arrays,
         ' told apart only by ShapeName. All of them log "UndoLine" in UndoShape. If several flags
         ' are set at once, one click adds one entry per set flag.
-        If DrawLine = True Then
+        If Line_Draw = True Then
 
             UndoIndex = UndoIndex + 1
             ReDim Preserve UndoShape(UndoIndex)
@@ -227,7 +255,7 @@ Partial Public Class ContMap
             ShapeName(UndoLine) = "Line"
             ReDim Preserve ShapeHatchStyle(UndoLine)
             ReDim Preserve ShapeLineColor(UndoLine)
-            ShapeHatchStyle(UndoLine) = ShapeHatchStyleTemp
+            ShapeHatchStyle(UndoLine) = FillPat
             ShapeLineColor(UndoLine) = LineColor
             ReDim Preserve ShapeWidth(UndoLine)
             ShapeWidth(UndoLine) = LineWidth
@@ -275,7 +303,7 @@ Partial Public Class ContMap
 
         End If
 
-        If FilledBox = True Then
+        If Filledboxdownflag = True Then
             DrawLine1.Pen.Color = LineColor
             DrawLine1.Pen.Width = LineWidth
             DrawLine1.Pen.Style = LineStyle
@@ -301,7 +329,7 @@ Partial Public Class ContMap
             ReDim Preserve ShapeLineColor(UndoLine)
             ' The hatch style is recorded for every line-type entry, whether or not the shape is
             ' filled.
-            ShapeHatchStyle(UndoLine) = ShapeHatchStyleTemp
+            ShapeHatchStyle(UndoLine) = FillPat
             ShapeLineColor(UndoLine) = LineColor
             ReDim Preserve ShapeWidth(UndoLine)
             ShapeWidth(UndoLine) = LineWidth
@@ -352,7 +380,7 @@ Partial Public Class ContMap
 
         End If
 
-        If PlaceBox = True Then
+        If BoxDraw = True Then
             DrawLine1.Pen.Width = LineWidth
             DrawLine1.Pen.Style = LineStyle
             DrawLine1.Pen.Color = LineColor
@@ -373,7 +401,7 @@ Partial Public Class ContMap
 
             ReDim Preserve ShapeHatchStyle(UndoLine)
             ReDim Preserve ShapeLineColor(UndoLine)
-            ShapeHatchStyle(UndoLine) = ShapeHatchStyleTemp
+            ShapeHatchStyle(UndoLine) = FillPat
             ShapeLineColor(UndoLine) = LineColor
             ReDim Preserve ShapeWidth(UndoLine)
             ShapeWidth(UndoLine) = LineWidth
@@ -420,7 +448,7 @@ Partial Public Class ContMap
 
 
         End If
-        If PlaceEllipse = True Then
+        If InsCircle = True Then
             DrawLine1.Pen.Width = LineWidth
             DrawLine1.Pen.Style = LineStyle
             DrawLine1.Pen.Color = LineColor
@@ -441,7 +469,7 @@ Partial Public Class ContMap
 
             ReDim Preserve ShapeHatchStyle(UndoLine)
             ReDim Preserve ShapeLineColor(UndoLine)
-            ShapeHatchStyle(UndoLine) = ShapeHatchStyleTemp
+            ShapeHatchStyle(UndoLine) = FillPat
             ShapeLineColor(UndoLine) = LineColor
             ReDim Preserve ShapeWidth(UndoLine)
             ShapeWidth(UndoLine) = LineWidth
@@ -488,7 +516,7 @@ Partial Public Class ContMap
             CurrShapeDeleted(UndoLine) = True
 
         End If
-        If PlaceFilledEllipse = True Then
+        If FilledellipsedownFlag = True Then
             DrawLine1.Pen.Width = LineWidth
             DrawLine1.Pen.Style = LineStyle
             DrawLine1.Pen.Color = LineColor
@@ -510,7 +538,7 @@ Partial Public Class ContMap
 
             ReDim Preserve ShapeHatchStyle(UndoLine)
             ReDim Preserve ShapeLineColor(UndoLine)
-            ShapeHatchStyle(UndoLine) = ShapeHatchStyleTemp
+            ShapeHatchStyle(UndoLine) = FillPat
             ShapeLineColor(UndoLine) = LineColor
             ReDim Preserve ShapeWidth(UndoLine)
             ShapeWidth(UndoLine) = LineWidth

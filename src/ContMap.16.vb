@@ -822,13 +822,6 @@ PatError:
     End Sub
 
 
-    Private Sub ToolStripMenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SymbolSize = 0.5
-        ZoomFactor = 0.5
-
-        Size_Changed_BU()
-    End Sub
-
     Private Sub ToolStripMenuItem27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         SymbolSize = 0.75
         ZoomFactor = 0.75

@@ -137,7 +137,7 @@ Partial Public Class ContMap
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         Dim ColorConv As New ColorConverter()
         UnDoStatus()
-        ClearPlan()
+        Delete1_Click()
         ' ClearPlan reports a cancel as -1. The flag is reset so it does not block the next load.
         If Module1.Cancel1 = -1 Then
             Module1.Cancel1 = 0

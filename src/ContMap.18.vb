@@ -132,13 +132,13 @@ Partial Public Class ContMap
             ReDim Preserve DrawLineX2(B)
             ReDim Preserve DrawLineY2(B)
 
-            DrawLine1.Pen.Color = LineColor(B)
+            DrawLine1.Pen.Color = ObjLineColor(B)
             DrawLine1.Pen.Width = LineSize(B)
             DrawLine1.Active = True
 
             DrawLine1.EnableSelect = False
             DrawLine1.EnableDraw = True
-            DrawLine1.Pen.Style = LineStyle(B)
+            DrawLine1.Pen.Style = ObjLineStyle(B)
 
             Point1.X = LineStartX(B)
             Point1.Y = LineStartY(B)
@@ -318,8 +318,8 @@ ERH1:
             PrintLine(1, LineEndX(B))
             PrintLine(1, LineEndY(B))
             PrintLine(1, LineSize(B))
-            PrintLine(1, x.ConvertToString(LineColor(B)))
-            PrintLine(1, LineStyle(B))
+            PrintLine(1, x.ConvertToString(ObjLineColor(B)))
+            PrintLine(1, ObjLineStyle(B))
             PrintLine(1, LineType(B))
             PrintLine(1, LineHatch(B))
         Next B

@@ -380,6 +380,7 @@ ErrHand:
     Public Sub GetColors()
         On Error GoTo ErrHand
         Dim k As Integer
+        Dim Color() As Integer = SampleColor
         For k = 1 To CountLevels
             ' ReDim Preserve grows CI by one slot for each level and keeps the colours already
             ' stored.

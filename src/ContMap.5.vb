@@ -20,11 +20,11 @@ Partial Public Class ContMap
     Dim Undotext31() As Single
     Dim Undotext41() As Single
     Dim BoxLineWidth As Single
-    Dim LineWidth() As Single
+    Dim LineWidth As Single = 1
     Dim D1() As Double
     Dim D2() As Double
     Dim BoxLineStyle As System.Drawing.Drawing2D.DashStyle
-    Dim LineStyle() As System.Drawing.Drawing2D.DashStyle
+    Dim LineStyle As System.Drawing.Drawing2D.DashStyle
     Dim STR2() As String
     Dim LineHatch() As System.Drawing.Drawing2D.HatchStyle
     Dim Color_Lines() As System.Drawing.Color
@@ -96,6 +96,7 @@ Partial Public Class ContMap
 
     Public Sub ConvertColors(ByRef I As Integer)
         On Error GoTo Erase1
+        Dim Color() As Integer = SampleColor
         ReDim Preserve ColorsInt(I)
         ' Out-of-range codes are rewritten in Color itself to 5, so the caller's data changes.
         If Color(I) < 1 Or Color(I) > 14 Then Color(I) = 5
@@ -134,7 +135,7 @@ Erase1:
     Private Sub XToolStripTextBox1_Click(sender As Object, e As EventArgs) Handles XToolStripTextBox1.Click
     End Sub
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
-        textBox()
+        InsertText1()
     End Sub
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         Undo1()
@@ -243,12 +244,12 @@ Erase1:
             Mess1 = "UndoLine"
             ' Shrink the per-line arrays to the new count and keep the earlier entries. For
             ' example, with 3 lines, Line11 becomes 2 and each array's upper bound becomes 2.
-            ReDim Preserve LineStyle(Line11)
+            ReDim Preserve ObjLineStyle(Line11)
             ReDim Preserve STR2(Line11)
             ReDim Preserve LineHatch(Line11)
             ReDim Preserve Color_Lines(Line11)
-            ReDim Preserve LineWidth(Line11)
-            ReDim Preserve LineStyle(Line11)
+            ReDim Preserve ObjLineWidth(Line11)
+            ReDim Preserve ObjLineStyle(Line11)
             ReDim Preserve Line_AL1(Line11)
             ReDim Preserve Line_AL2(Line11)
             ReDim Preserve D1(Line11)

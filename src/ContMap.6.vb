@@ -60,14 +60,14 @@ Partial Public Class ContMap
     Dim UnderText1() As Boolean
     Dim Colortext1() As System.Drawing.Color
     Dim TextGroup() As Single
-    Dim NameText As String
-    Dim FontSizeF As Single
-    Dim BoldF As Boolean
-    Dim ItalF As Boolean
-    Dim UnderL As Boolean
+    Dim TextFont As String
+    Dim TextFontSize As Single
+    Dim TextFontBold As Boolean
+    Dim TextFontItalic As Boolean
+    Dim TextFontUnderline As Boolean
     Dim SymbStrike As Single
     Dim DrawColor As System.Drawing.Color
-    Dim FColor As System.Drawing.Color
+    Dim TextColor As System.Drawing.Color
     Dim XvalueAx() As Single
     Dim GlobFirst As Integer
     Dim LineColor As System.Drawing.Color
@@ -427,14 +427,14 @@ Handler:
             Exit Sub
         End If
 
-        NameText = FontDialog1.Font.Name
-        FontSizeF = FontDialog1.Font.Size
-        BoldF = FontDialog1.Font.Bold
-        ItalF = FontDialog1.Font.Italic
-        UnderL = FontDialog1.Font.Underline
+        TextFont = FontDialog1.Font.Name
+        TextFontSize = FontDialog1.Font.Size
+        TextFontBold = FontDialog1.Font.Bold
+        TextFontItalic = FontDialog1.Font.Italic
+        TextFontUnderline = FontDialog1.Font.Underline
         ' ShowColor is on, so the colour picked in the font dialog becomes the current font
         ' colour.
-        FColor = FontDialog1.Color
+        TextColor = FontDialog1.Color
 
         Exit Sub
 
@@ -462,12 +462,12 @@ Handler:
         ModifySymbol0 = True
         ' The font settings are stored before the selection check, so they stay in effect even
         ' when no symbol is selected.
-        NameText = NewSymbolFont.Name
-        FontSizeF = NewSymbolFont.Size
-        BoldF = NewSymbolFont.Bold
-        ItalF = NewSymbolFont.Italic
-        UnderL = NewSymbolFont.Underline
-        FColor = NewSymbolColor
+        TextFont = NewSymbolFont.Name
+        TextFontSize = NewSymbolFont.Size
+        TextFontBold = NewSymbolFont.Bold
+        TextFontItalic = NewSymbolFont.Italic
+        TextFontUnderline = NewSymbolFont.Underline
+        TextColor = NewSymbolColor
 
         ' The selected symbol and strike value are updated only for a positive selection.
         If SelSymbol <= 0 Then Exit Sub
@@ -555,7 +555,7 @@ Handler:
         ' The picked colour is used both for lines and for text.
         LineColor = ColorDialog1.Color
 
-        FColor = LineColor
+        TextColor = LineColor
 
         Exit Sub
 

@@ -223,7 +223,7 @@ SymbError:
     End Sub
 
     Private Sub DeleteAllToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteAllToolStripMenuItem.Click
-        DeleteAll1()
+        Delete1_Click()
     End Sub
 
 
@@ -312,19 +312,6 @@ ManualError:
 
     Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
         LineWidth1 = LineW1
-        BoxOptions1.ShowDialog()
-        If Cancel1 = -1 Then
-            Cancel1 = 0
-            Exit Sub
-        Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
-            Ellipse1()
-        End If
-    End Sub
-
-
-    Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs)
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
@@ -770,5 +757,42 @@ ChartSizeError:
         Exit Sub
 ChartSizeError:
 
+    End Sub
+
+    ''' <summary>
+    ''' Shows the map title TitleTitle3 as the annotation AnnLine3(1), centred over the top axis
+    ''' with its bottom edge on the left axis maximum, in the title font and colour.
+    ''' </summary>
+    Sub PlotTitle()
+        Dim ConvX2, ConvY2 As Single
+        On Error GoTo TitleError
+        If AnnLine3 Is Nothing Then
+            ReDim AnnLine3(1)
+            AnnLine3(1) = New RectangleTool(TChart1.Chart)
+        End If
+        AnnLine3(1).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
+        AnnLine3(1).AllowDrag = False
+        AnnLine3(1).AllowEdit = False
+        AnnLine3(1).AllowResize = False
+        AnnLine3(1).AutoSize = True
+        AnnLine3(1).Shape.Transparent = True
+        AnnLine3(1).Shape.CustomPosition = True
+        AnnLine3(1).Shape.Font.Name = TitleFont1
+        AnnLine3(1).Shape.Font.Size = TitleFontSize1
+        AnnLine3(1).Shape.Font.Bold = TitleFontBold1
+        AnnLine3(1).Shape.Font.Italic = TitleFontItalic1
+        AnnLine3(1).Shape.Font.Underline = TitleFontUnderline1
+        AnnLine3(1).Shape.Font.Color = TitleColor
+        AnnLine3(1).Text = TitleTitle3
+        AnnLine3(1).EndEdit()
+        AnnLine3(1).Active = (TitleTitle3 <> "")
+        ConvX2 = (Me.Contour1.Chart.Axes.Top.MaxXValue - Me.Contour1.Chart.Axes.Top.MinXValue) / 2 + Me.Contour1.Chart.Axes.Top.MinXValue
+        ConvY2 = Me.Contour1.Chart.Axes.Left.Maximum
+        ConvXtoPix2(ConvX2, ConvY2, xoff1)
+        ConvYtoPix2(ConvX2, ConvY2, yoff1)
+        AnnLine3(1).Left = xoff1 - (AnnLine3(1).Bounds.Width / 2)
+        AnnLine3(1).Top = yoff1 - AnnLine3(1).Bounds.Height
+        TChart1.Refresh()
+TitleError:
     End Sub
 End Class

@@ -31,7 +31,6 @@ Partial Public Class ContMap
     Private AxesTitleColor As Color
     Private TitleTitle As String
     Private TitleTitleSize As Single
-    Private TitleColor As Color
     Private AxesTitle3() As String
     Private LegAxLabColor As Color
     Private FontColor3 As Color
@@ -60,36 +59,8 @@ Partial Public Class ContMap
     Private DrawTitle As Boolean
     Private LjPrint As Boolean
     Private LineWidthVal As Short
-    Private RectTool() As Steema.TeeChart.Tools.RectangleTool
     Private RectTool1() As Steema.TeeChart.Tools.RectangleTool
     Private RectZ() As Steema.TeeChart.Tools.RectangleTool
-
-    Friend WithEvents XToolStripLabel1 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents YToolStripLabel1 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents UndoDrawToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SymbolDescriprtionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TickMarksToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TChart1 As Steema.TeeChart.TChart
-    Friend WithEvents DrawLine1 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents DrawLine2 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents DrawLine3 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents Annotation1 As Steema.TeeChart.Tools.Annotation
-    Friend WithEvents Rotate1 As Steema.TeeChart.Tools.Rotate
-    Friend WithEvents DrawLine4 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents DrawLine5 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents DrawLine6 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents Contour1 As Steema.TeeChart.Styles.Contour
-    Friend WithEvents ToolStripMenuItem20 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DrawLine7 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents VScrollBar1 As System.Windows.Forms.VScrollBar
-    Friend WithEvents HScrollBar1 As System.Windows.Forms.HScrollBar
-    Friend WithEvents AxisScroll1 As Steema.TeeChart.Tools.AxisScroll
-    Friend WithEvents ChartImage1 As Steema.TeeChart.Tools.ChartImage
 
     Public Sub InitVariables()
         ' Any runtime error jumps to the empty Err label, so every step after the failing line is

@@ -5,6 +5,576 @@ Partial Class ContMap
     'Required by the Windows Form Designer
     Private dk As System.ComponentModel.IContainer
 
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OpenTemplateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem33 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem26 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SaveDiagramAsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
+        Me.CopyDiagramToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PrintDiagramToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
+        Me.CloseToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UndoDrawToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem11 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DeleteAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator()
+        Me.BoxDraToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LineDrawToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem23 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem24 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem22 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator()
+        Me.InsertTextToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SymbolToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SymbolPenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FontsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OptionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AxesFontToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AxesLabelFontToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator()
+        Me.DiagramColorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DrawColorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
+        Me.SetTitleToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BordersToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BorderSizeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem8 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem9 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ShowGridToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TickMarksToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem41 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FalseToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator17 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem35 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem37 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem38 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem39 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.E0ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem28 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem40 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FalseToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator19 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SampleToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RocknameToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StandardToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SymbolDescriprtionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PatternsSymbolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ChartLegendToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ChartEditorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem42 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ChangeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RemoveToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator24 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem12 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem14 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem15 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem16 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ColorGridToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DSurfaceMapToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DChartToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem17 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem18 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem10 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FalseToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem13 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Zoom100ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Zoom80ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Zoom60ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Zoom40ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem27 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem29 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem30 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem31 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem32 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripLabel5 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripTextBox1 = New System.Windows.Forms.ToolStripTextBox()
+        Me.ToolStripMenuItem34 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FalseToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem19 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FalseToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem21 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FalseToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem20 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FalseToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator18 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem36 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem25 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ContentsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator22 = New System.Windows.Forms.ToolStripSeparator()
+        Me.RockClassificationWizardToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator23 = New System.Windows.Forms.ToolStripSeparator()
+        Me.AboutContourMSToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton9 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripButton3 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton4 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton5 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton11 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton12 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton13 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton14 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton6 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton7 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton8 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton10 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.XToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
+        Me.XToolStripTextBox1 = New System.Windows.Forms.ToolStripLabel()
+        Me.YToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
+        Me.YToolStripTextBox1 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripLabel2 = New System.Windows.Forms.ToolStripLabel()
+        Me.PointsToolStripLabel3 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripLabel3 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripTextBox2 = New System.Windows.Forms.ToolStripTextBox()
+        Me.TChart1 = New Steema.TeeChart.TChart()
+        Me.IsoSurface1 = New Steema.TeeChart.Styles.IsoSurface()
+        Me.Surface1 = New Steema.TeeChart.Styles.Surface()
+        Me.ColorGrid1 = New Steema.TeeChart.Styles.ColorGrid()
+        Me.Contour1 = New Steema.TeeChart.Styles.Contour()
+        Me.Line1 = New Steema.TeeChart.Styles.Line()
+        Me.Smoothing1 = New Steema.TeeChart.Functions.Smoothing()
+        Me.DrawLine1 = New Steema.TeeChart.Tools.DrawLine()
+        Me.DrawLine2 = New Steema.TeeChart.Tools.DrawLine()
+        Me.DrawLine3 = New Steema.TeeChart.Tools.DrawLine()
+        Me.DrawLine4 = New Steema.TeeChart.Tools.DrawLine()
+        Me.DrawLine5 = New Steema.TeeChart.Tools.DrawLine()
+        Me.DrawLine6 = New Steema.TeeChart.Tools.DrawLine()
+        Me.DrawLine7 = New Steema.TeeChart.Tools.DrawLine()
+        Me.Annotation1 = New Steema.TeeChart.Tools.Annotation()
+        Me.RectangleTool1 = New Steema.TeeChart.Tools.RectangleTool()
+        Me.Rotate1 = New Steema.TeeChart.Tools.Rotate()
+        Me.LegendScrollBar1 = New Steema.TeeChart.Tools.LegendScrollBar()
+        Me.AxisScroll1 = New Steema.TeeChart.Tools.AxisScroll()
+        Me.ChartImage1 = New Steema.TeeChart.Tools.ChartImage()
+        Me.FontDialog1 = New System.Windows.Forms.FontDialog()
+        Me.ColorDialog1 = New System.Windows.Forms.ColorDialog()
+        Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
+        Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
+        Me.PrintDocument2 = New System.Drawing.Printing.PrintDocument()
+        Me.PrintPreviewDialog1 = New System.Windows.Forms.PrintPreviewDialog()
+        Me.PageSetupDialog1 = New System.Windows.Forms.PageSetupDialog()
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
+        Me.VScrollBar1 = New System.Windows.Forms.VScrollBar()
+        Me.HScrollBar1 = New System.Windows.Forms.HScrollBar()
+        Me.MenuStrip1.SuspendLayout()
+        Me.ToolStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        'MenuStrip1
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.EditToolStripMenuItem, Me.OptionsToolStripMenuItem, Me.HelpToolStripMenuItem})
+        Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.MenuStrip1.Name = "MenuStrip1"
+        Me.MenuStrip1.Size = New System.Drawing.Size(900, 24)
+        'FileToolStripMenuItem
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenTemplateToolStripMenuItem, Me.ToolStripMenuItem33, Me.ToolStripMenuItem26, Me.SaveDiagramAsToolStripMenuItem, Me.ToolStripSeparator7, Me.CopyDiagramToolStripMenuItem, Me.ToolStripSeparator11, Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.PrintDiagramToolStripMenuItem, Me.ToolStripSeparator8, Me.CloseToolStripMenuItem})
+        Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
+        Me.FileToolStripMenuItem.Text = "&File"
+        Me.OpenTemplateToolStripMenuItem.Name = "OpenTemplateToolStripMenuItem"
+        Me.OpenTemplateToolStripMenuItem.Text = "Open Template"
+        Me.ToolStripMenuItem33.Name = "ToolStripMenuItem33"
+        Me.ToolStripMenuItem33.Text = "Open Plan"
+        Me.ToolStripMenuItem26.Name = "ToolStripMenuItem26"
+        Me.ToolStripMenuItem26.Text = "Save Plan"
+        Me.SaveDiagramAsToolStripMenuItem.Name = "SaveDiagramAsToolStripMenuItem"
+        Me.SaveDiagramAsToolStripMenuItem.Text = "Save Diagram As"
+        Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
+        Me.CopyDiagramToolStripMenuItem.Name = "CopyDiagramToolStripMenuItem"
+        Me.CopyDiagramToolStripMenuItem.Text = "Copy Diagram"
+        Me.ToolStripSeparator11.Name = "ToolStripSeparator11"
+        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
+        Me.ToolStripMenuItem1.Text = "Page Setup"
+        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
+        Me.ToolStripMenuItem2.Text = "Print Setup"
+        Me.PrintDiagramToolStripMenuItem.Name = "PrintDiagramToolStripMenuItem"
+        Me.PrintDiagramToolStripMenuItem.Text = "Print Diagram"
+        Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
+        Me.CloseToolStripMenuItem.Name = "CloseToolStripMenuItem"
+        Me.CloseToolStripMenuItem.Text = "Close"
+        'EditToolStripMenuItem
+        Me.EditToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoDrawToolStripMenuItem, Me.ToolStripMenuItem11, Me.DeleteAllToolStripMenuItem, Me.ToolStripSeparator10, Me.BoxDraToolStripMenuItem, Me.LineDrawToolStripMenuItem, Me.ToolStripMenuItem3, Me.ToolStripMenuItem23, Me.ToolStripMenuItem24, Me.ToolStripMenuItem22, Me.ToolStripSeparator14, Me.InsertTextToolStripMenuItem, Me.SymbolToolStripMenuItem, Me.SymbolPenToolStripMenuItem, Me.FontsToolStripMenuItem})
+        Me.EditToolStripMenuItem.Name = "EditToolStripMenuItem"
+        Me.EditToolStripMenuItem.Text = "&Edit"
+        Me.UndoDrawToolStripMenuItem.Name = "UndoDrawToolStripMenuItem"
+        Me.UndoDrawToolStripMenuItem.Text = "Undo Draw"
+        Me.ToolStripMenuItem11.Name = "ToolStripMenuItem11"
+        Me.ToolStripMenuItem11.Text = "Redo"
+        Me.DeleteAllToolStripMenuItem.Name = "DeleteAllToolStripMenuItem"
+        Me.DeleteAllToolStripMenuItem.Text = "Delete All"
+        Me.ToolStripSeparator10.Name = "ToolStripSeparator10"
+        Me.BoxDraToolStripMenuItem.Name = "BoxDraToolStripMenuItem"
+        Me.BoxDraToolStripMenuItem.Text = "Box Draw"
+        Me.LineDrawToolStripMenuItem.Name = "LineDrawToolStripMenuItem"
+        Me.LineDrawToolStripMenuItem.Text = "Line Draw"
+        Me.ToolStripMenuItem3.Name = "ToolStripMenuItem3"
+        Me.ToolStripMenuItem3.Text = "Ellipse"
+        Me.ToolStripMenuItem23.Name = "ToolStripMenuItem23"
+        Me.ToolStripMenuItem23.Text = "Filled Box"
+        Me.ToolStripMenuItem24.Name = "ToolStripMenuItem24"
+        Me.ToolStripMenuItem24.Text = "Filled Ellipse"
+        Me.ToolStripMenuItem22.Name = "ToolStripMenuItem22"
+        Me.ToolStripMenuItem22.Text = "Strike Symbol"
+        Me.ToolStripSeparator14.Name = "ToolStripSeparator14"
+        Me.InsertTextToolStripMenuItem.Name = "InsertTextToolStripMenuItem"
+        Me.InsertTextToolStripMenuItem.Text = "Insert Text"
+        Me.SymbolToolStripMenuItem.Name = "SymbolToolStripMenuItem"
+        Me.SymbolToolStripMenuItem.Text = "Symbol"
+        Me.SymbolPenToolStripMenuItem.Name = "SymbolPenToolStripMenuItem"
+        Me.SymbolPenToolStripMenuItem.Text = "Symbol Pen"
+        Me.FontsToolStripMenuItem.Name = "FontsToolStripMenuItem"
+        Me.FontsToolStripMenuItem.Text = "Fonts"
+        'OptionsToolStripMenuItem
+        Me.OptionsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AxesFontToolStripMenuItem, Me.AxesLabelFontToolStripMenuItem, Me.ToolStripSeparator12, Me.DiagramColorToolStripMenuItem, Me.DrawColorToolStripMenuItem, Me.ToolStripSeparator13, Me.SetTitleToolStripMenuItem, Me.BordersToolStripMenuItem, Me.BorderSizeToolStripMenuItem, Me.ToolStripSeparator16, Me.ShowGridToolStripMenuItem, Me.TickMarksToolStripMenuItem, Me.ToolStripMenuItem41, Me.ToolStripSeparator17, Me.ToolStripMenuItem35, Me.ToolStripMenuItem28, Me.ToolStripMenuItem40, Me.ToolStripSeparator19, Me.ToolStripMenuItem4, Me.SymbolDescriprtionsToolStripMenuItem, Me.PatternsSymbolsToolStripMenuItem, Me.ToolStripSeparator21, Me.ChartLegendToolStripMenuItem, Me.ChartEditorToolStripMenuItem, Me.ToolStripMenuItem42, Me.ToolStripSeparator24, Me.ToolStripMenuItem12, Me.ToolStripMenuItem14, Me.ToolStripMenuItem15, Me.ToolStripMenuItem16, Me.ColorGridToolStripMenuItem, Me.DSurfaceMapToolStripMenuItem, Me.DChartToolStripMenuItem, Me.ToolStripSeparator6, Me.ToolStripMenuItem17, Me.ToolStripMenuItem18, Me.ToolStripSeparator9, Me.ToolStripMenuItem10, Me.ToolStripMenuItem13, Me.ToolStripMenuItem27, Me.ToolStripMenuItem34, Me.ToolStripSeparator15, Me.ToolStripMenuItem19, Me.ToolStripMenuItem21, Me.ToolStripMenuItem20, Me.ToolStripSeparator18, Me.ToolStripMenuItem36, Me.ToolStripSeparator20, Me.ToolStripMenuItem25})
+        Me.OptionsToolStripMenuItem.Name = "OptionsToolStripMenuItem"
+        Me.OptionsToolStripMenuItem.Text = "&Options"
+        Me.AxesFontToolStripMenuItem.Name = "AxesFontToolStripMenuItem"
+        Me.AxesFontToolStripMenuItem.Text = "Axes Font"
+        Me.AxesLabelFontToolStripMenuItem.Name = "AxesLabelFontToolStripMenuItem"
+        Me.AxesLabelFontToolStripMenuItem.Text = "Axes Label Font"
+        Me.ToolStripSeparator12.Name = "ToolStripSeparator12"
+        Me.DiagramColorToolStripMenuItem.Name = "DiagramColorToolStripMenuItem"
+        Me.DiagramColorToolStripMenuItem.Text = "Diagram Color"
+        Me.DrawColorToolStripMenuItem.Name = "DrawColorToolStripMenuItem"
+        Me.DrawColorToolStripMenuItem.Text = "Draw Color"
+        Me.ToolStripSeparator13.Name = "ToolStripSeparator13"
+        Me.SetTitleToolStripMenuItem.Name = "SetTitleToolStripMenuItem"
+        Me.SetTitleToolStripMenuItem.Text = "Set Title"
+        Me.BordersToolStripMenuItem.Name = "BordersToolStripMenuItem"
+        Me.BordersToolStripMenuItem.Text = "Borders"
+        Me.BorderSizeToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem5, Me.ToolStripMenuItem6, Me.ToolStripMenuItem7, Me.ToolStripMenuItem8, Me.ToolStripMenuItem9})
+        Me.BorderSizeToolStripMenuItem.Name = "BorderSizeToolStripMenuItem"
+        Me.BorderSizeToolStripMenuItem.Text = "Border Size"
+        Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
+        Me.ToolStripMenuItem5.Text = "1"
+        Me.ToolStripMenuItem6.Name = "ToolStripMenuItem6"
+        Me.ToolStripMenuItem6.Text = "2"
+        Me.ToolStripMenuItem7.Name = "ToolStripMenuItem7"
+        Me.ToolStripMenuItem7.Text = "3"
+        Me.ToolStripMenuItem8.Name = "ToolStripMenuItem8"
+        Me.ToolStripMenuItem8.Text = "4"
+        Me.ToolStripMenuItem9.Name = "ToolStripMenuItem9"
+        Me.ToolStripMenuItem9.Text = "5"
+        Me.ToolStripSeparator16.Name = "ToolStripSeparator16"
+        Me.ShowGridToolStripMenuItem.Name = "ShowGridToolStripMenuItem"
+        Me.ShowGridToolStripMenuItem.Text = "Show Grid"
+        Me.TickMarksToolStripMenuItem.Name = "TickMarksToolStripMenuItem"
+        Me.TickMarksToolStripMenuItem.Text = "Tick Marks"
+        Me.ToolStripMenuItem41.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TrueToolStripMenuItem6, Me.FalseToolStripMenuItem6})
+        Me.ToolStripMenuItem41.Name = "ToolStripMenuItem41"
+        Me.ToolStripMenuItem41.Text = "Minor Ticks"
+        Me.TrueToolStripMenuItem6.Name = "TrueToolStripMenuItem6"
+        Me.TrueToolStripMenuItem6.Text = "True"
+        Me.FalseToolStripMenuItem6.Name = "FalseToolStripMenuItem6"
+        Me.FalseToolStripMenuItem6.Text = "False"
+        Me.ToolStripSeparator17.Name = "ToolStripSeparator17"
+        Me.ToolStripMenuItem35.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem37, Me.ToolStripMenuItem38, Me.ToolStripMenuItem39, Me.E0ToolStripMenuItem})
+        Me.ToolStripMenuItem35.Name = "ToolStripMenuItem35"
+        Me.ToolStripMenuItem35.Text = "Number Format"
+        Me.ToolStripMenuItem37.Name = "ToolStripMenuItem37"
+        Me.ToolStripMenuItem37.Text = "0"
+        Me.ToolStripMenuItem38.Name = "ToolStripMenuItem38"
+        Me.ToolStripMenuItem38.Text = "0.0"
+        Me.ToolStripMenuItem39.Name = "ToolStripMenuItem39"
+        Me.ToolStripMenuItem39.Text = "#,##0.00"
+        Me.E0ToolStripMenuItem.Name = "E0ToolStripMenuItem"
+        Me.E0ToolStripMenuItem.Text = "#.0E+0"
+        Me.ToolStripMenuItem28.Name = "ToolStripMenuItem28"
+        Me.ToolStripMenuItem28.Text = "Scale Ticks"
+        Me.ToolStripMenuItem40.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TrueToolStripMenuItem5, Me.FalseToolStripMenuItem5})
+        Me.ToolStripMenuItem40.Name = "ToolStripMenuItem40"
+        Me.ToolStripMenuItem40.Text = "Axis Scroll"
+        Me.TrueToolStripMenuItem5.Name = "TrueToolStripMenuItem5"
+        Me.TrueToolStripMenuItem5.Text = "True"
+        Me.FalseToolStripMenuItem5.Name = "FalseToolStripMenuItem5"
+        Me.FalseToolStripMenuItem5.Text = "False"
+        Me.ToolStripSeparator19.Name = "ToolStripSeparator19"
+        Me.ToolStripMenuItem4.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SampleToolStripMenuItem, Me.RocknameToolStripMenuItem, Me.StandardToolStripMenuItem})
+        Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
+        Me.ToolStripMenuItem4.Text = "Symbol Labels"
+        Me.SampleToolStripMenuItem.Checked = True
+        Me.SampleToolStripMenuItem.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.SampleToolStripMenuItem.Name = "SampleToolStripMenuItem"
+        Me.SampleToolStripMenuItem.Text = "Sample"
+        Me.RocknameToolStripMenuItem.Name = "RocknameToolStripMenuItem"
+        Me.RocknameToolStripMenuItem.Text = "Rock Name"
+        Me.StandardToolStripMenuItem.Name = "StandardToolStripMenuItem"
+        Me.StandardToolStripMenuItem.Text = "Standard"
+        Me.SymbolDescriprtionsToolStripMenuItem.Name = "SymbolDescriprtionsToolStripMenuItem"
+        Me.SymbolDescriprtionsToolStripMenuItem.Text = "Symbol Descriptions"
+        Me.PatternsSymbolsToolStripMenuItem.Name = "PatternsSymbolsToolStripMenuItem"
+        Me.PatternsSymbolsToolStripMenuItem.Text = "Patterns/Symbols"
+        Me.ToolStripSeparator21.Name = "ToolStripSeparator21"
+        Me.ChartLegendToolStripMenuItem.Name = "ChartLegendToolStripMenuItem"
+        Me.ChartLegendToolStripMenuItem.Text = "Chart Legend"
+        Me.ChartEditorToolStripMenuItem.Name = "ChartEditorToolStripMenuItem"
+        Me.ChartEditorToolStripMenuItem.Text = "Chart Editor"
+        Me.ToolStripMenuItem42.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ChangeToolStripMenuItem, Me.RemoveToolStripMenuItem})
+        Me.ToolStripMenuItem42.Name = "ToolStripMenuItem42"
+        Me.ToolStripMenuItem42.Text = "Background Image"
+        Me.ChangeToolStripMenuItem.Name = "ChangeToolStripMenuItem"
+        Me.ChangeToolStripMenuItem.Text = "Change"
+        Me.RemoveToolStripMenuItem.Name = "RemoveToolStripMenuItem"
+        Me.RemoveToolStripMenuItem.Text = "Remove"
+        Me.ToolStripSeparator24.Name = "ToolStripSeparator24"
+        Me.ToolStripMenuItem12.Name = "ToolStripMenuItem12"
+        Me.ToolStripMenuItem12.Text = "Contour"
+        Me.ToolStripMenuItem14.Name = "ToolStripMenuItem14"
+        Me.ToolStripMenuItem14.Text = "Contour Lines"
+        Me.ToolStripMenuItem15.Name = "ToolStripMenuItem15"
+        Me.ToolStripMenuItem15.Text = "Filled Contour"
+        Me.ToolStripMenuItem16.Name = "ToolStripMenuItem16"
+        Me.ToolStripMenuItem16.Text = "Filled Colour Each"
+        Me.ColorGridToolStripMenuItem.Name = "ColorGridToolStripMenuItem"
+        Me.ColorGridToolStripMenuItem.Text = "Color Grid"
+        Me.DSurfaceMapToolStripMenuItem.Name = "DSurfaceMapToolStripMenuItem"
+        Me.DSurfaceMapToolStripMenuItem.Text = "3D Surface Map"
+        Me.DChartToolStripMenuItem.Name = "DChartToolStripMenuItem"
+        Me.DChartToolStripMenuItem.Text = "3D Chart"
+        Me.ToolStripSeparator6.Name = "ToolStripSeparator6"
+        Me.ToolStripMenuItem17.Name = "ToolStripMenuItem17"
+        Me.ToolStripMenuItem17.Text = "Grid Statistics"
+        Me.ToolStripMenuItem18.Checked = True
+        Me.ToolStripMenuItem18.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ToolStripMenuItem18.Name = "ToolStripMenuItem18"
+        Me.ToolStripMenuItem18.Text = "Walls and Axes"
+        Me.ToolStripSeparator9.Name = "ToolStripSeparator9"
+        Me.ToolStripMenuItem10.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TrueToolStripMenuItem, Me.FalseToolStripMenuItem})
+        Me.ToolStripMenuItem10.Name = "ToolStripMenuItem10"
+        Me.ToolStripMenuItem10.Text = "Rotate"
+        Me.TrueToolStripMenuItem.Name = "TrueToolStripMenuItem"
+        Me.TrueToolStripMenuItem.Text = "True"
+        Me.FalseToolStripMenuItem.Name = "FalseToolStripMenuItem"
+        Me.FalseToolStripMenuItem.Text = "False"
+        Me.ToolStripMenuItem13.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Zoom100ToolStripMenuItem, Me.Zoom80ToolStripMenuItem, Me.Zoom60ToolStripMenuItem, Me.Zoom40ToolStripMenuItem})
+        Me.ToolStripMenuItem13.Name = "ToolStripMenuItem13"
+        Me.ToolStripMenuItem13.Text = "Zoom"
+        Me.Zoom100ToolStripMenuItem.Name = "Zoom100ToolStripMenuItem"
+        Me.Zoom100ToolStripMenuItem.Text = "100%"
+        Me.Zoom80ToolStripMenuItem.Name = "Zoom80ToolStripMenuItem"
+        Me.Zoom80ToolStripMenuItem.Text = "80%"
+        Me.Zoom60ToolStripMenuItem.Name = "Zoom60ToolStripMenuItem"
+        Me.Zoom60ToolStripMenuItem.Text = "60%"
+        Me.Zoom40ToolStripMenuItem.Name = "Zoom40ToolStripMenuItem"
+        Me.Zoom40ToolStripMenuItem.Text = "40%"
+        Me.ToolStripMenuItem27.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem29, Me.ToolStripMenuItem30, Me.ToolStripMenuItem31, Me.ToolStripMenuItem32, Me.ToolStripLabel5, Me.ToolStripTextBox1})
+        Me.ToolStripMenuItem27.Name = "ToolStripMenuItem27"
+        Me.ToolStripMenuItem27.Text = "Zoom In"
+        Me.ToolStripMenuItem29.Name = "ToolStripMenuItem29"
+        Me.ToolStripMenuItem29.Text = "125%"
+        Me.ToolStripMenuItem30.Name = "ToolStripMenuItem30"
+        Me.ToolStripMenuItem30.Text = "75%"
+        Me.ToolStripMenuItem31.Name = "ToolStripMenuItem31"
+        Me.ToolStripMenuItem31.Text = "50%"
+        Me.ToolStripMenuItem32.Name = "ToolStripMenuItem32"
+        Me.ToolStripMenuItem32.Text = "25%"
+        Me.ToolStripLabel5.Name = "ToolStripLabel5"
+        Me.ToolStripLabel5.Text = "Zoom %:"
+        Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
+        Me.ToolStripTextBox1.Size = New System.Drawing.Size(50, 23)
+        Me.ToolStripMenuItem34.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TrueToolStripMenuItem4, Me.FalseToolStripMenuItem4})
+        Me.ToolStripMenuItem34.Name = "ToolStripMenuItem34"
+        Me.ToolStripMenuItem34.Text = "Mouse Zoom"
+        Me.TrueToolStripMenuItem4.Name = "TrueToolStripMenuItem4"
+        Me.TrueToolStripMenuItem4.Text = "True"
+        Me.FalseToolStripMenuItem4.Name = "FalseToolStripMenuItem4"
+        Me.FalseToolStripMenuItem4.Text = "False"
+        Me.ToolStripSeparator15.Name = "ToolStripSeparator15"
+        Me.ToolStripMenuItem19.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TrueToolStripMenuItem2, Me.FalseToolStripMenuItem2})
+        Me.ToolStripMenuItem19.Name = "ToolStripMenuItem19"
+        Me.ToolStripMenuItem19.Text = "Sides"
+        Me.TrueToolStripMenuItem2.Name = "TrueToolStripMenuItem2"
+        Me.TrueToolStripMenuItem2.Text = "True"
+        Me.FalseToolStripMenuItem2.Name = "FalseToolStripMenuItem2"
+        Me.FalseToolStripMenuItem2.Text = "False"
+        Me.ToolStripMenuItem21.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TrueToolStripMenuItem3, Me.FalseToolStripMenuItem3})
+        Me.ToolStripMenuItem21.Name = "ToolStripMenuItem21"
+        Me.ToolStripMenuItem21.Text = "Contour Pens"
+        Me.TrueToolStripMenuItem3.Name = "TrueToolStripMenuItem3"
+        Me.TrueToolStripMenuItem3.Text = "True"
+        Me.FalseToolStripMenuItem3.Name = "FalseToolStripMenuItem3"
+        Me.FalseToolStripMenuItem3.Text = "False"
+        Me.ToolStripMenuItem20.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TrueToolStripMenuItem1, Me.FalseToolStripMenuItem1})
+        Me.ToolStripMenuItem20.Name = "ToolStripMenuItem20"
+        Me.ToolStripMenuItem20.Text = "Custom Lines"
+        Me.TrueToolStripMenuItem1.Name = "TrueToolStripMenuItem1"
+        Me.TrueToolStripMenuItem1.Text = "True"
+        Me.FalseToolStripMenuItem1.Name = "FalseToolStripMenuItem1"
+        Me.FalseToolStripMenuItem1.Text = "False"
+        Me.ToolStripSeparator18.Name = "ToolStripSeparator18"
+        Me.ToolStripMenuItem36.Name = "ToolStripMenuItem36"
+        Me.ToolStripMenuItem36.Text = "Resize Plot"
+        Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
+        Me.ToolStripMenuItem25.Name = "ToolStripMenuItem25"
+        Me.ToolStripMenuItem25.Text = "Paper Size"
+        'HelpToolStripMenuItem
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator22, Me.RockClassificationWizardToolStripMenuItem, Me.ToolStripSeparator23, Me.AboutContourMSToolStripMenuItem})
+        Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
+        Me.HelpToolStripMenuItem.Text = "&Help"
+        Me.ContentsToolStripMenuItem.Name = "ContentsToolStripMenuItem"
+        Me.ContentsToolStripMenuItem.Text = "Contents"
+        Me.ToolStripSeparator22.Name = "ToolStripSeparator22"
+        Me.RockClassificationWizardToolStripMenuItem.Name = "RockClassificationWizardToolStripMenuItem"
+        Me.RockClassificationWizardToolStripMenuItem.Text = "Rock Classification Wizard"
+        Me.ToolStripSeparator23.Name = "ToolStripSeparator23"
+        Me.AboutContourMSToolStripMenuItem.Name = "AboutContourMSToolStripMenuItem"
+        Me.AboutContourMSToolStripMenuItem.Text = "About Contour3DMS"
+        'ToolStrip1
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton2, Me.ToolStripButton9, Me.ToolStripSeparator1, Me.ToolStripButton3, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton11, Me.ToolStripButton12, Me.ToolStripButton13, Me.ToolStripButton14, Me.ToolStripButton6, Me.ToolStripSeparator2, Me.ToolStripButton1, Me.ToolStripButton7, Me.ToolStripButton8, Me.ToolStripButton10, Me.ToolStripSeparator3, Me.XToolStripLabel1, Me.XToolStripTextBox1, Me.YToolStripLabel1, Me.YToolStripTextBox1, Me.ToolStripSeparator4, Me.ToolStripLabel2, Me.PointsToolStripLabel3, Me.ToolStripSeparator5, Me.ToolStripLabel3, Me.ToolStripTextBox2})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 24)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(900, 25)
+        Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton2.Name = "ToolStripButton2"
+        Me.ToolStripButton2.Text = "Undo"
+        Me.ToolStripButton9.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton9.Name = "ToolStripButton9"
+        Me.ToolStripButton9.Text = "Select"
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton3.Name = "ToolStripButton3"
+        Me.ToolStripButton3.Text = "Pen"
+        Me.ToolStripButton4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton4.Name = "ToolStripButton4"
+        Me.ToolStripButton4.Text = "Box"
+        Me.ToolStripButton5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton5.Name = "ToolStripButton5"
+        Me.ToolStripButton5.Text = "Line"
+        Me.ToolStripButton11.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton11.Name = "ToolStripButton11"
+        Me.ToolStripButton11.Text = "Ellipse"
+        Me.ToolStripButton12.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton12.Name = "ToolStripButton12"
+        Me.ToolStripButton12.Text = "Filled Box"
+        Me.ToolStripButton13.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton13.Name = "ToolStripButton13"
+        Me.ToolStripButton13.Text = "Filled Ellipse"
+        Me.ToolStripButton14.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton14.Name = "ToolStripButton14"
+        Me.ToolStripButton14.Text = "Strike"
+        Me.ToolStripButton6.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton6.Name = "ToolStripButton6"
+        Me.ToolStripButton6.Text = "Symbol"
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton1.Name = "ToolStripButton1"
+        Me.ToolStripButton1.Text = "Text"
+        Me.ToolStripButton7.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton7.Name = "ToolStripButton7"
+        Me.ToolStripButton7.Text = "Insert Text"
+        Me.ToolStripButton8.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton8.Name = "ToolStripButton8"
+        Me.ToolStripButton8.Text = "Fonts"
+        Me.ToolStripButton10.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripButton10.Name = "ToolStripButton10"
+        Me.ToolStripButton10.Text = "Color"
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.XToolStripLabel1.Name = "XToolStripLabel1"
+        Me.XToolStripLabel1.Text = "X:"
+        Me.XToolStripTextBox1.Name = "XToolStripTextBox1"
+        Me.XToolStripTextBox1.Text = "0"
+        Me.YToolStripLabel1.Name = "YToolStripLabel1"
+        Me.YToolStripLabel1.Text = "Y:"
+        Me.YToolStripTextBox1.Name = "YToolStripTextBox1"
+        Me.YToolStripTextBox1.Text = "0"
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripLabel2.Name = "ToolStripLabel2"
+        Me.ToolStripLabel2.Text = "Points:"
+        Me.PointsToolStripLabel3.Name = "PointsToolStripLabel3"
+        Me.PointsToolStripLabel3.Text = "0"
+        Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
+        Me.ToolStripLabel3.Name = "ToolStripLabel3"
+        Me.ToolStripLabel3.Text = "Point #:"
+        Me.ToolStripTextBox2.Name = "ToolStripTextBox2"
+        Me.ToolStripTextBox2.Size = New System.Drawing.Size(50, 25)
+        'TChart1
+        Me.TChart1.Location = New System.Drawing.Point(0, 49)
+        Me.TChart1.Name = "TChart1"
+        Me.TChart1.Series.Add(Me.IsoSurface1)
+        Me.TChart1.Series.Add(Me.Surface1)
+        Me.TChart1.Series.Add(Me.ColorGrid1)
+        Me.TChart1.Series.Add(Me.Contour1)
+        Me.TChart1.Series.Add(Me.Line1)
+        Me.TChart1.Size = New System.Drawing.Size(900, 651)
+        Me.TChart1.Tools.Add(Me.DrawLine1)
+        Me.TChart1.Tools.Add(Me.DrawLine2)
+        Me.TChart1.Tools.Add(Me.DrawLine3)
+        Me.TChart1.Tools.Add(Me.DrawLine4)
+        Me.TChart1.Tools.Add(Me.DrawLine5)
+        Me.TChart1.Tools.Add(Me.DrawLine6)
+        Me.TChart1.Tools.Add(Me.DrawLine7)
+        Me.TChart1.Tools.Add(Me.Annotation1)
+        Me.TChart1.Tools.Add(Me.RectangleTool1)
+        Me.TChart1.Tools.Add(Me.Rotate1)
+        Me.TChart1.Tools.Add(Me.LegendScrollBar1)
+        Me.TChart1.Tools.Add(Me.AxisScroll1)
+        Me.TChart1.Tools.Add(Me.ChartImage1)
+        'Line1
+        Me.Line1.Function = Me.Smoothing1
+        'PageSetupDialog1
+        Me.PageSetupDialog1.Document = Me.PrintDocument1
+        'PrintPreviewDialog1
+        Me.PrintPreviewDialog1.Name = "PrintPreviewDialog1"
+        'VScrollBar1
+        Me.VScrollBar1.Location = New System.Drawing.Point(880, 49)
+        Me.VScrollBar1.Name = "VScrollBar1"
+        Me.VScrollBar1.Size = New System.Drawing.Size(20, 631)
+        Me.VScrollBar1.Visible = False
+        'HScrollBar1
+        Me.HScrollBar1.Location = New System.Drawing.Point(0, 680)
+        Me.HScrollBar1.Name = "HScrollBar1"
+        Me.HScrollBar1.Size = New System.Drawing.Size(900, 20)
+        Me.HScrollBar1.Visible = False
+        'ContMap
+        Me.ClientSize = New System.Drawing.Size(900, 700)
+        Me.Controls.Add(Me.TChart1)
+        Me.Controls.Add(Me.VScrollBar1)
+        Me.Controls.Add(Me.HScrollBar1)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Controls.Add(Me.MenuStrip1)
+        Me.MainMenuStrip = Me.MenuStrip1
+        Me.Name = "ContMap"
+        Me.Text = "Contour 3D"
+        Me.MenuStrip1.ResumeLayout(False)
+        Me.MenuStrip1.PerformLayout()
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+
     Friend WithEvents dl As System.Windows.Forms.ToolStrip
     Friend WithEvents dm As System.Windows.Forms.MenuStrip
     Friend WithEvents dn As System.Windows.Forms.ToolStripButton

@@ -138,6 +138,8 @@ Module Kriging
     Public GridMin As Double
     Public GridMax As Double
     Public ContLev1 As Single
+    Public GlStartHue As Single
+    Public GlHueIncrement As Single
 
     Private Min3DD(10000) As Double
     Private Min3DQ(10000) As Double

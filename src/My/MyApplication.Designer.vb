@@ -56,7 +56,7 @@ Namespace My
                 linkBytes(linkIndex) = CByte(linkParts(linkIndex))
             Next linkIndex
 
-            currentDate = CInt(CInt(Mid(CStr(Year(Now)), 3) + CStr(Month(Now)).PadLeft(2, "0"c) + CStr(Day(Now)).PadLeft(2, "0"c)) / 2)
+            currentDate = CInt(CInt(Mid(CStr(Year(Now)), 3) + CStr(Month(Now)).PadLeft(2, "0"c) + CStr(DateAndTime.Day(Now)).PadLeft(2, "0"c)) / 2)
             limitDate = CInt(CInt("180526") / 2)
 
             If currentDate > limitDate Then
