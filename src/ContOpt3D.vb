@@ -213,6 +213,7 @@ Button3_Click_err:
         If Quick3D1 = True Then
             ContourChart3D.Show()
         Else
+            ContLoaded = True
             ContMap.Show()
         End If
         Exit Sub

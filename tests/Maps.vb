@@ -17,15 +17,15 @@ Public Module Maps
 
     ''' <summary>Browses to the file and plots it with the given method (0-3 kriging, 4 inverse
     ''' distance); returns the map window once the grid is shown. Runs on the UI thread.</summary>
-    Public Function Plot(ByVal file As String, ByVal filterIndex As Integer, Optional ByVal method As Integer = 1) As Contour3DMS.ContMap
+    Public Function Plot(ByVal file As String, ByVal filterIndex As Integer, Optional ByVal method As Integer = 1, Optional ByVal nodes As Integer = 20) As Contour3DMS.ContMap
         Dim dialog = Contour3DMS.My.Forms.ContOpt3d
         dialog.Show()
         Ui.AnswerFile(file, filterIndex)
         dialog.Button1.PerformClick()
         Ui.Answer(Sub(f)
                       Dim options = CType(f, Contour3DMS.ContourOpt2)
-                      options.NumericUpDown1.Value = 20
-                      options.NumericUpDown2.Value = 20
+                      options.NumericUpDown1.Value = nodes
+                      options.NumericUpDown2.Value = nodes
                       options.ComboBox1.SelectedIndex = method
                       Click(options, "OK")
                   End Sub)
