@@ -50,9 +50,6 @@ Partial Public Class ContMap
     Dim ContourItems1 As Integer
     Dim PlaneLabelX1() As Single
     Dim PlaneLabelY1() As Single
-    Dim TChartWidth1 As Single
-    Dim TChartHeight1 As Single
-    Dim FullScreen As Boolean
     Dim ErrorString As String
     Dim DrawAnn1() As Steema.TeeChart.Tools.RectangleTool
     Dim DrawAnn2() As Steema.TeeChart.Tools.RectangleTool
@@ -371,14 +368,14 @@ there:
         On Error GoTo there
         If WindowState = FormWindowState.Normal Then
             Me.TChart1.Dock = System.Windows.Forms.DockStyle.None
-            ' FullScreen fills the client area under the strips. Otherwise the stored
-            ' TChartWidth1/TChartHeight1 size is used.
-            If FullScreen = True Then
+            ' ConvertUnit (autosize) fills the client area under the strips. Otherwise the paper
+            ' size ReviseViewX/ReviseViewY is used.
+            If ConvertUnit = True Then
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
-                TChart1.Height = TChartHeight1
-                TChart1.Width = TChartWidth1
+                TChart1.Height = ReviseViewY
+                TChart1.Width = ReviseViewX
             End If
             ' Horizontal centring: a 1000 px form with an 800 px chart puts the chart at X = 100.
             PT.X = (Me.Width / 2) - (TChart1.Width / 2)
@@ -410,12 +407,12 @@ there:
         End If
         If WindowState = FormWindowState.Maximized Then
             Me.TChart1.Dock = System.Windows.Forms.DockStyle.None
-            If FullScreen = True Then
+            If ConvertUnit = True Then
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
-                TChart1.Height = TChartHeight1
-                TChart1.Width = TChartWidth1
+                TChart1.Height = ReviseViewY
+                TChart1.Width = ReviseViewX
             End If
             PT2.X = (Me.Width / 2) - (TChart1.Width / 2)
             PT2.Y = ToolStrip1.Height + MenuStrip1.Height

@@ -432,6 +432,7 @@ ERH1:
         ColorGrid1.Chart.Axes.Right.Labels.ValueFormat = "0"
         ColorGrid1.Chart.Axes.Bottom.Labels.ValueFormat = "0"
 
+        TChart1.Refresh()
     End Sub
 
     ''' <summary>
@@ -457,6 +458,7 @@ ERH1:
         ColorGrid1.Chart.Axes.Right.Labels.ValueFormat = "0.0"
         ColorGrid1.Chart.Axes.Bottom.Labels.ValueFormat = "0.0"
 
+        TChart1.Refresh()
     End Sub
 
     ''' <summary>
@@ -482,6 +484,7 @@ ERH1:
         ColorGrid1.Chart.Axes.Right.Labels.ValueFormat = "#,##0.00"
         ColorGrid1.Chart.Axes.Bottom.Labels.ValueFormat = "#,##0.00"
 
+        TChart1.Refresh()
     End Sub
 
     ''' <summary>
@@ -506,6 +509,8 @@ ERH1:
         ColorGrid1.Chart.Axes.Left.Labels.ValueFormat = "#.0E+0"
         ColorGrid1.Chart.Axes.Right.Labels.ValueFormat = "#.0E+0"
         ColorGrid1.Chart.Axes.Bottom.Labels.ValueFormat = "#.0E+0"
+
+        TChart1.Refresh()
     End Sub
 
 End Class

@@ -82,8 +82,8 @@ Partial Public Class ContMap
         ' centimetre round trip then hands the dialog the same size it already had.
         GetPapsize5()
 
-        XplotSize = CSng((iw / ji) * 2.54)
-        YplotSize = CSng((ix / jj) * 2.54)
+        XplotSize = CSng((ReviseViewX / ji) * 2.54)
+        YplotSize = CSng((ReviseViewY / jj) * 2.54)
 
         ResizePlot1.ShowDialog()
 
@@ -93,22 +93,24 @@ Partial Public Class ContMap
             Exit Sub
         End If
 
-        iy = AutosizeMap1
+        ConvertUnit = AutosizeMap1
 
         ' Converts the centimetres chosen in the dialog to pixels.
         GetPapsize5()
 
         ' Autosize overrides the paper size with the window size less the menu and tool strip
         ' heights.
-        If iy = True Then
-            iw = Me.Width
-            ix = Me.Height - ToolStrip1.Height - MenuStrip1.Height
+        If ConvertUnit = True Then
+            ReviseViewX = Me.Width
+            ReviseViewY = Me.Height - ToolStrip1.Height - MenuStrip1.Height
         End If
 
-        hl = 1
-        hk = 1
+        ScaleRatioX = 1
+        ScaleRatioY = 1
 
         Size_Changed_BU()
+        ' Lays the scroll bars out for the chart's new size.
+        ContMap_SizeChanged_1(Me, EventArgs.Empty)
 
     End Sub
 
@@ -124,8 +126,8 @@ Partial Public Class ContMap
         jj = g.DpiY
         ji = g.DpiX
         g.Dispose()
-        iw = CSng((XplotSize / 2.54) * ji)
-        ix = CSng((YplotSize / 2.54) * jj)
+        ReviseViewX = CSng((XplotSize / 2.54) * ji)
+        ReviseViewY = CSng((YplotSize / 2.54) * jj)
     End Sub
 
     Private Sub HScrollBar1_Scroll(sender As Object, e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
@@ -224,10 +226,11 @@ Partial Public Class ContMap
     End Sub
 
     ''' <summary>
-    ''' ៗᙂ keeps the chosen minor tick state.
+    ''' ShowTicklbspBool1 (contour) and ShowMinorTicks1 (colour grid) keep the chosen minor tick
+    ''' state for the formatting methods.
     ''' </summary>
     Private Sub EnableMinorTicksToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles TrueToolStripMenuItem6.Click
-        ៗᙂ = True
+        ShowTicklbspBool1 = True : ShowMinorTicks1 = True
         Contour1.Chart.Axes.Left.MinorTicks.Visible = True
         Contour1.Chart.Axes.Bottom.MinorTicks.Visible = True
         Contour1.Chart.Axes.Right.MinorTicks.Visible = True
@@ -241,7 +244,7 @@ Partial Public Class ContMap
     End Sub
 
     Private Sub DisableMinorTicksToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles FalseToolStripMenuItem6.Click
-        ៗᙂ = False
+        ShowTicklbspBool1 = False : ShowMinorTicks1 = False
         Contour1.Chart.Axes.Left.MinorTicks.Visible = False
         Contour1.Chart.Axes.Bottom.MinorTicks.Visible = False
         Contour1.Chart.Axes.Right.MinorTicks.Visible = False

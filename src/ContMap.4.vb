@@ -323,6 +323,7 @@ ErrHand:
         TChart1.Chart.Axes.Right.AxisPen.Width = BordSize1
         TChart1.Chart.Axes.Left.AxisPen.Width = BordSize1
         TChart1.Chart.Axes.Top.AxisPen.Width = BordSize1
+        TChart1.Refresh()
     End Sub
 
     ''' <summary>
@@ -339,6 +340,49 @@ ErrHand:
         TChart1.Chart.Axes.Right.AxisPen.Width = BordSize1
         TChart1.Chart.Axes.Left.AxisPen.Width = BordSize1
         TChart1.Chart.Axes.Top.AxisPen.Width = BordSize1
+        TChart1.Refresh()
+    End Sub
+
+    Private Sub ToolStripMenuItem6_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem6.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = True
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = False
+        ToolStripMenuItem9.Checked = False
+        BordSize1 = 2
+        TChart1.Chart.Axes.Bottom.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Right.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Left.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Top.AxisPen.Width = BordSize1
+        TChart1.Refresh()
+    End Sub
+
+    Private Sub ToolStripMenuItem8_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem8.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = False
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = True
+        ToolStripMenuItem9.Checked = False
+        BordSize1 = 4
+        TChart1.Chart.Axes.Bottom.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Right.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Left.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Top.AxisPen.Width = BordSize1
+        TChart1.Refresh()
+    End Sub
+
+    Private Sub ToolStripMenuItem9_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem9.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = False
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = False
+        ToolStripMenuItem9.Checked = True
+        BordSize1 = 5
+        TChart1.Chart.Axes.Bottom.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Right.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Left.AxisPen.Width = BordSize1
+        TChart1.Chart.Axes.Top.AxisPen.Width = BordSize1
+        TChart1.Refresh()
     End Sub
 
     ''' <summary>

@@ -769,6 +769,8 @@ ChartSizeError:
         If AnnLine3 Is Nothing Then
             ReDim AnnLine3(1)
             AnnLine3(1) = New RectangleTool(TChart1.Chart)
+            ' From now on a change of size places the title again.
+            RedrowChart = True
         End If
         AnnLine3(1).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
         AnnLine3(1).AllowDrag = False
@@ -786,6 +788,11 @@ ChartSizeError:
         AnnLine3(1).Text = TitleTitle3
         AnnLine3(1).EndEdit()
         AnnLine3(1).Active = (TitleTitle3 <> "")
+        ' A blank header line in the title font keeps room above the plot for the title.
+        TChart1.Header.Font.Name = TitleFont1
+        TChart1.Header.Font.Size = TitleFontSize1
+        TChart1.Header.Font.Bold = TitleFontBold1
+        TChart1.Header.Text = IIf(TitleTitle3 = "", "", " ")
         ConvX2 = (Me.Contour1.Chart.Axes.Top.MaxXValue - Me.Contour1.Chart.Axes.Top.MinXValue) / 2 + Me.Contour1.Chart.Axes.Top.MinXValue
         ConvY2 = Me.Contour1.Chart.Axes.Left.Maximum
         ConvXtoPix2(ConvX2, ConvY2, xoff1)

@@ -74,13 +74,22 @@ Partial Public Class ContMap
         ReDim RectZ(1)
         RectZ(1) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
         RectZ(1).Active = False
-        ReDim RectTool1(20)
+        ReDim RectTool1(20), LegRect(20), rcLine1(20), HoldingAnnos(20), RectangleZone(20)
 
-        ' RectTool1 holds 21 tools, indices 0 to 20, but the later reset loops only cover 1 to 20,
-        ' so entry 0 stays as created here.
+        ' Each array holds 21 tools, indices 0 to 20, but the later reset loops (InitCont1c, and
+        ' InitCont1, InitColorGrid, InitSurface, InitIsoline for their own arrays) only cover 1 to
+        ' 20, so entry 0 stays as created here.
         For I = 0 To 20
             RectTool1(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
             RectTool1(I).Active = False
+            LegRect(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+            LegRect(I).Active = False
+            rcLine1(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+            rcLine1(I).Active = False
+            HoldingAnnos(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+            HoldingAnnos(I).Active = False
+            RectangleZone(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+            RectangleZone(I).Active = False
         Next I
         LjPrint = False
 
@@ -150,6 +159,8 @@ Partial Public Class ContMap
         UseAutoScale = AutoPlotScale
 
 
+        ' The map opens filling the window; the Paper Size dialog can give it a fixed size instead.
+        ConvertUnit = AutosizeMap1
         GraphWidth = Me.Width
         GraphHeight = Me.Height
         ' Each value must lie within its scroll bar's Minimum and Maximum, or the error handler
@@ -217,6 +228,8 @@ Partial Public Class ContMap
 
 
         AxesForeColor = ColorTranslator.FromOle(AxesFontColor1)
+        ' The four views' formatting methods each draw the axes in one colour of their own.
+        axb_clr = AxesForeColor : ucTestColor1 = AxesForeColor : TickColor = AxesForeColor : AxesColor = AxesForeColor
         TitleTitle = TitleFont1
         TitleTitleSize = TitleFontSize1
         Dim TheStyle2 As FontStyle
@@ -262,12 +275,14 @@ Partial Public Class ContMap
         TinyFontBold2 = False
         TinyFontItalic2 = False
 
-        ' AxesTitle3 is not allocated in this method; it must already hold indices 1 to 4, or the
-        ' error handler skips everything after this line.
+        ReDim AxesTitle3(4)
         AxesTitle3(1) = AxesTitle(1)
         AxesTitle3(2) = AxesTitle(2)
         AxesTitle3(3) = AxesTitle(3)
         AxesTitle3(4) = AxesTitle(4)
+        ' The four views' formatting methods read the bottom (1) and left (2) axis titles from
+        ' these arrays.
+        c_par = AxesTitle3 : ucTextG = AxesTitle3 : AxisTitles = AxesTitle3 : SubTitle = AxesTitle3
 
         TitleTitle3 = Title11
         UndoDrawToolStripMenuItem.Enabled = False

@@ -275,6 +275,99 @@ Partial Public Class ContMap
 10:
     End Sub
 
+    ''' <summary>
+    ''' Applies the axis settings again through the formatting method of the series on show, and
+    ''' redraws so the change shows at once.
+    ''' </summary>
+    Private Sub InitActiveSeries()
+        If Contour1.Active Then InitCont1()
+        If ColorGrid1.Active Then InitColorGrid()
+        If Surface1.Active Then InitSurface()
+        If IsoSurface1.Active Then InitIsoline()
+        TChart1.Refresh()
+    End Sub
 
+    ''' <summary>
+    ''' Font of the axis titles. The axes take their colour from Diagram Color, so the font
+    ''' dialog offers no colour here.
+    ''' </summary>
+    Private Sub AxesFontToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AxesFontToolStripMenuItem.Click
+        FontDialog1.ShowColor = False
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+        AxesTFont1 = FontDialog1.Font.Name
+        AxesTFontSize1 = FontDialog1.Font.Size
+        AxesTFontBold1 = FontDialog1.Font.Bold
+        AxesTFontItalic1 = FontDialog1.Font.Italic
+        AxesTFontUnderline1 = FontDialog1.Font.Underline
+        AxesTFontStrikeOut1 = FontDialog1.Font.Strikeout
+        InitActiveSeries()
+    End Sub
+
+    ''' <summary>
+    ''' Font of the axis labels (the numbers along the axes).
+    ''' </summary>
+    Private Sub AxesLabelFontToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
+        FontDialog1.ShowColor = False
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+        AxesFont1 = FontDialog1.Font.Name
+        AxesFontSize1 = FontDialog1.Font.Size
+        AxesFontBold1 = FontDialog1.Font.Bold
+        AxesFontItalic1 = FontDialog1.Font.Italic
+        AxesFontUnderline1 = FontDialog1.Font.Underline
+        AxesFontStrikeOut1 = FontDialog1.Font.Strikeout
+        InitActiveSeries()
+    End Sub
+
+    ''' <summary>
+    ''' One colour for the axis lines, ticks, labels and titles; each view's formatting method
+    ''' reads its own copy.
+    ''' </summary>
+    Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiagramColorToolStripMenuItem.Click
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+        axb_clr = ColorDialog1.Color
+        ucTestColor1 = axb_clr : TickColor = axb_clr : AxesColor = axb_clr
+        InitActiveSeries()
+    End Sub
+
+    ''' <summary>
+    ''' The map title, shown by PlotTitle above the plot. InputBox gives "" for Cancel, so an
+    ''' empty answer leaves the title as it was.
+    ''' </summary>
+    Private Sub SetTitleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SetTitleToolStripMenuItem.Click
+        Dim NewTitle As String
+        NewTitle = InputBox("Map title:", "Set Title", TitleTitle3)
+        If NewTitle = "" Then Exit Sub
+        TitleTitle3 = NewTitle
+        PlotTitle()
+    End Sub
+
+    Private Sub ShowGridToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowGridToolStripMenuItem.Click
+        ShowGridsBool1 = Not ShowGridsBool1
+        ShowGridToolStripMenuItem.Checked = ShowGridsBool1
+        InitActiveSeries()
+    End Sub
+
+    Private Sub TickMarksToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TickMarksToolStripMenuItem.Click
+        TickMarksToolStripMenuItem.Checked = Not TickMarksToolStripMenuItem.Checked
+        InitActiveSeries()
+    End Sub
+
+    ''' <summary>
+    ''' Steps the border type: 1 left and bottom axes, 2 adds the right axis, 3 a box of all four.
+    ''' A type not yet chosen (0) shows as 1, so the first step is 2. Each view's formatting
+    ''' method reads its own copy.
+    ''' </summary>
+    Private Sub BordersToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BordersToolStripMenuItem.Click
+        Select Case BordNum1
+            Case 2
+                BordNum1 = 3
+            Case 3
+                BordNum1 = 1
+            Case Else
+                BordNum1 = 2
+        End Select
+        ShowSCbiasVal1 = BordNum1 : BorderType = BordNum1 : TIT = BordNum1
+        InitActiveSeries()
+    End Sub
 
 End Class

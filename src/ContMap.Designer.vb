@@ -559,9 +559,9 @@ Partial Class ContMap
         Me.HScrollBar1.Visible = False
         'ContMap
         Me.ClientSize = New System.Drawing.Size(900, 700)
-        Me.Controls.Add(Me.TChart1)
         Me.Controls.Add(Me.VScrollBar1)
         Me.Controls.Add(Me.HScrollBar1)
+        Me.Controls.Add(Me.TChart1)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1

@@ -62,7 +62,7 @@ Module Module1
     Public NumTicks1 As Integer
     Public XplotSize As Single
     Public YplotSize As Single
-    Public AutosizeMap1 As Boolean
+    Public AutosizeMap1 As Boolean = True
 
     ' Axis label font
     Public AxesFont1 As String = "Arial"
