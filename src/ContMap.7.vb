@@ -467,9 +467,10 @@ DialogFail:
         Dim DummyLeft As Point, DummyLeft1 As Point
 
         On Error GoTo ChartSizeError
-        ' Scroll bars appear when the chart is wider than the form or taller than the client area
-        ' below the tool and menu strips.
-        If TChart1.Width > Me.Width Or TChart1.Height > ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height Then
+        ' Scroll bars appear when the chart, at the paper size it is given below, is wider than the
+        ' form or taller than the client area below the tool and menu strips. A chart sized to the
+        ' window (ConvertUnit) always fits.
+        If ConvertUnit = False And (ReviseViewX > Me.Width Or ReviseViewY > ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height) Then
 
             HScrollBar1.Height = 20
             VScrollBar1.Width = 20
