@@ -199,6 +199,31 @@ SymbError:
 
     End Sub
 
+    Private Sub SymbolDescriprtionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SymbolDescriprtionsToolStripMenuItem.Click
+        GetNumSymbols2()
+        DisplaySymbols()
+    End Sub
+
+    ' Symbol Labels: Sample, Rockname or Standard, one checked at a time, chooses the description
+    ' that GetNumSymbols2 uses.
+    Private Sub SampleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SampleToolStripMenuItem.Click
+        SampleToolStripMenuItem.Checked = True
+        RocknameToolStripMenuItem.Checked = False
+        StandardToolStripMenuItem.Checked = False
+    End Sub
+
+    Private Sub RocknameToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RocknameToolStripMenuItem.Click
+        SampleToolStripMenuItem.Checked = False
+        RocknameToolStripMenuItem.Checked = True
+        StandardToolStripMenuItem.Checked = False
+    End Sub
+
+    Private Sub StandardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StandardToolStripMenuItem.Click
+        SampleToolStripMenuItem.Checked = False
+        RocknameToolStripMenuItem.Checked = False
+        StandardToolStripMenuItem.Checked = True
+    End Sub
+
 
     Private Sub CloseCurrentToolStripMenuItem_Click(sender As Object, e As EventArgs)
 
@@ -231,10 +256,10 @@ SymbError:
         On Error GoTo ManualError
         Dim Process1 As New System.Diagnostics.Process
 
-        ' UseShellExecute opens the PDF in the program associated with .pdf files. The file name
-        ' is resolved against the current directory. Failures are ignored.
+        ' UseShellExecute opens the PDF in the program associated with .pdf files. The manual is
+        ' in the program's folder AppPath. Failures are ignored.
         Process1.StartInfo.UseShellExecute = True
-        Process1.StartInfo.FileName = "ContourMSManual.pdf"
+        Process1.StartInfo.FileName = AppPath + "/ContourMSManual.pdf"
         Process1.Start()
 
         Exit Sub

@@ -496,7 +496,8 @@ LABEL0:
             End If
         Next lnr
         xl3 = 0
-        For lnr = 1 To Num
+        ' The deviations are summed over the same nk grid values, from index 0, as the mean.
+        For lnr = 0 To nk - 1
             xl3 = xl3 + (GridMean - GlardV(lnr)) ^ 2
         Next lnr
 

@@ -22,7 +22,7 @@ Partial Class SymbLeg1
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.RichTextBoxPrintCtrl1 = New System.Windows.Forms.RichTextBox()
+        Me.RichTextBoxPrintCtrl1 = New Contour3DMS.RichTextBoxPrintCtrl()
         Me.SuspendLayout()
         '
         'RichTextBoxPrintCtrl1
@@ -43,5 +43,5 @@ Partial Class SymbLeg1
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents RichTextBoxPrintCtrl1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents RichTextBoxPrintCtrl1 As Contour3DMS.RichTextBoxPrintCtrl
 End Class
