@@ -80,7 +80,7 @@ Partial Public Class ContMap
                 ' then rejected.
                 Contour1(Counter).Color = ContColorsColor(Counter)
                 i = CInt(ToolStripTextBox2.Text) - 1
-                If i >= 1 And i <= ContNumPoints Then
+                If i >= 0 And i < ContNumPoints Then
                     Contour1(i).Color = Color.Red
                     ' Counter holds the highlighted index so the next selection can restore its
                     ' colour.

@@ -56,6 +56,8 @@ Partial Public Class ContMap
     Private Sub ContMap_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         On Error GoTo ErrHand
         TitleStr = Title11
+        ' An open map keeps ContOpt3d from plotting another until this one is closed.
+        ContLoaded = True
         UNLOAD_WAITFORM_FLAG = True
         WaitForm1.Close()
         Me.AutoSize = False
@@ -247,6 +249,10 @@ Partial Public Class ContMap
         With cont
             .IrregularGrid = True
             .Add(Kriging.XCoord3D, Kriging.ZCoord3D, Kriging.YCoord3D)
+            ' The point highlight (ToolStripTextBox2) numbers these grid points. They are added
+            ' without a colour of their own, which is what a highlighted point gets back.
+            ContNumPoints = UBound(Kriging.XCoord3D) + 1
+            ReDim ContColorsColor(ContNumPoints - 1)
             ' There is one more level than ContLevels, so a ContLevels of 10 gives 11 contour
             ' levels.
             .NumLevels = Kriging.ContLevels + 1

@@ -262,8 +262,8 @@ Partial Public Class ContMap
         TinyFontBold2 = False
         TinyFontItalic2 = False
 
-        ' AxesTitle3 is not allocated in this method; it must already hold indices 1 to 4, or the
-        ' error handler skips everything after this line.
+        ' AxesTitle3 holds the four axis titles at indices 1 to 4.
+        ReDim AxesTitle3(4)
         AxesTitle3(1) = AxesTitle(1)
         AxesTitle3(2) = AxesTitle(2)
         AxesTitle3(3) = AxesTitle(3)

@@ -337,6 +337,8 @@ Partial Class ContMap
         Me.PatternsSymbolsToolStripMenuItem.Name = "PatternsSymbolsToolStripMenuItem"
         Me.PatternsSymbolsToolStripMenuItem.Text = "Patterns/Symbols"
         Me.ToolStripSeparator21.Name = "ToolStripSeparator21"
+        Me.ChartLegendToolStripMenuItem.Checked = True
+        Me.ChartLegendToolStripMenuItem.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ChartLegendToolStripMenuItem.Name = "ChartLegendToolStripMenuItem"
         Me.ChartLegendToolStripMenuItem.Text = "Chart Legend"
         Me.ChartEditorToolStripMenuItem.Name = "ChartEditorToolStripMenuItem"
@@ -453,6 +455,7 @@ Partial Class ContMap
         Me.AboutContourMSToolStripMenuItem.Text = "About Contour3DMS"
         'ToolStrip1
         Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton2, Me.ToolStripButton9, Me.ToolStripSeparator1, Me.ToolStripButton3, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton11, Me.ToolStripButton12, Me.ToolStripButton13, Me.ToolStripButton14, Me.ToolStripButton6, Me.ToolStripSeparator2, Me.ToolStripButton1, Me.ToolStripButton7, Me.ToolStripButton8, Me.ToolStripButton10, Me.ToolStripSeparator3, Me.XToolStripLabel1, Me.XToolStripTextBox1, Me.YToolStripLabel1, Me.YToolStripTextBox1, Me.ToolStripSeparator4, Me.ToolStripLabel2, Me.PointsToolStripLabel3, Me.ToolStripSeparator5, Me.ToolStripLabel3, Me.ToolStripTextBox2})
+        Me.ToolStrip1.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 24)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(900, 25)
@@ -503,11 +506,17 @@ Partial Class ContMap
         Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
         Me.XToolStripLabel1.Name = "XToolStripLabel1"
         Me.XToolStripLabel1.Text = "X:"
+        Me.XToolStripTextBox1.AutoSize = False
         Me.XToolStripTextBox1.Name = "XToolStripTextBox1"
+        Me.XToolStripTextBox1.Size = New System.Drawing.Size(60, 18)
+        Me.XToolStripTextBox1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.XToolStripTextBox1.Text = "0"
         Me.YToolStripLabel1.Name = "YToolStripLabel1"
         Me.YToolStripLabel1.Text = "Y:"
+        Me.YToolStripTextBox1.AutoSize = False
         Me.YToolStripTextBox1.Name = "YToolStripTextBox1"
+        Me.YToolStripTextBox1.Size = New System.Drawing.Size(60, 18)
+        Me.YToolStripTextBox1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.YToolStripTextBox1.Text = "0"
         Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
         Me.ToolStripLabel2.Name = "ToolStripLabel2"
@@ -517,6 +526,7 @@ Partial Class ContMap
         Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
         Me.ToolStripLabel3.Name = "ToolStripLabel3"
         Me.ToolStripLabel3.Text = "Point #:"
+        Me.ToolStripTextBox2.AutoSize = False
         Me.ToolStripTextBox2.Name = "ToolStripTextBox2"
         Me.ToolStripTextBox2.Size = New System.Drawing.Size(50, 25)
         'TChart1
@@ -558,7 +568,7 @@ Partial Class ContMap
         Me.HScrollBar1.Size = New System.Drawing.Size(900, 20)
         Me.HScrollBar1.Visible = False
         'ContMap
-        Me.ClientSize = New System.Drawing.Size(900, 700)
+        Me.ClientSize = New System.Drawing.Size(1040, 700)
         Me.Controls.Add(Me.TChart1)
         Me.Controls.Add(Me.VScrollBar1)
         Me.Controls.Add(Me.HScrollBar1)

@@ -22,10 +22,22 @@ Public Class Axes
     Public ReadOnly Property Top As Axis
     Public ReadOnly Property Depth As Axis
     Public ReadOnly Property DepthTop As Axis
-    Public Property Visible As Boolean = True
     Friend ReadOnly All As Axis()
+    Private ReadOnly c As Chart
+    Private fVisible As Boolean = True
+
+    Public Property Visible As Boolean
+        Get
+            Return fVisible
+        End Get
+        Set(v As Boolean)
+            fVisible = v
+            c.Invalidate()
+        End Set
+    End Property
 
     Friend Sub New(c As Chart)
+        Me.c = c
         Bottom = New Axis(c, 0)
         Left = New Axis(c, 1)
         Right = New Axis(c, 2) With {.Visible = False}

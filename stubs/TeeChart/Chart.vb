@@ -271,6 +271,7 @@ Public Class Chart
         Printer = New ChartPrinter(Me)
         Export = New ChartExport(Me)
         Graphics3D = New Graphics3D(Me)
+        Aspect.c = Me
     End Sub
 
     Friend Sub Invalidate()
@@ -326,6 +327,10 @@ Public Class Chart
             t += Axes.Top.Space(g)
         End If
         PlotRect = New Rectangle(l, t, Math.Max(10, rt - l), Math.Max(10, b - t))
+        If Aspect.Zoom > 0 AndAlso Aspect.Zoom <> 100 Then
+            Dim w = PlotRect.Width * Aspect.Zoom \ 100, h = PlotRect.Height * Aspect.Zoom \ 100
+            PlotRect = New Rectangle(PlotRect.Left + (PlotRect.Width - w) \ 2, PlotRect.Top + (PlotRect.Height - h) \ 2, w, h)
+        End If
         Axes.Place(PlotRect)
     End Sub
 
@@ -413,10 +418,21 @@ End Class
 
 <TypeConverter(GetType(ExpandableObjectConverter))>
 Public Class Aspect
+    Friend c As Chart
+    Private fZoom As Integer = 100
     Public Property View3D As Boolean = True
     Public Property Orthogonal As Boolean = True
     Public Property Chart3DPercent As Integer = 15
-    Public Property Zoom As Integer = 100
+    ' Percent of the plot's size, about its middle (the axes go with it), in every view.
+    Public Property Zoom As Integer
+        Get
+            Return fZoom
+        End Get
+        Set(v As Integer)
+            fZoom = v
+            If c IsNot Nothing Then c.Invalidate()
+        End Set
+    End Property
     Public Property SmoothingMode As Drawing2D.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
 End Class
 
@@ -555,7 +571,7 @@ End Class
 <TypeConverter(GetType(ExpandableObjectConverter))>
 Public Class Legend
     Private ReadOnly c As Chart
-    Public Property Visible As Boolean = True
+    Private fVisible As Boolean = True
     Public Property Series As Series
     Public Property LegendStyle As LegendStyles
     Public Property TextStyle As LegendTextStyles = LegendTextStyles.LeftValue
@@ -569,6 +585,16 @@ Public Class Legend
     Friend Sub New(c As Chart)
         Me.c = c
     End Sub
+
+    Public Property Visible As Boolean
+        Get
+            Return fVisible
+        End Get
+        Set(v As Boolean)
+            fVisible = v
+            c.Invalidate()
+        End Set
+    End Property
 
     Friend ReadOnly Property Count As Integer
         Get

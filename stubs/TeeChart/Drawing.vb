@@ -23,8 +23,20 @@ Public Class ChartPen
     Public Property Color As Color = Color.Black
     Public Property Width As Integer = 1
     Public Property Style As DashStyle = DashStyle.Solid
-    Public Property Visible As Boolean = True
     Public Property Transparency As Integer
+    Private fVisible As Boolean = True
+    ' Run when Visible changes: a series' pen repaints the series.
+    Friend Changed As Action
+
+    Public Property Visible As Boolean
+        Get
+            Return fVisible
+        End Get
+        Set(v As Boolean)
+            fVisible = v
+            If Changed IsNot Nothing Then Changed()
+        End Set
+    End Property
 
     Friend Function Copy() As ChartPen
         Return CType(MemberwiseClone(), ChartPen)

@@ -55,6 +55,10 @@ Public MustInherit Class Series
     Private ReadOnly rng(5) As Double, rngOk(2) As Boolean
     Private rngDirty As Boolean = True
 
+    Protected Sub New()
+        Pen.Changed = AddressOf Repaint
+    End Sub
+
     Public ReadOnly Property Chart As Chart
         Get
             Return ch
@@ -391,6 +395,10 @@ Public Class IsoSurface
     Inherits Surface
     Public ReadOnly Property BandPen As New ChartPen
 
+    Public Sub New()
+        BandPen.Changed = AddressOf Repaint
+    End Sub
+
     Friend Overrides Function CellColor(v As Double) As Color
         Dim mn, mx As Double
         Range(2, mn, mx)
@@ -428,8 +436,8 @@ Public Class ContourMarks
     Public Property AntiOverlap As Boolean
 End Class
 
-' Level lines over the grid (Pen), or with FillLevels the bands between levels filled; the
-' band of a value is the first level whose UpToValue it does not exceed.
+' Level lines over the grid (drawn while Pen.Visible), or with FillLevels the bands between
+' levels filled; the band of a value is the first level whose UpToValue it does not exceed.
 Public Class Contour
     Inherits Custom3DGrid
     Public Property NumLevels As Integer = 10
@@ -438,13 +446,14 @@ Public Class Contour
     Public ReadOnly Property Levels As New List(Of ContourLevel)
     Public ReadOnly Property ContourMarks As New ContourMarks
 
-    ' NumLevels levels evenly over the data's value range, the last one at the maximum.
+    ' NumLevels levels evenly over the data's value range, the first at the minimum and the
+    ' last at the maximum.
     Public Sub CreateAutoLevels()
         Dim mn, mx As Double
         Range(2, mn, mx)
         Levels.Clear()
-        For k = 1 To NumLevels
-            Levels.Add(New ContourLevel With {.UpToValue = mn + (mx - mn) * k / NumLevels})
+        For k = 0 To NumLevels - 1
+            Levels.Add(New ContourLevel With {.UpToValue = mn + (mx - mn) * k / Math.Max(1, NumLevels - 1)})
         Next
         Repaint()
     End Sub
@@ -481,7 +490,7 @@ Public Class Contour
             If L <= mn OrElse L >= mx Then Continue For
             Dim s = IsoLine(L)
             If s.Count = 0 Then Continue For
-            If Not FillLevels OrElse Pen.Visible Then
+            If Pen.Visible Then
                 Using p = Pen.Make(If(FillLevels, Pen.Color, LevelColor(k)))
                     DrawSegments(g, p, s)
                 End Using
