@@ -28,7 +28,6 @@ Partial Class BoxOptions1
         Me.ComboBox1 = New System.Windows.Forms.ComboBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.ComboBox2 = New System.Windows.Forms.ComboBox()
-        Me.Panel1 = New System.Windows.Forms.Panel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
         CType(Me.NumericUpDown1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -89,18 +88,9 @@ Partial Class BoxOptions1
         Me.ComboBox2.Size = New System.Drawing.Size(180, 21)
         Me.ComboBox2.TabIndex = 5
         '
-        'Panel1
-        '
-        Me.Panel1.BackColor = System.Drawing.Color.White
-        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel1.Location = New System.Drawing.Point(12, 98)
-        Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(258, 40)
-        Me.Panel1.TabIndex = 6
-        '
         'OK_Button
         '
-        Me.OK_Button.Location = New System.Drawing.Point(114, 150)
+        Me.OK_Button.Location = New System.Drawing.Point(114, 104)
         Me.OK_Button.Name = "OK_Button"
         Me.OK_Button.Size = New System.Drawing.Size(75, 23)
         Me.OK_Button.TabIndex = 7
@@ -109,7 +99,7 @@ Partial Class BoxOptions1
         '
         'Cancel_Button
         '
-        Me.Cancel_Button.Location = New System.Drawing.Point(195, 150)
+        Me.Cancel_Button.Location = New System.Drawing.Point(195, 104)
         Me.Cancel_Button.Name = "Cancel_Button"
         Me.Cancel_Button.Size = New System.Drawing.Size(75, 23)
         Me.Cancel_Button.TabIndex = 8
@@ -122,10 +112,9 @@ Partial Class BoxOptions1
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(282, 185)
+        Me.ClientSize = New System.Drawing.Size(282, 139)
         Me.Controls.Add(Me.Cancel_Button)
         Me.Controls.Add(Me.OK_Button)
-        Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.ComboBox2)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.ComboBox1)
@@ -150,7 +139,6 @@ Partial Class BoxOptions1
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
 End Class

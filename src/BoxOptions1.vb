@@ -49,20 +49,4 @@ Public Class BoxOptions1
         Cancel1 = -1
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
     End Sub
-
-    Private Sub Options_Changed(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDown1.ValueChanged, ComboBox1.SelectedIndexChanged, ComboBox2.SelectedIndexChanged
-        Panel1.Invalidate()
-    End Sub
-
-    ' Preview: a box filled with the chosen pattern and outlined with the chosen line.
-    Private Sub Panel1_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Panel1.Paint
-        If ComboBox1.SelectedIndex < 0 OrElse ComboBox2.SelectedIndex < 0 Then Exit Sub
-        Dim r As New Rectangle(10, 8, Panel1.ClientSize.Width - 20, Panel1.ClientSize.Height - 16)
-        Using b As New HatchBrush(HatchAt(ComboBox2.SelectedIndex), Color.Black, Color.White),
-              p As New Pen(Color.Black, CSng(NumericUpDown1.Value))
-            p.DashStyle = Styles(ComboBox1.SelectedIndex)
-            e.Graphics.FillRectangle(b, r)
-            e.Graphics.DrawRectangle(p, r)
-        End Using
-    End Sub
 End Class

@@ -32,7 +32,6 @@ Partial Class Font2
         Me.NumericUpDown1 = New System.Windows.Forms.NumericUpDown()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.NumericUpDown2 = New System.Windows.Forms.NumericUpDown()
-        Me.LabelSymbol = New System.Windows.Forms.Label()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.FontDialog1 = New System.Windows.Forms.FontDialog()
@@ -131,16 +130,6 @@ Partial Class Font2
         Me.NumericUpDown2.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown2.TabIndex = 9
         '
-        'LabelSymbol
-        '
-        Me.LabelSymbol.BackColor = System.Drawing.Color.White
-        Me.LabelSymbol.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.LabelSymbol.Location = New System.Drawing.Point(200, 73)
-        Me.LabelSymbol.Name = "LabelSymbol"
-        Me.LabelSymbol.Size = New System.Drawing.Size(60, 50)
-        Me.LabelSymbol.TabIndex = 10
-        Me.LabelSymbol.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        '
         'OK_Button
         '
         Me.OK_Button.Location = New System.Drawing.Point(185, 140)
@@ -168,7 +157,6 @@ Partial Class Font2
         Me.ClientSize = New System.Drawing.Size(353, 175)
         Me.Controls.Add(Me.Cancel_Button)
         Me.Controls.Add(Me.OK_Button)
-        Me.Controls.Add(Me.LabelSymbol)
         Me.Controls.Add(Me.NumericUpDown2)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.NumericUpDown1)
@@ -202,7 +190,6 @@ Partial Class Font2
     Friend WithEvents NumericUpDown1 As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents NumericUpDown2 As System.Windows.Forms.NumericUpDown
-    Friend WithEvents LabelSymbol As System.Windows.Forms.Label
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
     Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog

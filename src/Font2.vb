@@ -24,14 +24,6 @@ Public Class Font2
     Private Sub ShowChoices()
         LabelFont.Text = SymFont.Name & ", " & SymFont.SizeInPoints.ToString("0.#") & " pt"
         PanelColor.BackColor = SymColor
-        ' The sample uses the chosen font, capped in size so that it fits the box.
-        LabelSymbol.Font = New Font(SymFont.FontFamily, Math.Min(SymFont.SizeInPoints, 24.0!), SymFont.Style, GraphicsUnit.Point)
-        LabelSymbol.ForeColor = SymColor
-        Try
-            LabelSymbol.Text = Chr(CInt(NumericUpDown1.Value))
-        Catch
-            LabelSymbol.Text = ChrW(CInt(NumericUpDown1.Value))
-        End Try
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
@@ -48,10 +40,6 @@ Public Class Font2
             SymColor = ColorDialog1.Color
             ShowChoices()
         End If
-    End Sub
-
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDown1.ValueChanged
-        If SymFont IsNot Nothing Then ShowChoices()
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OK_Button.Click
