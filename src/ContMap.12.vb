@@ -5,19 +5,15 @@ Imports System.Math
 Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
-    Dim ucCount As Integer
-    Dim ucCountD As Integer
     Dim ucTextG() As String
     Dim ucTestColor1 As Color
     Dim XMinTrueAxis As Single
     Dim XMaxTrueAxis As Single
     Dim YMinTrueAxis As Single
     Dim YMaxTrueAxis As Single
-    Dim Undo3() As String
-    Dim Undo2 As Integer
     Dim ShowMinorTicks1 As Boolean
     Dim BordNum1 As Short
-    Dim rcText1() As RectangleTool
+    Dim RedoLine As DrawLineItem
     Dim rcLine1() As RectangleTool
     Dim LastClick1 As Annotation
 
@@ -316,34 +312,45 @@ ErrorHandler2:
 
     End Sub
     ''' <summary>
-    ''' Restores the item last undone, chosen by Mess1, and pushes its kind onto the Undo3 stack so
-    ''' it can be undone again. If Mess1 matches neither kind, nothing is restored, but redo is
-    ''' still disabled.
+    ''' Restores the item last undone, chosen by Mess1, and pushes its kind onto the UndoShape stack
+    ''' so it can be undone again. If Mess1 matches no kind, nothing is restored, but redo is still
+    ''' disabled.
     ''' </summary>
     Public Sub Redo1()
 
         If Mess1 = "UndoLine" Then
-            Undo2 += 1
-            ' The counter goes up first. Lines is zero-based, so the item shown is at index
-            ' ucCountD - 1.
-            ucCountD += 1
-            DrawLine1.Lines(ucCountD - 1).Pen.Visible = True
-            ' Preserve keeps the earlier entries. Undo3 grows by one slot for each redo.
-            ReDim Preserve Undo3(Undo2)
-            Undo3(Undo2) = "UndoLine"
+            UndoIndex += 1
+            ' The counter goes up first. Lines is zero-based, so the line put back is at index
+            ' UndoLine - 1.
+            UndoLine += 1
+            DrawLine1.Lines.Add(RedoLine)
+            ' Preserve keeps the earlier entries. UndoShape grows by one slot for each redo.
+            ReDim Preserve UndoShape(UndoIndex)
+            UndoShape(UndoIndex) = "UndoLine"
         End If
 
         If Mess1 = "UndoText" Then
-            ucCount += 1
-            Undo2 += 1
-            ' rcText1 is used from index 1, so the count after the increment is the slot to
+            UndoText += 1
+            UndoIndex += 1
+            ' CurrText is used from index 1, so the count after the increment is the slot to
             ' reactivate.
-            rcText1(ucCount).Active = True
-            ReDim Preserve Undo3(Undo2)
-            Undo3(Undo2) = "UndoText"
+            CurrText(UndoText).Active = True
+            ReDim Preserve UndoShape(UndoIndex)
+            UndoShape(UndoIndex) = "UndoText"
         End If
+
+        If Mess1 = "UndoSymbol" Then
+            UndoSymbol += 1
+            UndoIndex += 1
+            ReDim Preserve UndoShape(UndoIndex)
+            UndoShape(UndoIndex) = "UndoSymbol"
+        End If
+        ' The items up to the counts are shown again, and can be undone again.
+        SetVisible1()
+        UndoDrawToolStripMenuItem.Enabled = True
         ' Only one redo is allowed for each undo, until something enables this item again.
         ToolStripMenuItem11.Enabled = False
+        TChart1.Refresh()
 
     End Sub
     Public Sub ConvClassLabel(ByVal LabelXCoord As Single, ByVal LabelYCoord As Single, ByVal NumberLabel As Integer)

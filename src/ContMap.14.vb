@@ -18,11 +18,11 @@ Partial Public Class ContMap
     Dim ShapeFontBold(), ShapeFontItalic(), ShapeFontUnderline(), ShapeVisible() As Boolean
     Dim ShapeXValue(), ShapeYValue() As Double
     ' Symbols, indexed by UndoSymbol
-    Dim CurrSymbolX(), CurrSymbolY(), ShapeSymbolSize(), SymbolFontSize(), SymbolAngle() As Single
+    Dim CurrSymbolX(), CurrSymbolY(), SymbolFontSize(), SymbolAngle() As Single
     Dim CurrSymbolXValue(), CurrSymbolYValue() As Double
     Dim TextFontColor() As Color
     Dim TextContent() As String
-    Dim SymbolFontBold(), SymbolFontItalic(), SymbolFontUnderline(), SymbolVisible() As Boolean
+    Dim SymbolFontBold(), SymbolFontItalic(), SymbolFontUnderline(), SymbolVisible(0) As Boolean
     ' Lines, boxes and ellipses, indexed by UndoLine
     Dim ShapeName() As String
     Dim ShapeWidth(), CurrShapeX(), CurrShapeY() As Single
@@ -30,7 +30,7 @@ Partial Public Class ContMap
     Dim LineStyles() As DashStyle
     Dim ShapeHatchStyle() As HatchStyle
     Dim CurrShapeXValue(), CurrShapeYValue() As Double
-    Dim CurrShapeDeleted() As Boolean
+    Dim CurrShapeDeleted(0) As Boolean
 
 #Region "MouseEvents"
     ''' <summary>
@@ -47,6 +47,10 @@ Partial Public Class ContMap
         ' The press position is stored on every mouse down, even when no drawing mode is on.
         OldX = d.X
         OldY = d.Y
+        ' A press ends the line selection; the DrawLine1 Select event that follows marks a line hit.
+        ContLineSelected = False
+        ' A newly placed item ends Redo, which could only bring back what the last Undo removed.
+        If TextGraph Or ModifySymb2 Or Line_Draw Or Filledboxdownflag Or BoxDraw Or InsCircle Or FilledellipsedownFlag Then ToolStripMenuItem11.Enabled = False
         If UndoClick1 = True Then CheckObject1(d.X, d.Y)
         If TextGraph = True Then
             ' UndoIndex counts undo steps across all shape kinds, and UndoShape records which kind
@@ -166,7 +170,7 @@ Partial Public Class ContMap
             ReDim Preserve CurrSymbolY(UndoSymbol)
             ReDim Preserve CurrSymbolXValue(UndoSymbol)
             ReDim Preserve CurrSymbolYValue(UndoSymbol)
-            ReDim Preserve ShapeSymbolSize(UndoSymbol)
+            ReDim Preserve SymbString(UndoSymbol)
             ReDim Preserve SymbolFontSize(UndoSymbol)
             ReDim Preserve TextFontColor(UndoSymbol)
             ReDim Preserve TextContent(UndoSymbol)
@@ -201,7 +205,8 @@ Partial Public Class ContMap
                 End If
             End If
 
-            ShapeSymbolSize(UndoSymbol) = SymbolSize
+            ' The symbol's character code in its font, chosen in the symbol or strike dialog.
+            SymbString(UndoSymbol) = SymbSelected
             ' TextContent receives the current font name, not any text.
             TextContent(UndoSymbol) = TextFont
             SymbolFontSize(UndoSymbol) = TextFontSize

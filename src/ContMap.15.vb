@@ -302,6 +302,9 @@ there:
     End Sub
 
     Private Sub DrawLine1_Select(ByVal sender As Steema.TeeChart.Tools.DrawLine) Handles DrawLine1.Select
+        ' The line picked with the select button, for the Delete key (TChart1_KeyDown).
+        ContLineSelected = True
+        SelectedObjIndex = DrawLine1.Lines.IndexOf(DrawLine1.Selected) + 1
         ' FlipLine1 is only ever set here, and only while a 3D series is active.
         If Surface1.Active = True Or IsoSurface1.Active = True Then
             FlipLine1 = True

@@ -34,12 +34,9 @@ Partial Public Class ContMap
     Private AddToPalette As Boolean
     Private StringArray2() As String
     Private PaletteColor() As Color
-    Private StringArray As String
-    Private StringSize As Single
     Private StrikeTextLabel As Boolean
     Private StrikeLabelValue As Boolean
     Private StrikeVisible As Boolean
-    Private StrikeDirection As Single
     Private DrillLabelColor As Color
     Private VisistatCheck As Boolean
     Private YRectNum As Integer
@@ -51,9 +48,7 @@ Partial Public Class ContMap
     Private ZoomFactor As Single
     Private SymbolSize As Single
     Private SymbolValue2() As Single
-    Private StrikePattern As Single
     Private SymbolNum As Integer
-    Private SymbolDrawFlag As Boolean
     Private StrikeFlag As Boolean
     Private TChartDrillValue1 As Single
     Private EllipseItemFlag As Boolean
@@ -117,7 +112,7 @@ Partial Public Class ContMap
         Filledboxdownflag = False
         CustomRectangleFlag = False
         StrikeFlag = False
-        SymbolDrawFlag = False
+        ModifySymb2 = False
 
         DrillLineNum = 0
         ColorLineNum = 0
@@ -678,16 +673,18 @@ Line0:
             Cancel1 = 0
         Else
             UnDoStatus()
-            SymbolDrawFlag = True
+            ' A click on the map then places the strike symbol (TChart1_MouseDown): its pattern
+            ' character, turned by the direction, in the symbol font at the chosen size.
+            ModifySymb2 = True
 
             StrikeFlag = True
-            StrikeDirection = GlobStrikeVal
-            StrikePattern = GlobStrikePat
+            SymbStrike = GlobStrikeVal
+            SymbSelected = GlobStrikePat
 
             ' Strike symbols are stored under the name "DrillSymbol", which GetNumberPats compares
             ' when it finds the distinct patterns.
-            StringArray = "DrillSymbol"
-            StringSize = GlobStrikeSize
+            TextFont = "DrillSymbol"
+            TextFontSize = GlobStrikeSize
             StrikeTextLabel = True
             StrikeLabelValue = False
             StrikeVisible = False

@@ -19,12 +19,6 @@ Partial Public Class ContMap
     ' Variable declarations
     Dim NumPoints As Integer
     ' No of point markers
-    Dim NumAxisText As Integer
-    ' No of annotations
-    Dim NumObjects As Integer
-    ' No of lines
-    Dim AxisText() As String
-    ' array of annotation text
     Dim ObjStartXPix() As Integer
     ' line start x screen positions
     Dim ObjEndXPix() As Integer
@@ -37,48 +31,10 @@ Partial Public Class ContMap
     ' left position of annotation
     Dim AxTextY() As Single
     ' vertical centre of annotation
-    Dim ObjLineWidth() As Single
-    ' Array of line widths
-    Dim ObjStartX() As Double
-    ' Array of line start x positions
     Dim ObjEndX() As Double
     ' Array of line end x positions
-    Dim ObjStartY() As Double
-    ' Array of line start y positions
     Dim ObjEndY() As Double
     ' Array of line end y positions
-    Dim ObjLineStyle() As System.Drawing.Drawing2D.DashStyle
-    ' Array of line type styles
-    Dim ObjLineText() As String
-    ' Array of line text values
-    Dim ObjLineHatchStyle() As System.Drawing.Drawing2D.HatchStyle
-    ' Array of line hatch styles
-    Dim ObjLineColor() As Color
-    ' Array of line colours
-    Dim TitleText As String
-    ' Title text
-    Dim AxTextFont() As String
-    ' annotation font names
-    Dim AxTextSize() As Single
-    ' annotation text size
-    Dim AxTextBold() As Boolean
-    ' annotation text style Bold?
-    Dim AxTextItalic() As Boolean
-    ' annotation text style italic?
-    Dim AxTextColor() As Color
-    ' array of annotation drawing colour
-    Dim CompFont() As String
-    ' point marker font names
-    Dim CompTextSize() As Single
-    ' point marker text size
-    Dim CompBold() As Boolean
-    ' point marker bold?
-    Dim CompItalic() As Boolean
-    ' point marker italic?
-    Dim CompObjectColor() As Color
-    ' point marker colour array
-    Dim CompRound() As Single
-    ' point marker rounding value
     ' Axes colour
     Dim TitleColor As Color
     ' Title colour
@@ -87,25 +43,11 @@ Partial Public Class ContMap
     Dim PlanLimit3 As Single
     Dim PlanLimit4 As Single
     ' plot limits
-    Dim CompPointObject() As Single
-    ' point marker value array
-    Dim NumCompPoints As Integer
-    ' No of point markers in plan
     'CODE VARIABLES
     Dim PointCount As Integer
     'No of tools
-    Dim LocalX() As Single
-    ' Array of annotation x values
-    Dim LocalY() As Single
-    ' Array of annotation y values
-    Dim VarRec() As RectangleTool
-    'Rectangle variables
-    Dim ContPoint() As RectangleTool
+    Dim ContPoint(0) As RectangleTool
     'Countour point variables
-    Dim CompX() As Single
-    'CO-ORDINATES
-    Dim CompY() As Single
-    'CO-ORDINATES
 
     Private Sub ToolStripMenuItem33_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem33.Click
         ' Any parse or read error jumps to L0. That closes channel 1 and restores the cursor, but
@@ -138,9 +80,11 @@ Partial Public Class ContMap
         Dim ColorConv As New ColorConverter()
         UnDoStatus()
         Delete1_Click()
-        ' ClearPlan reports a cancel as -1. The flag is reset so it does not block the next load.
+        ' Delete1_Click (Delete All) reports a cancel as -1. The flag is reset so it does not block
+        ' the next load, and the plan file is closed unread.
         If Module1.Cancel1 = -1 Then
             Module1.Cancel1 = 0
+            FileClose(1)
             Exit Sub
         End If
         ' Each pass reads one complete plan. Every section begins with skipped label lines
@@ -151,104 +95,105 @@ Partial Public Class ContMap
             TextLine = LineInput(1)
             TextLine = LineInput(1)
             ' Val gives 0 for blank or non-numeric text, which skips the line loop.
-            NumObjects = CInt(Val(TextLine))
-            For gr = 1 To NumObjects
+            UndoLine = CInt(Val(TextLine))
+            For gr = 1 To UndoLine
                 ' Arrays are 1-based and grow by one per record; element 0 is never filled here.
-                ReDim Preserve ObjStartX(gr)
-                ReDim Preserve ObjStartY(gr)
+                ReDim Preserve CurrShapeXValue(gr)
+                ReDim Preserve CurrShapeYValue(gr)
                 ReDim Preserve ObjEndX(gr)
                 ReDim Preserve ObjEndY(gr)
-                ReDim Preserve ObjLineWidth(gr)
-                ReDim Preserve ObjLineColor(gr)
-                ReDim Preserve ObjLineStyle(gr)
-                ReDim Preserve ObjLineText(gr)
-                ReDim Preserve ObjLineHatchStyle(gr)
+                ReDim Preserve ShapeWidth(gr)
+                ReDim Preserve ShapeLineColor(gr)
+                ReDim Preserve LineStyles(gr)
+                ReDim Preserve ShapeName(gr)
+                ReDim Preserve ShapeHatchStyle(gr)
                 TextLine = LineInput(1)
-                ObjStartX(gr) = Val(TextLine)
+                CurrShapeXValue(gr) = Val(TextLine)
                 TextLine = LineInput(1)
-                ObjStartY(gr) = Val(TextLine)
+                CurrShapeYValue(gr) = Val(TextLine)
                 TextLine = LineInput(1)
                 ObjEndX(gr) = Val(TextLine)
                 TextLine = LineInput(1)
                 ObjEndY(gr) = Val(TextLine)
                 TextLine = LineInput(1)
-                ObjLineWidth(gr) = CSng(Val(TextLine))
+                ShapeWidth(gr) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
                 ' ConvertFromString accepts colour names or #RRGGBB text and raises an error on
                 ' anything else.
-                ObjLineColor(gr) = ColorConv.ConvertFromString(TextLine)
+                ShapeLineColor(gr) = ColorConv.ConvertFromString(TextLine)
                 TextLine = LineInput(1)
-                ObjLineStyle(gr) = CInt(Val(TextLine))
+                LineStyles(gr) = CInt(Val(TextLine))
                 TextLine = LineInput(1)
-                ObjLineText(gr) = TextLine
+                ShapeName(gr) = TextLine
                 TextLine = LineInput(1)
                 ' CInt is applied to the raw text here, not to Val, so a non-numeric hatch style
                 ' raises an error and abandons the load through L0. The Val-based fields just
                 ' become 0.
-                ObjLineHatchStyle(gr) = CInt(TextLine)
+                ShapeHatchStyle(gr) = CInt(TextLine)
             Next
             TextLine = LineInput(1)
             TextLine = LineInput(1)
-            NumAxisText = CInt(Val(TextLine))
-            For wp = 1 To NumAxisText
-                ReDim Preserve LocalX(wp)
-                ReDim Preserve LocalY(wp)
-                ReDim Preserve AxisText(wp)
-                ReDim Preserve AxTextFont(wp)
-                ReDim Preserve AxTextColor(wp)
-                ReDim Preserve AxTextBold(wp)
-                ReDim Preserve AxTextSize(wp)
-                ReDim Preserve AxTextItalic(wp)
+            UndoText = CInt(Val(TextLine))
+            For wp = 1 To UndoText
+                ReDim Preserve ShapeXValue(wp)
+                ReDim Preserve ShapeYValue(wp)
+                ReDim Preserve TextString(wp)
+                ReDim Preserve ShapeFontName(wp)
+                ReDim Preserve ShapeColor(wp)
+                ReDim Preserve ShapeFontBold(wp)
+                ReDim Preserve ShapeFontSize(wp)
+                ReDim Preserve ShapeFontItalic(wp)
                 TextLine = LineInput(1)
-                ' LocalX and LocalY are chart coordinates, not pixels.
-                LocalX(wp) = CSng(TextLine)
+                ' ShapeXValue and ShapeYValue are chart coordinates, not pixels.
+                ShapeXValue(wp) = CSng(TextLine)
                 TextLine = LineInput(1)
-                LocalY(wp) = CSng(TextLine)
+                ShapeYValue(wp) = CSng(TextLine)
                 TextLine = LineInput(1)
-                AxisText(wp) = TextLine
+                TextString(wp) = TextLine
                 TextLine = LineInput(1)
-                AxTextColor(wp) = ColorConv.ConvertFromString(TextLine)
+                ShapeColor(wp) = ColorConv.ConvertFromString(TextLine)
                 TextLine = LineInput(1)
-                AxTextFont(wp) = TextLine
+                ShapeFontName(wp) = TextLine
                 TextLine = LineInput(1)
                 ' CBool accepts True/False or a number, where 0 is False.
-                AxTextBold(wp) = CBool(TextLine)
+                ShapeFontBold(wp) = CBool(TextLine)
                 TextLine = LineInput(1)
-                AxTextSize(wp) = CSng(Val(TextLine))
+                ShapeFontSize(wp) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                AxTextItalic(wp) = CBool(TextLine)
+                ShapeFontItalic(wp) = CBool(TextLine)
             Next
             TextLine = LineInput(1)
             TextLine = LineInput(1)
-            NumCompPoints = CInt(Val(TextLine))
-            For xd = 1 To NumCompPoints
-                ReDim Preserve CompX(xd)
-                ReDim Preserve CompY(xd)
-                ReDim Preserve CompPointObject(xd)
-                ReDim Preserve CompFont(xd)
-                ReDim Preserve CompObjectColor(xd)
-                ReDim Preserve CompBold(xd)
-                ReDim Preserve CompTextSize(xd)
-                ReDim Preserve CompItalic(xd)
-                ReDim Preserve CompRound(xd)
+            UndoSymbol = CInt(Val(TextLine))
+            For xd = 1 To UndoSymbol
+                ReDim Preserve CurrSymbolXValue(xd)
+                ReDim Preserve CurrSymbolYValue(xd)
+                ReDim Preserve SymbString(xd)
+                ReDim Preserve TextContent(xd)
+                ReDim Preserve TextFontColor(xd)
+                ReDim Preserve SymbolFontBold(xd)
+                ReDim Preserve SymbolFontSize(xd)
+                ReDim Preserve SymbolFontItalic(xd)
+                ReDim Preserve SymbolAngle(xd)
+                ReDim Preserve SymbolFontUnderline(xd)
                 TextLine = LineInput(1)
-                CompX(xd) = CSng(Val(TextLine))
+                CurrSymbolXValue(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                CompY(xd) = CSng(Val(TextLine))
+                CurrSymbolYValue(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                CompPointObject(xd) = CSng(Val(TextLine))
+                SymbString(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                CompObjectColor(xd) = ColorConv.ConvertFromString(TextLine)
+                TextFontColor(xd) = ColorConv.ConvertFromString(TextLine)
                 TextLine = LineInput(1)
-                CompFont(xd) = TextLine
+                TextContent(xd) = TextLine
                 TextLine = LineInput(1)
-                CompBold(xd) = CBool(TextLine)
+                SymbolFontBold(xd) = CBool(TextLine)
                 TextLine = LineInput(1)
-                CompTextSize(xd) = CSng(Val(TextLine))
+                SymbolFontSize(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                CompItalic(xd) = CBool(TextLine)
+                SymbolFontItalic(xd) = CBool(TextLine)
                 TextLine = LineInput(1)
-                CompRound(xd) = CSng(Val(TextLine))
+                SymbolAngle(xd) = CSng(Val(TextLine))
             Next
             TextLine = LineInput(1)
             TextLine = LineInput(1)
@@ -263,7 +208,7 @@ Partial Public Class ContMap
             Me.AxesColor = ColorConv.ConvertFromString(TextLine)
             TextLine = LineInput(1)
             TextLine = LineInput(1)
-            TitleText = TextLine
+            TitleTitle3 = TextLine
             TextLine = LineInput(1)
             Module1.TitleFont1 = TextLine
             TextLine = LineInput(1)
@@ -297,30 +242,38 @@ L0:
 
     ''' <summary>
     ''' Converts the on-screen annotation rectangles and drawn lines back into chart values. The
-    ''' annotation and Obj arrays must already hold at least NumAxisText and NumObjects + 1
-    ''' elements.
+    ''' drawing record (ShapeXValue, CurrShapeXValue ...) holds UndoText and UndoLine entries from
+    ''' drawing or loading; the position arrays are grown here.
     ''' </summary>
     Public Sub GetPositions()
         Dim d As Integer
-        For d = 1 To NumAxisText
-            AxTextX(d) = VarRec(d).Left
+        For d = 1 To UndoText
+            ReDim Preserve AxTextX(d)
+            ReDim Preserve AxTextY(d)
+            AxTextX(d) = CurrText(d).Left
             ' Annotations are anchored by their left edge and vertical centre, e.g. Top 100 and
             ' Height 20 give a Y of 110.
-            AxTextY(d) = VarRec(d).Top + VarRec(d).Height / 2
-            LocalX(d) = Contour1.XScreenToValue(CInt(AxTextX(d)))
-            LocalY(d) = Contour1.YScreenToValue(CInt(AxTextY(d)))
+            AxTextY(d) = CurrText(d).Top + CurrText(d).Height / 2
+            ShapeXValue(d) = Contour1.XScreenToValue(CInt(AxTextX(d)))
+            ShapeYValue(d) = Contour1.YScreenToValue(CInt(AxTextY(d)))
         Next
         ' The count comes from the DrawLine tool, so lines added or removed since loading are
         ' picked up.
-        NumObjects = DrawLine1.Lines.Count
-        For d = 1 To NumObjects
+        UndoLine = DrawLine1.Lines.Count
+        For d = 1 To UndoLine
             ' DrawLine1.Lines is zero-based while the Obj arrays start at 1, hence d - 1.
-            ObjStartX(d) = DrawLine1.Lines(d - 1).StartPos.X
-            ObjStartY(d) = DrawLine1.Lines(d - 1).StartPos.Y
+            ReDim Preserve ObjStartXPix(d)
+            ReDim Preserve ObjStartYPix(d)
+            ReDim Preserve ObjEndX(d)
+            ReDim Preserve ObjEndY(d)
+            ReDim Preserve ObjEndXPix(d)
+            ReDim Preserve ObjEndYPix(d)
+            CurrShapeXValue(d) = DrawLine1.Lines(d - 1).StartPos.X
+            CurrShapeYValue(d) = DrawLine1.Lines(d - 1).StartPos.Y
             ' Chart values are turned back into whole pixels, so a round trip can shift a point by
             ' up to one pixel.
-            ObjStartXPix(d) = Contour1.CalcXPosValue(ObjStartX(d))
-            ObjStartYPix(d) = Contour1.CalcYPosValue(ObjStartY(d))
+            ObjStartXPix(d) = Contour1.CalcXPosValue(CurrShapeXValue(d))
+            ObjStartYPix(d) = Contour1.CalcYPosValue(CurrShapeYValue(d))
             ObjEndX(d) = DrawLine1.Lines(d - 1).EndPos.X
             ObjEndY(d) = DrawLine1.Lines(d - 1).EndPos.Y
             ObjEndXPix(d) = Contour1.CalcXPosValue(ObjEndX(d))
@@ -334,8 +287,7 @@ L0:
     Public Sub RedrawPlan()
         On Error GoTo L0
         Dim i As Integer
-        ' ContPoint must already be allocated; otherwise UBound raises an error and the redraw
-        ' ends at L0.
+        ' ContPoint starts with the one slot 0, so the first redraw has no old rectangles to remove.
         For i = 1 To UBound(ContPoint, 1)
             ContPoint(i).EndEdit()
             ContPoint(i).Active = False

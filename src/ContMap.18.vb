@@ -7,12 +7,10 @@ Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' The item arrays run in parallel and are read from index 1 up to LinesCount, TextCount or
-    ''' IndexTW. Index 0 is not used by these loops.
+    ''' The item arrays run in parallel and are read from index 1 up to UndoLine, UndoText or
+    ''' UndoSymbol. Index 0 is not used by these loops.
     ''' </summary>
     Private IndexCount As Integer
-    Private TextCount As Integer
-    Private LinesCount As Integer
     Private TextString() As String
     Private DrawLineX1() As Integer
     Private DrawLineX2() As Integer
@@ -20,43 +18,9 @@ Partial Public Class ContMap
     Private DrawLineY2() As Integer
     Private TransLeftP() As Single
     Private TransTopP() As Single
-    Private LineSize() As Single
-    Private LineStartX() As Double
-    Private LineEndX() As Double
-    Private LineStartY() As Double
-    Private LineEndY() As Double
-    Private LineType() As String
-    Private TextVisibleE() As Boolean
-    Private LineVisible() As Boolean
-    Private TextVisibleP() As Boolean
-    Private ContourTitle As String
-    Private TextFontP() As String
-    Private TextSizeP() As Single
-    Private TextBoldP() As Boolean
-    Private TextItalicP() As Boolean
-    Private TextColorP() As Color
-    Private SymbolFontE() As String
-    Private SymbolSizeE() As Single
-    Private SymbolBoldE() As Boolean
-    Private SymbolItalicE() As Boolean
-    Private SymbolColorE() As Color
-    Private SymbolExtraE() As Single
-    Private AxesTFont As Color
-    Private TitleTFont As Color
-    Private EmbossLight As Single
-    Private EmbossMid As Single
-    Private EmbossDark As Single
-    Private LightAngle As Single
-    Private AbsWidth1() As Single
     Private TransAbsWidthP() As Single
     Private TransAbsHeightP() As Single
-    Private IndexTW As Integer
-    Private TextIndexX1() As Single
-    Private TextIndexY1() As Single
     Private Header As String
-    Private TextAno() As RectangleTool
-    Private AbsLeft1() As Single
-    Private AbsTop1() As Single
 
     Public Sub RedrawPlan2()
         Dim Point2 As Steema.TeeChart.Drawing.PointDouble
@@ -69,87 +33,87 @@ Partial Public Class ContMap
         ' axis scales.
         Contour1.Repaint()
 
-        For A = 1 To TextCount
+        For A = 1 To UndoText
 
             ' ReDim Preserve grows each array to at least A and keeps what is already stored.
             ReDim Preserve TransLeftP(A)
             ReDim Preserve TransTopP(A)
-            ReDim Preserve TextAno(A)
+            ReDim Preserve CurrText(A)
 
-            TextAno(A) = New RectangleTool(TChart1.Chart)
-            TextAno(A).PositionUnits = PositionUnits.Pixels
-            TextAno(A).AllowResize = True
-            TextAno(A).AllowEdit = True
-            TextAno(A).AllowDrag = True
-            TextAno(A).AutoSize = True
+            CurrText(A) = New RectangleTool(TChart1.Chart)
+            CurrText(A).PositionUnits = PositionUnits.Pixels
+            CurrText(A).AllowResize = True
+            CurrText(A).AllowEdit = True
+            CurrText(A).AllowDrag = True
+            CurrText(A).AutoSize = True
 
-            TextAno(A).Shape.Transparent = True
+            CurrText(A).Shape.Transparent = True
 
-            TextAno(A).Shape.Font.Color = TextColorP(A)
-            TextAno(A).Shape.Font.Name = TextFontP(A)
-            TextAno(A).Shape.Font.Size = TextSizeP(A)
-            TextAno(A).Shape.Font.Bold = TextBoldP(A)
-            TextAno(A).Shape.Font.Italic = TextItalicP(A)
-            TextAno(A).Shape.CustomPosition = True
+            CurrText(A).Shape.Font.Color = ShapeColor(A)
+            CurrText(A).Shape.Font.Name = ShapeFontName(A)
+            CurrText(A).Shape.Font.Size = ShapeFontSize(A)
+            CurrText(A).Shape.Font.Bold = ShapeFontBold(A)
+            CurrText(A).Shape.Font.Italic = ShapeFontItalic(A)
+            CurrText(A).Shape.CustomPosition = True
 
-            TextAno(A).Text = TextString(A)
-            TextAno(A).EndEdit()
+            CurrText(A).Text = TextString(A)
+            CurrText(A).EndEdit()
 
-            TextAno(A).Left = Contour1.CalcXPosValue(TextIndexX1(A))
+            CurrText(A).Left = Contour1.CalcXPosValue(ShapeXValue(A))
             ' Top is the point's pixel Y less half the note's height, so the note is centred
             ' vertically on its point. With the point at pixel 200 and a box 20 high, Top is 190.
             ' Text and font are set before this line, so the height read from Bounds is taken
             ' after them.
-            TextAno(A).Top = Contour1.CalcYPosValue(TextIndexY1(A)) - TextAno(A).Bounds.Height / 2
+            CurrText(A).Top = Contour1.CalcYPosValue(ShapeYValue(A)) - CurrText(A).Bounds.Height / 2
 
             ' These keep the point's own pixel position, without the half-height shift applied to
             ' Top above.
-            TransLeftP(A) = Contour1.CalcXPosValue(TextIndexX1(A))
-            TransTopP(A) = Contour1.CalcYPosValue(TextIndexY1(A))
+            TransLeftP(A) = Contour1.CalcXPosValue(ShapeXValue(A))
+            TransTopP(A) = Contour1.CalcYPosValue(ShapeYValue(A))
 
 
-            TextAno(A).Shape.Visible = True
-            TextAno(A).Active = True
+            CurrText(A).Shape.Visible = True
+            CurrText(A).Active = True
 
-            TextAno(A).Shape.Visible = True
+            CurrText(A).Shape.Visible = True
 
         Next
 
-        For A = 1 To IndexTW
+        For A = 1 To UndoSymbol
 
             ReDim Preserve TransAbsWidthP(A)
             ReDim Preserve TransAbsHeightP(A)
 
-            TransAbsWidthP(A) = Contour1.CalcXPosValue(AbsLeft1(A))
-            TransAbsHeightP(A) = Contour1.CalcYPosValue(AbsTop1(A))
+            TransAbsWidthP(A) = Contour1.CalcXPosValue(CurrSymbolXValue(A))
+            TransAbsHeightP(A) = Contour1.CalcYPosValue(CurrSymbolYValue(A))
 
         Next
 
-        For B = 1 To LinesCount
+        For B = 1 To UndoLine
 
             ReDim Preserve DrawLineX1(B)
             ReDim Preserve DrawLineY1(B)
             ReDim Preserve DrawLineX2(B)
             ReDim Preserve DrawLineY2(B)
 
-            DrawLine1.Pen.Color = ObjLineColor(B)
-            DrawLine1.Pen.Width = LineSize(B)
+            DrawLine1.Pen.Color = ShapeLineColor(B)
+            DrawLine1.Pen.Width = ShapeWidth(B)
             DrawLine1.Active = True
 
             DrawLine1.EnableSelect = False
             DrawLine1.EnableDraw = True
-            DrawLine1.Pen.Style = ObjLineStyle(B)
+            DrawLine1.Pen.Style = LineStyles(B)
 
-            Point1.X = LineStartX(B)
-            Point1.Y = LineStartY(B)
+            Point1.X = CurrShapeXValue(B)
+            Point1.Y = CurrShapeYValue(B)
 
-            Point2.X = LineEndX(B)
-            Point2.Y = LineEndY(B)
+            Point2.X = ObjEndX(B)
+            Point2.Y = ObjEndY(B)
 
-            DrawLineX1(B) = Contour1.CalcXPosValue(LineStartX(B))
-            DrawLineY1(B) = Contour1.CalcYPosValue(LineStartY(B))
-            DrawLineX2(B) = Contour1.CalcXPosValue(LineEndX(B))
-            DrawLineY2(B) = Contour1.CalcYPosValue(LineEndY(B))
+            DrawLineX1(B) = Contour1.CalcXPosValue(CurrShapeXValue(B))
+            DrawLineY1(B) = Contour1.CalcYPosValue(CurrShapeYValue(B))
+            DrawLineX2(B) = Contour1.CalcXPosValue(ObjEndX(B))
+            DrawLineY2(B) = Contour1.CalcYPosValue(ObjEndY(B))
 
             Dim Width, Height As Integer
 
@@ -184,9 +148,9 @@ Partial Public Class ContMap
 
             Dim Area As New GraphicsPath
 
-            ' These names must match the strings stored in LineType exactly. Any other value draws
+            ' These names must match the strings stored in ShapeName exactly. Any other value draws
             ' nothing. The filled types use the same outline styles as Box and Ellipse here.
-            Select Case LineType(B)
+            Select Case ShapeName(B)
                 Case "Line"
                     Dim Line1 As New DrawLineItem(DrawLine1)
                     Line1.Style = DrawLineStyle.Line
@@ -249,20 +213,20 @@ Err1:
     Public Sub SetVisible1()
         On Error GoTo ERH1
 
-        For A = 1 To LinesCount
-            ReDim Preserve LineVisible(A)
-            LineVisible(A) = True
+        For A = 1 To UndoLine
+            ReDim Preserve CurrShapeDeleted(A)
+            CurrShapeDeleted(A) = True
 
         Next
 
-        For A = 1 To TextCount
-            ReDim Preserve TextVisibleP(A)
-            TextVisibleP(A) = True
+        For A = 1 To UndoText
+            ReDim Preserve ShapeVisible(A)
+            ShapeVisible(A) = True
         Next
 
-        For A = 1 To IndexTW
-            ReDim Preserve TextVisibleE(A)
-            TextVisibleE(A) = True
+        For A = 1 To UndoSymbol
+            ReDim Preserve SymbolVisible(A)
+            SymbolVisible(A) = True
         Next
 
         Exit Sub
@@ -311,47 +275,47 @@ ERH1:
         PrintLine(1, "Logplotms MS Plan File")
         PrintLine(1, My.Computer.Clock.LocalTime)
         PrintLine(1, "[Lines]")
-        PrintLine(1, LinesCount)
-        For B = 1 To LinesCount
-            PrintLine(1, LineStartX(B))
-            PrintLine(1, LineStartY(B))
-            PrintLine(1, LineEndX(B))
-            PrintLine(1, LineEndY(B))
-            PrintLine(1, LineSize(B))
-            PrintLine(1, x.ConvertToString(ObjLineColor(B)))
-            PrintLine(1, ObjLineStyle(B))
-            PrintLine(1, LineType(B))
-            PrintLine(1, LineHatch(B))
+        PrintLine(1, UndoLine)
+        For B = 1 To UndoLine
+            PrintLine(1, CurrShapeXValue(B))
+            PrintLine(1, CurrShapeYValue(B))
+            PrintLine(1, ObjEndX(B))
+            PrintLine(1, ObjEndY(B))
+            PrintLine(1, ShapeWidth(B))
+            PrintLine(1, x.ConvertToString(ShapeLineColor(B)))
+            PrintLine(1, LineStyles(B))
+            PrintLine(1, ShapeName(B))
+            PrintLine(1, ShapeHatchStyle(B))
         Next B
         PrintLine(1, "[Text]")
-        PrintLine(1, TextCount)
-        For C = 1 To TextCount
-            ReDim Preserve TextString(TextCount)
-            ' TextAno(1..TextCount) must already exist, as built by RedrawPlan2. The text is read
+        PrintLine(1, UndoText)
+        For C = 1 To UndoText
+            ReDim Preserve TextString(UndoText)
+            ' CurrText(1..UndoText) must already exist, as built by RedrawPlan2. The text is read
             ' back from each note, so edits made on the chart are what gets saved.
-            TextString(C) = TextAno(C).Text
+            TextString(C) = CurrText(C).Text
 
-            PrintLine(1, TextIndexX1(C))
-            PrintLine(1, TextIndexY1(C))
+            PrintLine(1, ShapeXValue(C))
+            PrintLine(1, ShapeYValue(C))
             PrintLine(1, TextString(C))
-            PrintLine(1, x.ConvertToString(TextColorP(C)))
-            PrintLine(1, TextFontP(C))
-            PrintLine(1, TextBoldP(C))
-            PrintLine(1, TextSizeP(C))
-            PrintLine(1, TextItalicP(C))
+            PrintLine(1, x.ConvertToString(ShapeColor(C)))
+            PrintLine(1, ShapeFontName(C))
+            PrintLine(1, ShapeFontBold(C))
+            PrintLine(1, ShapeFontSize(C))
+            PrintLine(1, ShapeFontItalic(C))
         Next C
         PrintLine(1, "[Symbols]")
-        PrintLine(1, IndexTW)
-        For X5 = 1 To IndexTW
-            PrintLine(1, AbsLeft1(X5))
-            PrintLine(1, AbsTop1(X5))
-            PrintLine(1, AbsWidth1(X5))
-            PrintLine(1, x.ConvertToString(SymbolColorE(X5)))
-            PrintLine(1, SymbolFontE(X5))
-            PrintLine(1, SymbolBoldE(X5))
-            PrintLine(1, SymbolSizeE(X5))
-            PrintLine(1, SymbolItalicE(X5))
-            PrintLine(1, SymbolExtraE(X5))
+        PrintLine(1, UndoSymbol)
+        For X5 = 1 To UndoSymbol
+            PrintLine(1, CurrSymbolXValue(X5))
+            PrintLine(1, CurrSymbolYValue(X5))
+            PrintLine(1, SymbString(X5))
+            PrintLine(1, x.ConvertToString(TextFontColor(X5)))
+            PrintLine(1, TextContent(X5))
+            PrintLine(1, SymbolFontBold(X5))
+            PrintLine(1, SymbolFontSize(X5))
+            PrintLine(1, SymbolFontItalic(X5))
+            PrintLine(1, SymbolAngle(X5))
         Next X5
 
         PrintLine(1, "[Axes Font]")
@@ -359,21 +323,21 @@ ERH1:
         PrintLine(1, AxesTFontSize1)
         PrintLine(1, AxesTFontBold1)
         PrintLine(1, AxesTFontItalic1)
-        PrintLine(1, x.ConvertToString(AxesTFont))
+        PrintLine(1, x.ConvertToString(AxesColor))
         PrintLine(1, "[Title]")
-        PrintLine(1, ContourTitle)
+        PrintLine(1, TitleTitle3)
         PrintLine(1, TitleFont1)
         PrintLine(1, TitleFontSize1)
         PrintLine(1, TitleFontBold1)
         PrintLine(1, TitleFontItalic1)
-        PrintLine(1, x.ConvertToString(TitleTFont))
+        PrintLine(1, x.ConvertToString(TitleColor))
 
         PrintLine(1, "[Options]")
 
-        PrintLine(1, EmbossLight)
-        PrintLine(1, EmbossMid)
-        PrintLine(1, EmbossDark)
-        PrintLine(1, LightAngle)
+        PrintLine(1, PlanLimit1)
+        PrintLine(1, PlanLimit2)
+        PrintLine(1, PlanLimit3)
+        PrintLine(1, PlanLimit4)
         PrintLine(1, "[Extensions V2]")
 
         FileClose(1)

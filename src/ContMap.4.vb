@@ -6,14 +6,10 @@ Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
     Dim CI() As Integer
-    Dim DepBand As String
     Dim CountLevels As Integer
     Dim ViewOrthogonal As Boolean
     Dim ColorPicker As Boolean
     Dim ShowScrollBar As Boolean
-    Dim PointerTool As Boolean
-    Dim LineTool As Boolean
-    Dim RectangleTool As Boolean
     Dim CodeMode As Boolean
     Dim DataPoints As Boolean
     Dim MultiLine As Boolean
@@ -21,12 +17,7 @@ Partial Public Class ContMap
     Dim FillArea As Boolean
     Dim TitleStr As String
     Dim Xlow() As Double
-    Dim FillCol As Color
-    Dim RoofLoCoordsX() As Single
-    Dim RoofLoCoordsY() As Single
-    Dim RoofHiCoordsX() As Single
-    Dim RoofHiCoordsY() As Single
-    Dim NumBands As Integer
+    Dim FillCol As Color = Color.Black
     Dim TitleWasChanged As Boolean
     Dim LabelsChanged As Boolean
     Dim XminDist As Single
@@ -346,9 +337,14 @@ ErrHand:
     ''' on DrawLine1.
     ''' </summary>
     Public Sub UnDoStatus()
-        PointerTool = False
-        LineTool = False
-        RectangleTool = False
+        UndoClick1 = False
+        Line_Draw = False
+        BoxDraw = False
+        InsCircle = False
+        Filledboxdownflag = False
+        FilledellipsedownFlag = False
+        TextGraph = False
+        ModifySymb2 = False
         DrawLine7.Active = False
         Rotate1.Active = False
         ResetView = False
@@ -421,8 +417,9 @@ ErrHand:
     Private Sub ContMap_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
     End Sub
     ''' <summary>
-    ''' Redraws the band template on DrawLine5 after clearing its old lines. Lines are drawn only
-    ''' when DepBand is "XY Plot", using the Roof coordinate arrays at indices 1 to NumBands.
+    ''' Redraws the template read by Open Template on DrawLine5 after clearing its old lines. Lines
+    ''' are drawn only when GraphType is "XY Plot", one from (TemplateX, TrueResPolyx) to
+    ''' (TemplateY, TrueResPolyy) for each of the indices 1 to TotalTX.
     ''' </summary>
     Public Sub PlotTemplate()
         Dim TemplateLines() As DrawLineItem
@@ -438,13 +435,13 @@ ErrHand:
 
         DrawLine5.Pen.Style = System.Drawing.Drawing2D.DashStyle.Solid
         Dim X1 As Single, X2 As Single, Y1 As Single, Y2 As Single, i As Integer
-        If DepBand = "XY Plot" Then
-            For i = 1 To NumBands
+        If GraphType = "XY Plot" Then
+            For i = 1 To TotalTX
                 ReDim Preserve TemplateLines(i)
-                X1 = RoofLoCoordsX(i)
-                X2 = RoofHiCoordsX(i)
-                Y1 = RoofLoCoordsY(i)
-                Y2 = RoofHiCoordsY(i)
+                X1 = TemplateX(i)
+                X2 = TrueResPolyx(i)
+                Y1 = TemplateY(i)
+                Y2 = TrueResPolyy(i)
                 Dim x11, Y11, x22, Y22 As Single
                 x11 = X1
                 Y11 = X2

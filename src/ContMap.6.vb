@@ -7,7 +7,6 @@ Partial Public Class ContMap
     Dim SampleNo As Integer
     Dim ModSym2() As Single
     Dim SampAx() As String
-    Dim PrevDraws As Integer
     Dim RockAx() As String
     Dim NewContBox As Boolean
     Dim ChangeFont As Boolean
@@ -60,17 +59,16 @@ Partial Public Class ContMap
     Dim UnderText1() As Boolean
     Dim Colortext1() As System.Drawing.Color
     Dim TextGroup() As Single
-    Dim TextFont As String
-    Dim TextFontSize As Single
+    Dim TextFont As String = "Arial"
+    Dim TextFontSize As Single = 10
     Dim TextFontBold As Boolean
     Dim TextFontItalic As Boolean
     Dim TextFontUnderline As Boolean
     Dim SymbStrike As Single
-    Dim DrawColor As System.Drawing.Color
-    Dim TextColor As System.Drawing.Color
+    Dim TextColor As System.Drawing.Color = System.Drawing.Color.Black
     Dim XvalueAx() As Single
     Dim GlobFirst As Integer
-    Dim LineColor As System.Drawing.Color
+    Dim LineColor As System.Drawing.Color = System.Drawing.Color.Black
     Dim GlobSecond As Integer
     Dim GlobZero As Integer
     Dim ChangeSize As Boolean
@@ -97,9 +95,9 @@ Partial Public Class ContMap
 
 #Region "CompactObjects"
     ''' <summary>
-    ''' Removes entries whose flag is False from three parallel array groups (text labels, Sym2
-    ''' symbols, contour boxes) and shrinks each group to its live count. Entries use indexes 1
-    ''' to the total, and slot 0 is never touched. Any runtime error jumps to Handler and exits
+    ''' Removes entries whose flag is False from four parallel array groups (drawn lines, text
+    ''' labels, Sym2 symbols, contour boxes) and shrinks each group to its live count. Entries use
+    ''' indexes 1 to the total, and slot 0 is never touched. Any runtime error jumps to Handler and exits
     ''' silently, so compaction can stop part-way.
     ''' </summary>
     Public Sub CompactObjects()
@@ -111,6 +109,25 @@ Partial Public Class ContMap
         ' The old count is kept so the rectangle tools left beyond the new total can be shut
         ' down afterwards.
         Dim TotTextTemp As Integer = TotText
+
+        'Check for deleted lines, boxes and ellipses (TChart1_KeyDown clears CurrShapeDeleted)
+        NumIdentTex = 0
+        For K = UndoLine To 1 Step -1
+            If CurrShapeDeleted(K) = False Then
+                NumIdentTex = NumIdentTex + 1
+                For i = K To UndoLine - 1
+                    ShapeName(i) = ShapeName(i + 1)
+                    ShapeHatchStyle(i) = ShapeHatchStyle(i + 1)
+                    ShapeLineColor(i) = ShapeLineColor(i + 1)
+                    ShapeWidth(i) = ShapeWidth(i + 1)
+                    LineStyles(i) = LineStyles(i + 1)
+                    CurrShapeXValue(i) = CurrShapeXValue(i + 1)
+                    CurrShapeYValue(i) = CurrShapeYValue(i + 1)
+                    CurrShapeDeleted(i) = CurrShapeDeleted(i + 1)
+                Next
+            End If
+        Next
+        UndoLine = UndoLine - NumIdentTex
 
         'Check for invalid text objects
         NumIdentTex = 0
@@ -321,11 +338,11 @@ Handler:
         End If
 
         'Delete text objects
-        For t = 1 To TotText
-            RectA(t).EndEdit()
-            RectA(t).Active = False
-            RectA(t).Dispose()
-            RectA(t).Invalidate()
+        For t = 1 To UndoText
+            CurrText(t).EndEdit()
+            CurrText(t).Active = False
+            CurrText(t).Dispose()
+            CurrText(t).Invalidate()
         Next
 
         'Delete Draw objects
@@ -365,11 +382,11 @@ Handler:
         ' 1.
         RockSym = 0
         SymTotal = 0
-        Sym2Total = 0
+        UndoSymbol = 0
         NumPoly = 0
-        TotText = 0
+        UndoText = 0
         SelSym = 0
-        ContBoxTotal = 0
+        UndoLine = 0
         GlobZero = 0
         GlobFirst = 0
         GlobSecond = 0
@@ -381,7 +398,7 @@ Handler:
 
         DrawLine1.EnableDraw = False
 
-        PrevDraws = 0
+        UndoIndex = 0
         TChart1.Draw()
 
         Exit Sub
@@ -403,7 +420,7 @@ Handler:
 
         Me.DrawLine1.Active = True
 
-        DrawLine1.Pen.Color = DrawColor
+        DrawLine1.Pen.Color = LineColor
         DrawLine1.Pen.Width = 1
         DrawLine1.Style = Steema.TeeChart.Tools.DrawLineStyle.Ellipse
         DrawLine1.EnableDraw = True
@@ -564,6 +581,14 @@ Handler:
     End Sub
 #End Region
 
+#Region "Sub DrawColorToolStripMenuItem_Click"
+    ' The draw colour of the lines, boxes and ellipses; the colour button (Color1) sets the text
+    ' colour as well.
+    Private Sub DrawColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DrawColorToolStripMenuItem.Click
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then LineColor = ColorDialog1.Color
+    End Sub
+#End Region
+
 #Region "Sub BoxDraw1"
     Public Sub BoxDraw1()
         UnDoStatus()
@@ -574,7 +599,7 @@ Handler:
 
         Me.DrawLine1.Active = True
 
-        DrawLine1.Pen.Color = DrawColor
+        DrawLine1.Pen.Color = LineColor
         DrawLine1.Pen.Width = 1
         DrawLine1.Style = Steema.TeeChart.Tools.DrawLineStyle.Rectangle
         DrawLine1.EnableDraw = True

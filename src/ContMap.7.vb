@@ -19,8 +19,6 @@ Partial Public Class ContMap
     Dim SymbDescription1() As String
     Dim RockSymbDesc() As String
     Dim BoxCount As Integer
-    Dim LineW1 As Single
-    Dim LineS1 As System.Drawing.Drawing2D.DashStyle
     Dim UndoClick1 As Boolean
     Dim SymbLColor() As Color
     Dim xoff1 As Single
@@ -259,16 +257,16 @@ ManualError:
 
     Private Sub BoxDraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BoxDraToolStripMenuItem.Click
         ' The dialog starts from the last accepted width.
-        LineWidth1 = LineW1
+        LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         ' Cancel1 = -1 marks a cancelled dialog. It is reset to 0 so the next dialog starts clear,
-        ' and LineW1 and LineS1 keep their old values.
+        ' and LineWidth and LineStyle keep their old values.
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
+            LineWidth = LineWidth1
+            LineStyle = LineStyle1
             BoxDraw1()
         End If
 
@@ -277,14 +275,14 @@ ManualError:
     End Sub
 
     Private Sub LineDrawToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LineDrawToolStripMenuItem.Click
-        LineWidth1 = LineW1
+        LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
+            LineWidth = LineWidth1
+            LineStyle = LineStyle1
             LineDraw1()
         End If
 
@@ -311,14 +309,14 @@ ManualError:
 
 
     Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
-        LineWidth1 = LineW1
+        LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
+            LineWidth = LineWidth1
+            LineStyle = LineStyle1
             Ellipse1()
         End If
     End Sub
@@ -329,14 +327,14 @@ ManualError:
     End Sub
 
     Private Sub BoxDrawingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
-        LineWidth1 = LineW1
+        LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
+            LineWidth = LineWidth1
+            LineStyle = LineStyle1
 
             Ellipse1()
         End If
@@ -355,6 +353,16 @@ ManualError:
         Exit Sub
 PrintFail:
         Exit Sub
+    End Sub
+
+
+    ' Page Setup: the page settings of PrintDocument1, the document PageSetupDialog1 is set on.
+    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
+        On Error GoTo PageSetupFail
+        PageSetupDialog1.ShowDialog()
+        Exit Sub
+PageSetupFail:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Page Setup")
     End Sub
 
 

@@ -67,9 +67,9 @@ Partial Public Class ContMap
         ' skipped and nothing is reported.
         On Error GoTo Err
 
-        ReDim RectTool(0)
-        RectTool(0) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
-        RectTool(0).Active = False
+        ReDim CurrText(0)
+        CurrText(0) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+        CurrText(0).Active = False
         Annotation1.Active = False
         ReDim RectZ(1)
         RectZ(1) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
