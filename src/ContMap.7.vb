@@ -362,7 +362,7 @@ PrintFail:
         PageSetupDialog1.ShowDialog()
         Exit Sub
 PageSetupFail:
-        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Page Setup")
+        Exit Sub
     End Sub
 
 
