@@ -8,23 +8,11 @@ Imports Steema.TeeChart.Tools
 ''' </summary>
 Public Class MapFileTests
     Implements IDisposable
-    ' The files of each test are kept in a folder of their own, and the file dialogs open there:
-    ' Mono's dialog opens in the last folder used (kept by its MWFConfig), and makes thumbnails of
-    ' the pictures there on a thread that fails if the dialog goes first, so pictures are kept in
-    ' a folder below. The files are deleted afterwards and the last folder is set back; the
-    ' folders stay, as the dialog hangs if its last folder is gone.
-    Private Shared ReadOnly Config As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig")
+    ' The files of each test are kept in a folder of their own and deleted afterwards; pictures
+    ' go in a folder below it, where the file dialogs never look (see Ui).
     Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "maps" & Guid.NewGuid().ToString("N"))).FullName
-    Private ReadOnly LastFolder As Object
-
-    Public Sub New()
-        If Config Is Nothing Then Return
-        LastFolder = Config.GetMethod("GetValue").Invoke(Nothing, {"FileDialog", "LastFolder"})
-        Config.GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", Folder})
-    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Config IsNot Nothing Then Config.GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", LastFolder})
         For Each file In Directory.GetFiles(Folder, "*", SearchOption.AllDirectories)
             IO.File.Delete(file)
         Next

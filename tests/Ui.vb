@@ -20,6 +20,11 @@ Public Module Ui
     End Sub
 
     Private Sub Loop1()
+        ' Mono's file dialogs open in the last folder used, and make thumbnails of the pictures
+        ' there on a thread that fails, ending the run, if the dialog closes first: they are sent
+        ' to a folder of the tests, which holds no pictures.
+        Dim config = GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig")
+        If config IsNot Nothing Then config.GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "contour-tests")).FullName})
         Host = New Control()
         Dim handle = Host.Handle
         Dim Timer1 As New System.Windows.Forms.Timer With {.Interval = 100}
