@@ -5,16 +5,21 @@ Imports System.Math
 Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
+    Dim ucCount As Integer
+    Dim ucCountD As Integer
     Dim ucTextG() As String
     Dim ucTestColor1 As Color
     Dim XMinTrueAxis As Single
     Dim XMaxTrueAxis As Single
     Dim YMinTrueAxis As Single
     Dim YMaxTrueAxis As Single
+    Dim Undo3() As String
+    Dim Undo2 As Integer
     Dim ShowMinorTicks1 As Boolean
     Dim BordNum1 As Short
-    Dim RedoLine As DrawLineItem
+    Dim rcText1() As RectangleTool
     Dim rcLine1() As RectangleTool
+    Dim RedoLine As DrawLineItem
     Dim LastClick1 As Annotation
 
     ''' <summary>
@@ -312,38 +317,38 @@ ErrorHandler2:
 
     End Sub
     ''' <summary>
-    ''' Restores the item last undone, chosen by Mess1, and pushes its kind onto the UndoShape stack
+    ''' Restores the item last undone, chosen by Mess1, and pushes its kind onto the UndoAction stack
     ''' so it can be undone again. If Mess1 matches no kind, nothing is restored, but redo is still
     ''' disabled.
     ''' </summary>
     Public Sub Redo1()
 
         If Mess1 = "UndoLine" Then
-            UndoIndex += 1
-            ' The counter goes up first. Lines is zero-based, so the line put back is at index
-            ' UndoLine - 1.
+            LastLine += 1
+            ' The counter goes up first. Lines is zero-based, so the line put back (kept by Undo1)
+            ' is at index UndoLine - 1.
             UndoLine += 1
             DrawLine1.Lines.Add(RedoLine)
-            ' Preserve keeps the earlier entries. UndoShape grows by one slot for each redo.
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoLine"
+            ' Preserve keeps the earlier entries. UndoAction grows by one slot for each redo.
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoLine"
         End If
 
         If Mess1 = "UndoText" Then
             UndoText += 1
-            UndoIndex += 1
+            LastLine += 1
             ' CurrText is used from index 1, so the count after the increment is the slot to
             ' reactivate.
             CurrText(UndoText).Active = True
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoText"
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoText"
         End If
 
         If Mess1 = "UndoSymbol" Then
-            UndoSymbol += 1
-            UndoIndex += 1
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoSymbol"
+            ScaleSymbol += 1
+            LastLine += 1
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoSymbol"
         End If
         ' The items up to the counts are shown again, and can be undone again.
         SetVisible1()

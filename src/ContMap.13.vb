@@ -39,13 +39,26 @@ Partial Public Class ContMap
     Dim CurrentPoly As Steema.TeeChart.Tools.RectangleTool()
 
     ' Variables for Undo Draw
+    Dim ContLinePar() As Boolean
     Dim ContPolyPar() As Boolean
+    Dim ContTextPar() As Boolean
+    Dim ContDrawingNObj As Integer
 
     ' Variables for Filled Objects
     Dim FillStyle() As Drawing2D.HatchStyle
 
     ' List of Properties of Drawing Text
+    Dim ContTextFontName() As String
+    Dim ContTextFontSize() As Single
+    Dim ContTextFontBold() As Boolean
+    Dim ContTextFontItalic() As Boolean
+    Dim ContTextFontUnderline() As Boolean
+    Dim ContTextFontColor() As Color
+    Dim ContTextAngle() As Single
     Dim SymbString() As Single
+    Dim ContTextX() As Single
+    Dim ContTextY() As Single
+    Dim ContDrawTextNObj As Integer
     Dim ValXOrd() As Single
     Dim ValYOrd() As Single
 
@@ -172,17 +185,17 @@ L0:
         Dim BoxBrush As HatchBrush
         Dim BoxRegion As System.Drawing.Region
 
-        For i = 1 To UndoSymbol
-            If SymbolVisible(i) Then
-                g.Font.Name = TextContent(i)
-                g.Font.Size = CInt(SymbolFontSize(i))
-                g.Font.Italic = SymbolFontItalic(i)
-                g.Font.Bold = SymbolFontBold(i)
-                g.Font.Underline = SymbolFontUnderline(i)
-                g.Font.Color = TextFontColor(i)
+        For i = 1 To ScaleSymbol
+            If UndoSym1(i) Then
+                g.Font.Name = CompFont(i)
+                g.Font.Size = CInt(CompTextSize(i))
+                g.Font.Italic = CompItalic(i)
+                g.Font.Bold = CompBold(i)
+                g.Font.Underline = ContTextFontUnderline(i)
+                g.Font.Color = CompObjectColor(i)
                 Dim LineHeight, CharWidth, CharHeight, RotWidth, RotHeight, RotWidth1, RotHeight1, AngleRad, NormalRad As Single
-                Dim TextFamily As New FontFamily(TextContent(i))
-                Dim TextFont As New System.Drawing.Font(TextFamily, SymbolFontSize(i), FontStyle.Regular, GraphicsUnit.Pixel)
+                Dim TextFamily As New FontFamily(CompFont(i))
+                Dim TextFont As New System.Drawing.Font(TextFamily, CompTextSize(i), FontStyle.Regular, GraphicsUnit.Pixel)
                 Dim TextOrigin As New PointF(10.0F, 10.0F)
                 Dim LineSpacing As Integer = CInt(TextFamily.GetLineSpacing(g.Font.Style) * g.Font.Size / TextFamily.GetEmHeight(g.Font.Style))
                 Dim Descent As Integer = CInt(TextFamily.GetCellDescent(g.Font.Style) * g.Font.Size / TextFamily.GetEmHeight(g.Font.Style))
@@ -193,8 +206,8 @@ L0:
                 ' Each text item is drawn as one character whose code is SymbString(i). For
                 ' example, 65 gives "A".
                 CharWidth = g.TextWidth(CStr(Chr(CInt(SymbString(i)))))
-                Dim TextAngle As Double = SymbolAngle(i)
-                ' The angle is negated, matching the -SymbolAngle passed to RotateLabel.
+                Dim TextAngle As Double = CompRound(i)
+                ' The angle is negated, matching the -CompRound passed to RotateLabel.
                 ' NormalRad is the direction at right angles to the text.
                 AngleRad = -TextAngle * 3.1415926 / 180.0
                 NormalRad = 1.5707963 - AngleRad
@@ -210,17 +223,17 @@ L0:
                 ' Text is stored in data coordinates and turned into pixels through the active
                 ' series, so it stays on the same map position after zoom or scroll.
                 If Contour1.Active Then
-                    XPos = Contour1.CalcXPosValue(CurrSymbolXValue(i))
-                    YPos = Contour1.CalcYPosValue(CurrSymbolYValue(i))
+                    XPos = Contour1.CalcXPosValue(ContTextX(i))
+                    YPos = Contour1.CalcYPosValue(ContTextY(i))
                 ElseIf ColorGrid1.Active Then
-                    XPos = ColorGrid1.CalcXPosValue(CurrSymbolXValue(i))
-                    YPos = ColorGrid1.CalcYPosValue(CurrSymbolYValue(i))
+                    XPos = ColorGrid1.CalcXPosValue(ContTextX(i))
+                    YPos = ColorGrid1.CalcYPosValue(ContTextY(i))
                 ElseIf Surface1.Active Then
-                    XPos = Surface1.CalcXPosValue(CurrSymbolXValue(i))
-                    YPos = Surface1.CalcYPosValue(CurrSymbolYValue(i))
+                    XPos = Surface1.CalcXPosValue(ContTextX(i))
+                    YPos = Surface1.CalcYPosValue(ContTextY(i))
                 ElseIf IsoSurface1.Active Then
-                    XPos = IsoSurface1.CalcXPosValue(CurrSymbolXValue(i))
-                    YPos = IsoSurface1.CalcYPosValue(CurrSymbolYValue(i))
+                    XPos = IsoSurface1.CalcXPosValue(ContTextX(i))
+                    YPos = IsoSurface1.CalcYPosValue(ContTextY(i))
                 End If
                 XPos = XPos - RotWidth / 2
                 YPos = YPos + RotHeight / 2
@@ -233,7 +246,7 @@ L0:
                 ReDim Preserve ValYOrd(i)
                 ValXOrd(i) = XPos
                 ValYOrd(i) = YPos
-                g.RotateLabel(Convert.ToInt32(XPos), Convert.ToInt32(YPos), CStr(Chr(CInt(SymbString(i)))), -SymbolAngle(i))
+                g.RotateLabel(Convert.ToInt32(XPos), Convert.ToInt32(YPos), CStr(Chr(CInt(SymbString(i)))), -CompRound(i))
             End If
         Next
 
@@ -407,10 +420,10 @@ L0:
                         DrawLine1.DeleteSelected()
                         UndoDrawToolStripMenuItem.Enabled = False
                         ' In the 2D views each branch marks its entry false, calls CompactObjects,
-                        ' and then lowers UndoIndex.
+                        ' and then lowers LastLine.
                         CurrShapeDeleted(SelectedObjIndex) = False
                         CompactObjects()
-                        UndoIndex = UndoIndex - 1
+                        LastLine = LastLine - 1
                         ContLineSelected = False
                     End If
                     If ContPolySelected Then
@@ -424,7 +437,7 @@ L0:
                         ContPolySelected = False
                         ContPolyPar(SelectedObjIndex) = False
                         CompactObjects()
-                        UndoIndex = UndoIndex - 1
+                        LastLine = LastLine - 1
                         ContPolySelected = False
                     End If
                     ' An active DrawLine7 means a text item is selected, and deactivating it also
@@ -432,16 +445,16 @@ L0:
                     If DrawLine7.Active Then
                         DrawLine7.Active = False
                         UndoDrawToolStripMenuItem.Enabled = False
-                        SymbolVisible(SelectedObjIndex) = False
+                        UndoSym1(SelectedObjIndex) = False
                         CompactObjects()
-                        UndoIndex = UndoIndex - 1
+                        LastLine = LastLine - 1
                     End If
                 Else
                     ' In the 3D views only lines can be deleted, and no flag arrays are updated.
                     If ContLineSelected Then
                         DrawLine1.DeleteSelected()
                         UndoDrawToolStripMenuItem.Enabled = False
-                        UndoIndex = UndoIndex - 1
+                        LastLine = LastLine - 1
                         ContLineSelected = False
                     End If
                 End If

@@ -5,24 +5,23 @@ Imports System.Drawing.Drawing2D
 Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
-    ' Drawing state: the press position, the undo order, and one set of arrays per kind of item
+    ' Drawing state: the press position, the undo order, and one set of arrays per kind of item.
+    ' The undo order is LastLine/UndoAction (ContMap.5); the symbols (ScaleSymbol, ContMap.5) keep
+    ' their position in ContTextX/ContTextY, character in SymbString, style in CompFont,
+    ' CompTextSize, CompBold, CompItalic, ContTextFontUnderline, CompObjectColor, angle in
+    ' CompRound and visibility in UndoSym1 (ContMap.13 and .17); texts keep their font name in
+    ' AxTextFont and string in AxisText (ContMap.17).
     Dim OldX, OldY As Single
-    Dim UndoIndex, UndoText, UndoSymbol, UndoLine As Integer
-    Dim UndoShape() As String
+    Dim UndoText, UndoLine As Integer
     Dim ItemDrawn As Boolean
     ' Text items, indexed by UndoText
     Dim CurrText() As Steema.TeeChart.Tools.RectangleTool
     Dim ShapeColor() As Color
-    Dim ShapeFontName(), ShapeText() As String
     Dim ShapeFontSize(), StartLeftTextOnGrid(), StartTopTextOnGrid() As Single
     Dim ShapeFontBold(), ShapeFontItalic(), ShapeFontUnderline(), ShapeVisible() As Boolean
     Dim ShapeXValue(), ShapeYValue() As Double
-    ' Symbols, indexed by UndoSymbol
-    Dim CurrSymbolX(), CurrSymbolY(), SymbolFontSize(), SymbolAngle() As Single
-    Dim CurrSymbolXValue(), CurrSymbolYValue() As Double
-    Dim TextFontColor() As Color
-    Dim TextContent() As String
-    Dim SymbolFontBold(), SymbolFontItalic(), SymbolFontUnderline(), SymbolVisible(0) As Boolean
+    ' Symbols, indexed by ScaleSymbol
+    Dim CurrSymbolX(), CurrSymbolY() As Single
     ' Lines, boxes and ellipses, indexed by UndoLine
     Dim ShapeName() As String
     Dim ShapeWidth(), CurrShapeX(), CurrShapeY() As Single
@@ -53,12 +52,12 @@ Partial Public Class ContMap
         If TextGraph Or ModifySymb2 Or Line_Draw Or Filledboxdownflag Or BoxDraw Or InsCircle Or FilledellipsedownFlag Then ToolStripMenuItem11.Enabled = False
         If UndoClick1 = True Then CheckObject1(d.X, d.Y)
         If TextGraph = True Then
-            ' UndoIndex counts undo steps across all shape kinds, and UndoShape records which kind
+            ' LastLine counts undo steps across all shape kinds, and UndoAction records which kind
             ' each step was. UndoText separately indexes the text-only arrays, so the two counters
             ' differ once other kinds are placed.
-            UndoIndex = UndoIndex + 1
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoText"
+            LastLine = LastLine + 1
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoText"
 
             UndoText = UndoText + 1
             ReDim Preserve CurrText(UndoText)
@@ -99,12 +98,12 @@ Partial Public Class ContMap
             ' Every Shape* and StartLeft/StartTop array below is indexed by UndoText and must stay
             ' the same length as CurrText.
             ReDim Preserve ShapeColor(UndoText)
-            ReDim Preserve ShapeFontName(UndoText)
+            ReDim Preserve AxTextFont(UndoText)
             ReDim Preserve ShapeFontSize(UndoText)
             ReDim Preserve ShapeFontBold(UndoText)
             ReDim Preserve ShapeFontItalic(UndoText)
             ReDim Preserve ShapeFontUnderline(UndoText)
-            ReDim Preserve ShapeText(UndoText)
+            ReDim Preserve AxisText(UndoText)
 
             ReDim Preserve StartLeftTextOnGrid(UndoText)
             ReDim Preserve StartTopTextOnGrid(UndoText)
@@ -116,7 +115,7 @@ Partial Public Class ContMap
 
             ShapeVisible(UndoText) = True
             ShapeColor(UndoText) = TextColor
-            ShapeFontName(UndoText) = TextFont
+            AxTextFont(UndoText) = TextFont
             ShapeFontSize(UndoText) = TextFontSize
             ShapeFontBold(UndoText) = TextFontBold
 
@@ -159,63 +158,63 @@ Partial Public Class ContMap
         End If
         If ModifySymb2 = True Then
             ItemDrawn = True
-            UndoIndex = UndoIndex + 1
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoSymbol"
+            LastLine = LastLine + 1
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoSymbol"
 
-            ' All symbol arrays below are indexed by UndoSymbol and grow together, one element per
+            ' All symbol arrays below are indexed by ScaleSymbol and grow together, one element per
             ' placed symbol.
-            UndoSymbol = UndoSymbol + 1
-            ReDim Preserve CurrSymbolX(UndoSymbol)
-            ReDim Preserve CurrSymbolY(UndoSymbol)
-            ReDim Preserve CurrSymbolXValue(UndoSymbol)
-            ReDim Preserve CurrSymbolYValue(UndoSymbol)
-            ReDim Preserve SymbString(UndoSymbol)
-            ReDim Preserve SymbolFontSize(UndoSymbol)
-            ReDim Preserve TextFontColor(UndoSymbol)
-            ReDim Preserve TextContent(UndoSymbol)
-            ReDim Preserve SymbolFontUnderline(UndoSymbol)
-            ReDim Preserve SymbolFontItalic(UndoSymbol)
-            ReDim Preserve SymbolFontBold(UndoSymbol)
-            ReDim Preserve SymbolVisible(UndoSymbol)
-            ReDim Preserve SymbolAngle(UndoSymbol)
+            ScaleSymbol = ScaleSymbol + 1
+            ReDim Preserve CurrSymbolX(ScaleSymbol)
+            ReDim Preserve CurrSymbolY(ScaleSymbol)
+            ReDim Preserve ContTextX(ScaleSymbol)
+            ReDim Preserve ContTextY(ScaleSymbol)
+            ReDim Preserve SymbString(ScaleSymbol)
+            ReDim Preserve CompTextSize(ScaleSymbol)
+            ReDim Preserve CompObjectColor(ScaleSymbol)
+            ReDim Preserve CompFont(ScaleSymbol)
+            ReDim Preserve ContTextFontUnderline(ScaleSymbol)
+            ReDim Preserve CompItalic(ScaleSymbol)
+            ReDim Preserve CompBold(ScaleSymbol)
+            ReDim Preserve UndoSym1(ScaleSymbol)
+            ReDim Preserve CompRound(ScaleSymbol)
             ' A symbol has no chart tool object. Its mouse position, data position and style exist
             ' only in these arrays.
-            CurrSymbolX(UndoSymbol) = d.X
-            CurrSymbolY(UndoSymbol) = d.Y
+            CurrSymbolX(ScaleSymbol) = d.X
+            CurrSymbolY(ScaleSymbol) = d.Y
             If Contour1.Active Then
-                CurrSymbolXValue(UndoSymbol) = Contour1.XScreenToValue(CurrSymbolX(UndoSymbol))
-                CurrSymbolYValue(UndoSymbol) = Contour1.YScreenToValue(CurrSymbolY(UndoSymbol))
+                ContTextX(ScaleSymbol) = Contour1.XScreenToValue(CurrSymbolX(ScaleSymbol))
+                ContTextY(ScaleSymbol) = Contour1.YScreenToValue(CurrSymbolY(ScaleSymbol))
 
             Else
                 If ColorGrid1.Active Then
-                    CurrSymbolXValue(UndoSymbol) = ColorGrid1.XScreenToValue(CurrSymbolX(UndoSymbol))
-                    CurrSymbolYValue(UndoSymbol) = ColorGrid1.YScreenToValue(CurrSymbolY(UndoSymbol))
+                    ContTextX(ScaleSymbol) = ColorGrid1.XScreenToValue(CurrSymbolX(ScaleSymbol))
+                    ContTextY(ScaleSymbol) = ColorGrid1.YScreenToValue(CurrSymbolY(ScaleSymbol))
                 Else
                     If IsoSurface1.Active Then
 
-                        CurrSymbolXValue(UndoSymbol) = IsoSurface1.XScreenToValue(CurrSymbolX(UndoSymbol))
-                        CurrSymbolYValue(UndoSymbol) = IsoSurface1.YScreenToValue(CurrSymbolY(UndoSymbol))
+                        ContTextX(ScaleSymbol) = IsoSurface1.XScreenToValue(CurrSymbolX(ScaleSymbol))
+                        ContTextY(ScaleSymbol) = IsoSurface1.YScreenToValue(CurrSymbolY(ScaleSymbol))
                     Else
                         If Surface1.Active Then
-                            CurrSymbolXValue(UndoSymbol) = Surface1.XScreenToValue(CurrSymbolX(UndoSymbol))
-                            CurrSymbolYValue(UndoSymbol) = Surface1.YScreenToValue(CurrSymbolY(UndoSymbol))
+                            ContTextX(ScaleSymbol) = Surface1.XScreenToValue(CurrSymbolX(ScaleSymbol))
+                            ContTextY(ScaleSymbol) = Surface1.YScreenToValue(CurrSymbolY(ScaleSymbol))
                         End If
                     End If
                 End If
             End If
 
             ' The symbol's character code in its font, chosen in the symbol or strike dialog.
-            SymbString(UndoSymbol) = SymbSelected
-            ' TextContent receives the current font name, not any text.
-            TextContent(UndoSymbol) = TextFont
-            SymbolFontSize(UndoSymbol) = TextFontSize
-            SymbolFontBold(UndoSymbol) = TextFontBold
-            SymbolFontItalic(UndoSymbol) = TextFontItalic
-            SymbolFontUnderline(UndoSymbol) = TextFontUnderline
-            TextFontColor(UndoSymbol) = TextColor
-            SymbolVisible(UndoSymbol) = True
-            SymbolAngle(UndoSymbol) = SymbStrike
+            SymbString(ScaleSymbol) = SymbSelected
+            ' CompFont receives the current font name, not any text.
+            CompFont(ScaleSymbol) = TextFont
+            CompTextSize(ScaleSymbol) = TextFontSize
+            CompBold(ScaleSymbol) = TextFontBold
+            CompItalic(ScaleSymbol) = TextFontItalic
+            ContTextFontUnderline(ScaleSymbol) = TextFontUnderline
+            CompObjectColor(ScaleSymbol) = TextColor
+            UndoSym1(ScaleSymbol) = True
+            CompRound(ScaleSymbol) = SymbStrike
             UndoDrawToolStripMenuItem.Enabled = True
 
             ' The chart is redrawn right after the arrays are filled, so the new entry is already
@@ -228,13 +227,13 @@ Partial Public Class ContMap
         TextGraph = False
 
         ' Lines, boxes and ellipses share the UndoLine counter and one set of parallel arrays,
-        ' told apart only by ShapeName. All of them log "UndoLine" in UndoShape. If several flags
+        ' told apart only by ShapeName. All of them log "UndoLine" in UndoAction. If several flags
         ' are set at once, one click adds one entry per set flag.
         If Line_Draw = True Then
 
-            UndoIndex = UndoIndex + 1
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoLine"
+            LastLine = LastLine + 1
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoLine"
 
             UndoLine = UndoLine + 1
 
@@ -315,14 +314,14 @@ Partial Public Class ContMap
             UndoDrawToolStripMenuItem.Enabled = True
 
 
-            UndoIndex = UndoIndex + 1
+            LastLine = LastLine + 1
 
 
             UndoLine = UndoLine + 1
 
 
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoLine"
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoLine"
 
             ' This box entry is stored in the same arrays as plain lines, with "FilledBox" as its
             ' name.
@@ -392,11 +391,11 @@ Partial Public Class ContMap
             UndoDrawToolStripMenuItem.Enabled = True
 
 
-            UndoIndex = UndoIndex + 1
+            LastLine = LastLine + 1
             UndoLine = UndoLine + 1
 
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoLine"
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoLine"
 
 
             ' The box is stored in the shared line arrays under the name "Box".
@@ -460,11 +459,11 @@ Partial Public Class ContMap
             UndoDrawToolStripMenuItem.Enabled = True
 
 
-            UndoIndex = UndoIndex + 1
+            LastLine = LastLine + 1
             UndoLine = UndoLine + 1
 
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoLine"
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoLine"
 
 
             ' The ellipse is stored in the shared line arrays under the name "Ellipse".
@@ -528,11 +527,11 @@ Partial Public Class ContMap
             UndoDrawToolStripMenuItem.Enabled = True
 
 
-            UndoIndex = UndoIndex + 1
+            LastLine = LastLine + 1
             UndoLine = UndoLine + 1
 
-            ReDim Preserve UndoShape(UndoIndex)
-            UndoShape(UndoIndex) = "UndoLine"
+            ReDim Preserve UndoAction(LastLine)
+            UndoAction(LastLine) = "UndoLine"
 
 
             ' The filled ellipse is stored in the shared line arrays under the name

@@ -34,9 +34,12 @@ Partial Public Class ContMap
     Private AddToPalette As Boolean
     Private StringArray2() As String
     Private PaletteColor() As Color
+    Private StringArray As String
+    Private StringSize As Single
     Private StrikeTextLabel As Boolean
     Private StrikeLabelValue As Boolean
     Private StrikeVisible As Boolean
+    Private StrikeDirection As Single
     Private DrillLabelColor As Color
     Private VisistatCheck As Boolean
     Private YRectNum As Integer
@@ -48,7 +51,9 @@ Partial Public Class ContMap
     Private ZoomFactor As Single
     Private SymbolSize As Single
     Private SymbolValue2() As Single
+    Private StrikePattern As Single
     Private SymbolNum As Integer
+    Private SymbolDrawFlag As Boolean
     Private StrikeFlag As Boolean
     Private TChartDrillValue1 As Single
     Private EllipseItemFlag As Boolean

@@ -19,6 +19,12 @@ Partial Public Class ContMap
     ' Variable declarations
     Dim NumPoints As Integer
     ' No of point markers
+    Dim NumAxisText As Integer
+    ' No of annotations
+    Dim NumObjects As Integer
+    ' No of lines
+    Dim AxisText() As String
+    ' array of annotation text
     Dim ObjStartXPix() As Integer
     ' line start x screen positions
     Dim ObjEndXPix() As Integer
@@ -31,10 +37,48 @@ Partial Public Class ContMap
     ' left position of annotation
     Dim AxTextY() As Single
     ' vertical centre of annotation
+    Dim ObjLineWidth() As Single
+    ' Array of line widths
+    Dim ObjStartX() As Double
+    ' Array of line start x positions
     Dim ObjEndX() As Double
     ' Array of line end x positions
+    Dim ObjStartY() As Double
+    ' Array of line start y positions
     Dim ObjEndY() As Double
     ' Array of line end y positions
+    Dim ObjLineStyle() As System.Drawing.Drawing2D.DashStyle
+    ' Array of line type styles
+    Dim ObjLineText() As String
+    ' Array of line text values
+    Dim ObjLineHatchStyle() As System.Drawing.Drawing2D.HatchStyle
+    ' Array of line hatch styles
+    Dim ObjLineColor() As Color
+    ' Array of line colours
+    Dim TitleText As String
+    ' Title text
+    Dim AxTextFont() As String
+    ' annotation font names
+    Dim AxTextSize() As Single
+    ' annotation text size
+    Dim AxTextBold() As Boolean
+    ' annotation text style Bold?
+    Dim AxTextItalic() As Boolean
+    ' annotation text style italic?
+    Dim AxTextColor() As Color
+    ' array of annotation drawing colour
+    Dim CompFont() As String
+    ' point marker font names
+    Dim CompTextSize() As Single
+    ' point marker text size
+    Dim CompBold() As Boolean
+    ' point marker bold?
+    Dim CompItalic() As Boolean
+    ' point marker italic?
+    Dim CompObjectColor() As Color
+    ' point marker colour array
+    Dim CompRound() As Single
+    ' point marker rounding value
     ' Axes colour
     Dim TitleColor As Color
     ' Title colour
@@ -43,11 +87,25 @@ Partial Public Class ContMap
     Dim PlanLimit3 As Single
     Dim PlanLimit4 As Single
     ' plot limits
+    Dim CompPointObject() As Single
+    ' point marker value array
+    Dim NumCompPoints As Integer
+    ' No of point markers in plan
     'CODE VARIABLES
     Dim PointCount As Integer
     'No of tools
+    Dim LocalX() As Single
+    ' Array of annotation x values
+    Dim LocalY() As Single
+    ' Array of annotation y values
+    Dim VarRec() As RectangleTool
+    'Rectangle variables
     Dim ContPoint(0) As RectangleTool
     'Countour point variables
+    Dim CompX() As Single
+    'CO-ORDINATES
+    Dim CompY() As Single
+    'CO-ORDINATES
 
     Private Sub ToolStripMenuItem33_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem33.Click
         ' Any parse or read error jumps to L0. That closes channel 1 and restores the cursor, but
@@ -137,8 +195,8 @@ Partial Public Class ContMap
             For wp = 1 To UndoText
                 ReDim Preserve ShapeXValue(wp)
                 ReDim Preserve ShapeYValue(wp)
-                ReDim Preserve TextString(wp)
-                ReDim Preserve ShapeFontName(wp)
+                ReDim Preserve AxisText(wp)
+                ReDim Preserve AxTextFont(wp)
                 ReDim Preserve ShapeColor(wp)
                 ReDim Preserve ShapeFontBold(wp)
                 ReDim Preserve ShapeFontSize(wp)
@@ -149,11 +207,11 @@ Partial Public Class ContMap
                 TextLine = LineInput(1)
                 ShapeYValue(wp) = CSng(TextLine)
                 TextLine = LineInput(1)
-                TextString(wp) = TextLine
+                AxisText(wp) = TextLine
                 TextLine = LineInput(1)
                 ShapeColor(wp) = ColorConv.ConvertFromString(TextLine)
                 TextLine = LineInput(1)
-                ShapeFontName(wp) = TextLine
+                AxTextFont(wp) = TextLine
                 TextLine = LineInput(1)
                 ' CBool accepts True/False or a number, where 0 is False.
                 ShapeFontBold(wp) = CBool(TextLine)
@@ -164,36 +222,36 @@ Partial Public Class ContMap
             Next
             TextLine = LineInput(1)
             TextLine = LineInput(1)
-            UndoSymbol = CInt(Val(TextLine))
-            For xd = 1 To UndoSymbol
-                ReDim Preserve CurrSymbolXValue(xd)
-                ReDim Preserve CurrSymbolYValue(xd)
+            ScaleSymbol = CInt(Val(TextLine))
+            For xd = 1 To ScaleSymbol
+                ReDim Preserve ContTextX(xd)
+                ReDim Preserve ContTextY(xd)
                 ReDim Preserve SymbString(xd)
-                ReDim Preserve TextContent(xd)
-                ReDim Preserve TextFontColor(xd)
-                ReDim Preserve SymbolFontBold(xd)
-                ReDim Preserve SymbolFontSize(xd)
-                ReDim Preserve SymbolFontItalic(xd)
-                ReDim Preserve SymbolAngle(xd)
-                ReDim Preserve SymbolFontUnderline(xd)
+                ReDim Preserve CompFont(xd)
+                ReDim Preserve CompObjectColor(xd)
+                ReDim Preserve CompBold(xd)
+                ReDim Preserve CompTextSize(xd)
+                ReDim Preserve CompItalic(xd)
+                ReDim Preserve CompRound(xd)
+                ReDim Preserve ContTextFontUnderline(xd)
                 TextLine = LineInput(1)
-                CurrSymbolXValue(xd) = CSng(Val(TextLine))
+                ContTextX(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                CurrSymbolYValue(xd) = CSng(Val(TextLine))
+                ContTextY(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
                 SymbString(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                TextFontColor(xd) = ColorConv.ConvertFromString(TextLine)
+                CompObjectColor(xd) = ColorConv.ConvertFromString(TextLine)
                 TextLine = LineInput(1)
-                TextContent(xd) = TextLine
+                CompFont(xd) = TextLine
                 TextLine = LineInput(1)
-                SymbolFontBold(xd) = CBool(TextLine)
+                CompBold(xd) = CBool(TextLine)
                 TextLine = LineInput(1)
-                SymbolFontSize(xd) = CSng(Val(TextLine))
+                CompTextSize(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                SymbolFontItalic(xd) = CBool(TextLine)
+                CompItalic(xd) = CBool(TextLine)
                 TextLine = LineInput(1)
-                SymbolAngle(xd) = CSng(Val(TextLine))
+                CompRound(xd) = CSng(Val(TextLine))
             Next
             TextLine = LineInput(1)
             TextLine = LineInput(1)

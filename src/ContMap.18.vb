@@ -8,9 +8,11 @@ Partial Public Class ContMap
 
     ''' <summary>
     ''' The item arrays run in parallel and are read from index 1 up to UndoLine, UndoText or
-    ''' UndoSymbol. Index 0 is not used by these loops.
+    ''' ScaleSymbol. Index 0 is not used by these loops.
     ''' </summary>
     Private IndexCount As Integer
+    Private TextCount As Integer
+    Private LinesCount As Integer
     Private TextString() As String
     Private DrawLineX1() As Integer
     Private DrawLineX2() As Integer
@@ -18,9 +20,43 @@ Partial Public Class ContMap
     Private DrawLineY2() As Integer
     Private TransLeftP() As Single
     Private TransTopP() As Single
+    Private LineSize() As Single
+    Private LineStartX() As Double
+    Private LineEndX() As Double
+    Private LineStartY() As Double
+    Private LineEndY() As Double
+    Private LineType() As String
+    Private TextVisibleE() As Boolean
+    Private LineVisible() As Boolean
+    Private TextVisibleP() As Boolean
+    Private ContourTitle As String
+    Private TextFontP() As String
+    Private TextSizeP() As Single
+    Private TextBoldP() As Boolean
+    Private TextItalicP() As Boolean
+    Private TextColorP() As Color
+    Private SymbolFontE() As String
+    Private SymbolSizeE() As Single
+    Private SymbolBoldE() As Boolean
+    Private SymbolItalicE() As Boolean
+    Private SymbolColorE() As Color
+    Private SymbolExtraE() As Single
+    Private AxesTFont As Color
+    Private TitleTFont As Color
+    Private EmbossLight As Single
+    Private EmbossMid As Single
+    Private EmbossDark As Single
+    Private LightAngle As Single
+    Private AbsWidth1() As Single
     Private TransAbsWidthP() As Single
     Private TransAbsHeightP() As Single
+    Private IndexTW As Integer
+    Private TextIndexX1() As Single
+    Private TextIndexY1() As Single
     Private Header As String
+    Private TextAno() As RectangleTool
+    Private AbsLeft1() As Single
+    Private AbsTop1() As Single
 
     Public Sub RedrawPlan2()
         Dim Point2 As Steema.TeeChart.Drawing.PointDouble
@@ -50,13 +86,13 @@ Partial Public Class ContMap
             CurrText(A).Shape.Transparent = True
 
             CurrText(A).Shape.Font.Color = ShapeColor(A)
-            CurrText(A).Shape.Font.Name = ShapeFontName(A)
+            CurrText(A).Shape.Font.Name = AxTextFont(A)
             CurrText(A).Shape.Font.Size = ShapeFontSize(A)
             CurrText(A).Shape.Font.Bold = ShapeFontBold(A)
             CurrText(A).Shape.Font.Italic = ShapeFontItalic(A)
             CurrText(A).Shape.CustomPosition = True
 
-            CurrText(A).Text = TextString(A)
+            CurrText(A).Text = AxisText(A)
             CurrText(A).EndEdit()
 
             CurrText(A).Left = Contour1.CalcXPosValue(ShapeXValue(A))
@@ -79,13 +115,13 @@ Partial Public Class ContMap
 
         Next
 
-        For A = 1 To UndoSymbol
+        For A = 1 To ScaleSymbol
 
             ReDim Preserve TransAbsWidthP(A)
             ReDim Preserve TransAbsHeightP(A)
 
-            TransAbsWidthP(A) = Contour1.CalcXPosValue(CurrSymbolXValue(A))
-            TransAbsHeightP(A) = Contour1.CalcYPosValue(CurrSymbolYValue(A))
+            TransAbsWidthP(A) = Contour1.CalcXPosValue(ContTextX(A))
+            TransAbsHeightP(A) = Contour1.CalcYPosValue(ContTextY(A))
 
         Next
 
@@ -224,9 +260,9 @@ Err1:
             ShapeVisible(A) = True
         Next
 
-        For A = 1 To UndoSymbol
-            ReDim Preserve SymbolVisible(A)
-            SymbolVisible(A) = True
+        For A = 1 To ScaleSymbol
+            ReDim Preserve UndoSym1(A)
+            UndoSym1(A) = True
         Next
 
         Exit Sub
@@ -290,32 +326,32 @@ ERH1:
         PrintLine(1, "[Text]")
         PrintLine(1, UndoText)
         For C = 1 To UndoText
-            ReDim Preserve TextString(UndoText)
+            ReDim Preserve AxisText(UndoText)
             ' CurrText(1..UndoText) must already exist, as built by RedrawPlan2. The text is read
             ' back from each note, so edits made on the chart are what gets saved.
-            TextString(C) = CurrText(C).Text
+            AxisText(C) = CurrText(C).Text
 
             PrintLine(1, ShapeXValue(C))
             PrintLine(1, ShapeYValue(C))
-            PrintLine(1, TextString(C))
+            PrintLine(1, AxisText(C))
             PrintLine(1, x.ConvertToString(ShapeColor(C)))
-            PrintLine(1, ShapeFontName(C))
+            PrintLine(1, AxTextFont(C))
             PrintLine(1, ShapeFontBold(C))
             PrintLine(1, ShapeFontSize(C))
             PrintLine(1, ShapeFontItalic(C))
         Next C
         PrintLine(1, "[Symbols]")
-        PrintLine(1, UndoSymbol)
-        For X5 = 1 To UndoSymbol
-            PrintLine(1, CurrSymbolXValue(X5))
-            PrintLine(1, CurrSymbolYValue(X5))
+        PrintLine(1, ScaleSymbol)
+        For X5 = 1 To ScaleSymbol
+            PrintLine(1, ContTextX(X5))
+            PrintLine(1, ContTextY(X5))
             PrintLine(1, SymbString(X5))
-            PrintLine(1, x.ConvertToString(TextFontColor(X5)))
-            PrintLine(1, TextContent(X5))
-            PrintLine(1, SymbolFontBold(X5))
-            PrintLine(1, SymbolFontSize(X5))
-            PrintLine(1, SymbolFontItalic(X5))
-            PrintLine(1, SymbolAngle(X5))
+            PrintLine(1, x.ConvertToString(CompObjectColor(X5)))
+            PrintLine(1, CompFont(X5))
+            PrintLine(1, CompBold(X5))
+            PrintLine(1, CompTextSize(X5))
+            PrintLine(1, CompItalic(X5))
+            PrintLine(1, CompRound(X5))
         Next X5
 
         PrintLine(1, "[Axes Font]")

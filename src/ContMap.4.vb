@@ -6,10 +6,14 @@ Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
     Dim CI() As Integer
+    Dim DepBand As String
     Dim CountLevels As Integer
     Dim ViewOrthogonal As Boolean
     Dim ColorPicker As Boolean
     Dim ShowScrollBar As Boolean
+    Dim PointerTool As Boolean
+    Dim LineTool As Boolean
+    Dim RectangleTool As Boolean
     Dim CodeMode As Boolean
     Dim DataPoints As Boolean
     Dim MultiLine As Boolean
@@ -18,6 +22,11 @@ Partial Public Class ContMap
     Dim TitleStr As String
     Dim Xlow() As Double
     Dim FillCol As Color = Color.Black
+    Dim RoofLoCoordsX() As Single
+    Dim RoofLoCoordsY() As Single
+    Dim RoofHiCoordsX() As Single
+    Dim RoofHiCoordsY() As Single
+    Dim NumBands As Integer
     Dim TitleWasChanged As Boolean
     Dim LabelsChanged As Boolean
     Dim XminDist As Single

@@ -12,17 +12,24 @@ Partial Public Class ContMap
     Dim ColorsInt() As Integer
     Dim SymbolSym() As Single
     Dim Line_Draw As Boolean
+    Dim Line9 As Integer
+    Dim Line11 As Integer
     Dim Undotext_symbol() As String
     Dim Line_AL1() As Integer
     Dim Line_AL2() As Integer
     Dim Undotext31() As Single
     Dim Undotext41() As Single
+    Dim BoxLineWidth As Single
     Dim LineWidth As Single = 1
     Dim D1() As Double
     Dim D2() As Double
+    Dim BoxLineStyle As System.Drawing.Drawing2D.DashStyle
     Dim LineStyle As System.Drawing.Drawing2D.DashStyle
     Dim STR2() As String
+    Dim LineHatch() As System.Drawing.Drawing2D.HatchStyle
     Dim Color_Lines() As System.Drawing.Color
+    Dim UndoSym1(0) As Boolean
+    Dim DrawLine1_Active() As Boolean
     Dim UndoText_Visible() As Boolean
     Dim UndoLine_Color As Boolean
     Dim Text_line() As String
@@ -38,12 +45,17 @@ Partial Public Class ContMap
     Dim undosymbol5() As Boolean
     Dim undosymbol3() As System.Drawing.Color
     Dim UndoSymbol32() As Single
+    Dim Global_Color As System.Drawing.Color
     Dim Undo2CSym() As Single
     Dim UndoSymbolY() As Single
     Dim UndoSymbolX() As Single
+    Dim ScaleSymbol As Integer
+    Dim UndoAction() As String
+    Dim LastLine As Integer
     Dim Mess1 As String
     Dim Undotext51() As Single
     Dim Undotext52() As Single
+    Dim RectTool() As Steema.TeeChart.Tools.RectangleTool
     Dim Undo2XA() As Single
     Dim Undo2XB() As Single
 
@@ -185,43 +197,43 @@ Erase1:
 
 
         CompactObjects()
-        ' Nothing is recorded, so Undo is disabled and UndoIndex is kept at 0.
-        If UndoIndex <= 0 Then
+        ' Nothing is recorded, so Undo is disabled and LastLine is kept at 0.
+        If LastLine <= 0 Then
             Me.UndoDrawToolStripMenuItem.Enabled = False
-            UndoIndex = 0
+            LastLine = 0
             Exit Sub
         End If
 
-        ' Walk UndoIndex back past undo entries whose text box is already inactive, so one click
+        ' Walk LastLine back past undo entries whose text box is already inactive, so one click
         ' removes something still on the chart. Reaching 0 disables Undo and stops the walk.
-        Do While (UndoShape(UndoIndex) = "UndoText" And CurrText(UndoText).Active = False)
-            UndoIndex = UndoIndex - 1
-            If UndoIndex <= 0 Then
+        Do While (UndoAction(LastLine) = "UndoText" And CurrText(UndoText).Active = False)
+            LastLine = LastLine - 1
+            If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
-                UndoIndex = 0
+                LastLine = 0
                 Exit Do
             End If
         Loop
         ' Skip line entries whose line is already inactive, the same way as for text.
-        Do While (UndoShape(UndoIndex) = "UndoLine" And CurrShapeDeleted(UndoLine) = False)
-            UndoIndex = UndoIndex - 1
-            If UndoIndex <= 0 Then
+        Do While (UndoAction(LastLine) = "UndoLine" And CurrShapeDeleted(UndoLine) = False)
+            LastLine = LastLine - 1
+            If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
-                UndoIndex = 0
+                LastLine = 0
                 Exit Do
             End If
         Loop
-        ' Skip symbol entries already hidden through SymbolVisible.
-        Do While (UndoShape(UndoIndex) = "UndoSymbol" And SymbolVisible(UndoSymbol) = False)
-            UndoIndex = UndoIndex - 1
-            If UndoIndex <= 0 Then
+        ' Skip symbol entries already hidden through UndoSym1.
+        Do While (UndoAction(LastLine) = "UndoSymbol" And UndoSym1(ScaleSymbol) = False)
+            LastLine = LastLine - 1
+            If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
-                UndoIndex = 0
+                LastLine = 0
                 Exit Do
             End If
         Loop
 
-        If UndoShape(UndoIndex) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
+        If UndoAction(LastLine) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
             ' Resync UndoLine with the tool's real line count, so UndoLine - 1 always addresses the
             ' last line in DrawLine1.Lines.
             If UndoLine <> DrawLine1.Lines.Count Then UndoLine = DrawLine1.Lines.Count
@@ -230,7 +242,7 @@ Erase1:
             RedoLine = DrawLine1.Selected
             DrawLine1.DeleteSelected()
             UndoLine = UndoLine - 1
-            UndoIndex = UndoIndex - 1
+            LastLine = LastLine - 1
             Mess1 = "UndoLine"
             ToolStripMenuItem11.Enabled = True
             ' Shrink the per-line arrays to the new count and keep the earlier entries. For
@@ -243,20 +255,20 @@ Erase1:
             ReDim Preserve D1(UndoLine)
             ReDim Preserve D2(UndoLine)
             ReDim Preserve CurrShapeDeleted(UndoLine)
-            If UndoIndex <= 0 Then
+            If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
-                UndoIndex = 0
+                LastLine = 0
             End If
             TChart1.Refresh()
             ' Only one drawn item is undone per call.
             Exit Sub
         End If
         ' Text boxes are numbered from 1 by UndoText, so CurrText(0) is never removed here.
-        If UndoShape(UndoIndex) = "UndoText" And UndoText > 0 Then 'UndoText is the text no.
-            If UndoShape(UndoIndex) = "UndoText" And CurrText.Length > 0 Then
+        If UndoAction(LastLine) = "UndoText" And UndoText > 0 Then 'UndoText is the text no.
+            If UndoAction(LastLine) = "UndoText" And CurrText.Length > 0 Then
                 ' UndoText is lowered first, so UndoText + 1 below is the text box being removed.
                 UndoText = UndoText - 1
-                UndoIndex = UndoIndex - 1
+                LastLine = LastLine - 1
                 ' End the edit before the annotation is deactivated; it stays on the chart for Redo.
                 CType(CurrText(UndoText + 1), Annotation).EndEdit()
                 CurrText(UndoText + 1).Active = False
@@ -276,92 +288,92 @@ Erase1:
                 ReDim Preserve Undotext52(UndoText)
                 ReDim Preserve Undotext52(UndoText)
                 ReDim Preserve UndoText_Visible(UndoText)
-                If UndoIndex <= 0 Then
+                If LastLine <= 0 Then
                     Me.UndoDrawToolStripMenuItem.Enabled = False
-                    UndoIndex = 0
+                    LastLine = 0
                 End If
                 TChart1.Refresh()
                 Exit Sub
             End If
         End If
 
-        If UndoShape(UndoIndex) = "UndoSymbol" And UndoSymbol > 0 Then
+        If UndoAction(LastLine) = "UndoSymbol" And ScaleSymbol > 0 Then
             Mess1 = "UndoSymbol"
             ToolStripMenuItem11.Enabled = True
             ' Hide the symbol before its slot is dropped by the ReDim calls below.
-            SymbolVisible(UndoSymbol) = False
-            UndoSymbol = UndoSymbol - 1
-            UndoIndex = UndoIndex - 1
-            ReDim Preserve UndoSymbolY(UndoSymbol)
-            ReDim Preserve UndoSymbolX(UndoSymbol)
-            ReDim Preserve Undo2XA(UndoSymbol)
-            ReDim Preserve Undo2XB(UndoSymbol)
-            ReDim Preserve Undo2CSym(UndoSymbol)
+            UndoSym1(ScaleSymbol) = False
+            ScaleSymbol = ScaleSymbol - 1
+            LastLine = LastLine - 1
+            ReDim Preserve UndoSymbolY(ScaleSymbol)
+            ReDim Preserve UndoSymbolX(ScaleSymbol)
+            ReDim Preserve Undo2XA(ScaleSymbol)
+            ReDim Preserve Undo2XB(ScaleSymbol)
+            ReDim Preserve Undo2CSym(ScaleSymbol)
 
-            ReDim Preserve undosymbol2(UndoSymbol)
-            ReDim Preserve undosymbol3(UndoSymbol)
-            ReDim Preserve undosymbol4(UndoSymbol)
-            ReDim Preserve undosymbol5(UndoSymbol)
-            ReDim Preserve undosymbol6(UndoSymbol)
-            ReDim Preserve UndoSym_Visible(UndoSymbol)
-            ReDim Preserve SymbolVisible(UndoSymbol)
-            ReDim Preserve UndoSymbol32(UndoSymbol)
-            If UndoIndex <= 0 Then
+            ReDim Preserve undosymbol2(ScaleSymbol)
+            ReDim Preserve undosymbol3(ScaleSymbol)
+            ReDim Preserve undosymbol4(ScaleSymbol)
+            ReDim Preserve undosymbol5(ScaleSymbol)
+            ReDim Preserve undosymbol6(ScaleSymbol)
+            ReDim Preserve UndoSym_Visible(ScaleSymbol)
+            ReDim Preserve UndoSym1(ScaleSymbol)
+            ReDim Preserve UndoSymbol32(ScaleSymbol)
+            If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
-                UndoIndex = 0
+                LastLine = 0
             End If
             TChart1.Refresh()
             Exit Sub
         End If
-        ' No branch matched, so UndoIndex stays as it is.
+        ' No branch matched, so LastLine stays as it is.
         Exit Sub
 ErrorPart:
     End Sub
 
     Private Sub UndoDelete()
         On Error GoTo ErrorPart
-        ' This removes the newest item only. UndoIndex is then set to 0 and both undo controls are
+        ' This removes the newest item only. LastLine is then set to 0 and both undo controls are
         ' disabled, so no further undo is possible afterwards.
-        If UndoShape(UndoIndex) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
-            ' UndoLine is clamped only when it exceeds the line count. A smaller value is left as it
+        If UndoAction(LastLine) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
+            ' Line11 is clamped only when it exceeds the line count. A smaller value is left as it
             ' is.
-            If UndoLine > DrawLine1.Lines.Count Then UndoLine = DrawLine1.Lines.Count
-            DrawLine1.Lines.Remove(DrawLine1.Lines(UndoLine - 1))
-            UndoLine = UndoLine - 1
+            If Line11 > DrawLine1.Lines.Count Then Line11 = DrawLine1.Lines.Count
+            DrawLine1.Lines.Remove(DrawLine1.Lines(Line11 - 1))
+            Line11 = Line11 - 1
             Mess1 = "UndoLine"
 
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
-            UndoIndex = 0
+            LastLine = 0
             TChart1.Refresh()
             Exit Sub
         End If
 
-        If UndoShape(UndoIndex) = "UndoText" And UndoText > 0 Then
-            ' Here CurrText(UndoText) is used before UndoText is lowered, unlike in Undo1.
-            CType(CurrText(UndoText), Annotation).EndEdit()
-            CurrText(UndoText).Active = False
-            CurrText(UndoText).Dispose()
-            UndoText = UndoText - 1
+        If UndoAction(LastLine) = "UndoText" And Line9 > 0 Then
+            ' Here RectTool(Line9) is used before Line9 is lowered, unlike in Undo1.
+            CType(RectTool(Line9), Annotation).EndEdit()
+            RectTool(Line9).Active = False
+            RectTool(Line9).Dispose()
+            Line9 = Line9 - 1
             Mess1 = "UndoText"
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
-            UndoIndex = 0
+            LastLine = 0
             TChart1.Refresh()
             Exit Sub
         End If
-        If UndoShape(UndoIndex) = "UndoSymbol" And UndoSymbol > 0 Then
-            ' The symbol is only hidden. UndoSymbol and the symbol arrays keep their size.
-            SymbolVisible(UndoSymbol) = False
+        If UndoAction(LastLine) = "UndoSymbol" And ScaleSymbol > 0 Then
+            ' The symbol is only hidden. ScaleSymbol and the symbol arrays keep their size.
+            UndoSym1(ScaleSymbol) = False
             Mess1 = "UndoSymbol"
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
-            UndoIndex = 0
+            LastLine = 0
             TChart1.Refresh()
             Exit Sub
         End If
         ' With no text, line or symbol counted, both undo controls are disabled.
-        If UndoText = 0 And UndoLine = 0 And UndoSymbol = 0 Then
+        If Line9 = 0 And Line11 = 0 And ScaleSymbol = 0 Then
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
         End If

@@ -7,6 +7,7 @@ Partial Public Class ContMap
     Dim SampleNo As Integer
     Dim ModSym2() As Single
     Dim SampAx() As String
+    Dim PrevDraws As Integer
     Dim RockAx() As String
     Dim NewContBox As Boolean
     Dim ChangeFont As Boolean
@@ -65,6 +66,7 @@ Partial Public Class ContMap
     Dim TextFontItalic As Boolean
     Dim TextFontUnderline As Boolean
     Dim SymbStrike As Single
+    Dim DrawColor As System.Drawing.Color
     Dim TextColor As System.Drawing.Color = System.Drawing.Color.Black
     Dim XvalueAx() As Single
     Dim GlobFirst As Integer
@@ -382,7 +384,7 @@ Handler:
         ' 1.
         RockSym = 0
         SymTotal = 0
-        UndoSymbol = 0
+        ScaleSymbol = 0
         NumPoly = 0
         UndoText = 0
         SelSym = 0
@@ -398,7 +400,7 @@ Handler:
 
         DrawLine1.EnableDraw = False
 
-        UndoIndex = 0
+        LastLine = 0
         TChart1.Draw()
 
         Exit Sub

@@ -19,6 +19,8 @@ Partial Public Class ContMap
     Dim SymbDescription1() As String
     Dim RockSymbDesc() As String
     Dim BoxCount As Integer
+    Dim LineW1 As Single
+    Dim LineS1 As System.Drawing.Drawing2D.DashStyle
     Dim UndoClick1 As Boolean
     Dim SymbLColor() As Color
     Dim xoff1 As Single
