@@ -97,9 +97,9 @@ Partial Public Class ContMap
 
 #Region "CompactObjects"
     ''' <summary>
-    ''' Removes entries whose flag is False from four parallel array groups (drawn lines, text
-    ''' labels, Sym2 symbols, contour boxes) and shrinks each group to its live count. Entries use
-    ''' indexes 1 to the total, and slot 0 is never touched. Any runtime error jumps to Handler and exits
+    ''' Removes entries whose flag is False from four array groups (drawn lines, text labels,
+    ''' Sym2 symbols, contour boxes) and shrinks each group to its live count. Entries use indexes 1
+    ''' to the total, and slot 0 is never touched. Any runtime error jumps to Handler and exits
     ''' silently, so compaction can stop part-way.
     ''' </summary>
     Public Sub CompactObjects()
