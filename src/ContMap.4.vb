@@ -377,6 +377,8 @@ ErrHand:
         LabelsChanged = False
         TitleWasChanged = False
         DrawLine1.EnableDraw = False
+        ' Picking lines is the select button's mode; in the others a press draws.
+        DrawLine1.EnableSelect = False
     End Sub
     ''' <summary>
     ''' Fills CI(1) to CI(CountLevels) from ColSet1 according to each level's colour code. CI(0) is
