@@ -185,17 +185,17 @@ L0:
         Dim BoxBrush As HatchBrush
         Dim BoxRegion As System.Drawing.Region
 
-        For i = 1 To ContDrawTextNObj
-            If ContTextPar(i) Then
-                g.Font.Name = ContTextFontName(i)
-                g.Font.Size = CInt(ContTextFontSize(i))
-                g.Font.Italic = ContTextFontItalic(i)
-                g.Font.Bold = ContTextFontBold(i)
+        For i = 1 To ScaleSymbol
+            If UndoSym1(i) Then
+                g.Font.Name = CompFont(i)
+                g.Font.Size = CInt(CompTextSize(i))
+                g.Font.Italic = CompItalic(i)
+                g.Font.Bold = CompBold(i)
                 g.Font.Underline = ContTextFontUnderline(i)
-                g.Font.Color = ContTextFontColor(i)
+                g.Font.Color = CompObjectColor(i)
                 Dim LineHeight, CharWidth, CharHeight, RotWidth, RotHeight, RotWidth1, RotHeight1, AngleRad, NormalRad As Single
-                Dim TextFamily As New FontFamily(ContTextFontName(i))
-                Dim TextFont As New System.Drawing.Font(TextFamily, ContTextFontSize(i), FontStyle.Regular, GraphicsUnit.Pixel)
+                Dim TextFamily As New FontFamily(CompFont(i))
+                Dim TextFont As New System.Drawing.Font(TextFamily, CompTextSize(i), FontStyle.Regular, GraphicsUnit.Pixel)
                 Dim TextOrigin As New PointF(10.0F, 10.0F)
                 Dim LineSpacing As Integer = CInt(TextFamily.GetLineSpacing(g.Font.Style) * g.Font.Size / TextFamily.GetEmHeight(g.Font.Style))
                 Dim Descent As Integer = CInt(TextFamily.GetCellDescent(g.Font.Style) * g.Font.Size / TextFamily.GetEmHeight(g.Font.Style))
@@ -206,8 +206,8 @@ L0:
                 ' Each text item is drawn as one character whose code is SymbString(i). For
                 ' example, 65 gives "A".
                 CharWidth = g.TextWidth(CStr(Chr(CInt(SymbString(i)))))
-                Dim TextAngle As Double = ContTextAngle(i)
-                ' The angle is negated, matching the -ContTextAngle passed to RotateLabel.
+                Dim TextAngle As Double = CompRound(i)
+                ' The angle is negated, matching the -CompRound passed to RotateLabel.
                 ' NormalRad is the direction at right angles to the text.
                 AngleRad = -TextAngle * 3.1415926 / 180.0
                 NormalRad = 1.5707963 - AngleRad
@@ -246,7 +246,7 @@ L0:
                 ReDim Preserve ValYOrd(i)
                 ValXOrd(i) = XPos
                 ValYOrd(i) = YPos
-                g.RotateLabel(Convert.ToInt32(XPos), Convert.ToInt32(YPos), CStr(Chr(CInt(SymbString(i)))), -ContTextAngle(i))
+                g.RotateLabel(Convert.ToInt32(XPos), Convert.ToInt32(YPos), CStr(Chr(CInt(SymbString(i)))), -CompRound(i))
             End If
         Next
 
@@ -420,10 +420,10 @@ L0:
                         DrawLine1.DeleteSelected()
                         UndoDrawToolStripMenuItem.Enabled = False
                         ' In the 2D views each branch marks its entry false, calls CompactObjects,
-                        ' and then lowers ContDrawingNObj.
-                        ContLinePar(SelectedObjIndex) = False
+                        ' and then lowers LastLine.
+                        CurrShapeDeleted(SelectedObjIndex) = False
                         CompactObjects()
-                        ContDrawingNObj = ContDrawingNObj - 1
+                        LastLine = LastLine - 1
                         ContLineSelected = False
                     End If
                     If ContPolySelected Then
@@ -437,7 +437,7 @@ L0:
                         ContPolySelected = False
                         ContPolyPar(SelectedObjIndex) = False
                         CompactObjects()
-                        ContDrawingNObj = ContDrawingNObj - 1
+                        LastLine = LastLine - 1
                         ContPolySelected = False
                     End If
                     ' An active DrawLine7 means a text item is selected, and deactivating it also
@@ -445,16 +445,16 @@ L0:
                     If DrawLine7.Active Then
                         DrawLine7.Active = False
                         UndoDrawToolStripMenuItem.Enabled = False
-                        ContTextPar(SelectedObjIndex) = False
+                        UndoSym1(SelectedObjIndex) = False
                         CompactObjects()
-                        ContDrawingNObj = ContDrawingNObj - 1
+                        LastLine = LastLine - 1
                     End If
                 Else
                     ' In the 3D views only lines can be deleted, and no flag arrays are updated.
                     If ContLineSelected Then
                         DrawLine1.DeleteSelected()
                         UndoDrawToolStripMenuItem.Enabled = False
-                        ContDrawingNObj = ContDrawingNObj - 1
+                        LastLine = LastLine - 1
                         ContLineSelected = False
                     End If
                 End If

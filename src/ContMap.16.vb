@@ -117,7 +117,7 @@ Partial Public Class ContMap
         Filledboxdownflag = False
         CustomRectangleFlag = False
         StrikeFlag = False
-        SymbolDrawFlag = False
+        ModifySymb2 = False
 
         DrillLineNum = 0
         ColorLineNum = 0
@@ -678,16 +678,18 @@ Line0:
             Cancel1 = 0
         Else
             UnDoStatus()
-            SymbolDrawFlag = True
+            ' A click on the map then places the strike symbol (TChart1_MouseDown): its pattern
+            ' character, turned by the direction, in the symbol font at the chosen size.
+            ModifySymb2 = True
 
             StrikeFlag = True
-            StrikeDirection = GlobStrikeVal
-            StrikePattern = GlobStrikePat
+            SymbStrike = GlobStrikeVal
+            SymbSelected = GlobStrikePat
 
             ' Strike symbols are stored under the name "DrillSymbol", which GetNumberPats compares
             ' when it finds the distinct patterns.
-            StringArray = "DrillSymbol"
-            StringSize = GlobStrikeSize
+            TextFont = "DrillSymbol"
+            TextFontSize = GlobStrikeSize
             StrikeTextLabel = True
             StrikeLabelValue = False
             StrikeVisible = False

@@ -21,7 +21,7 @@ Partial Public Class ContMap
     Dim FillArea As Boolean
     Dim TitleStr As String
     Dim Xlow() As Double
-    Dim FillCol As Color
+    Dim FillCol As Color = Color.Black
     Dim RoofLoCoordsX() As Single
     Dim RoofLoCoordsY() As Single
     Dim RoofHiCoordsX() As Single
@@ -396,9 +396,14 @@ ErrHand:
     ''' on DrawLine1.
     ''' </summary>
     Public Sub UnDoStatus()
-        PointerTool = False
-        LineTool = False
-        RectangleTool = False
+        UndoClick1 = False
+        Line_Draw = False
+        BoxDraw = False
+        InsCircle = False
+        Filledboxdownflag = False
+        FilledellipsedownFlag = False
+        TextGraph = False
+        ModifySymb2 = False
         DrawLine7.Active = False
         Rotate1.Active = False
         ResetView = False
@@ -422,6 +427,8 @@ ErrHand:
         LabelsChanged = False
         TitleWasChanged = False
         DrawLine1.EnableDraw = False
+        ' Picking lines is the select button's mode; in the others a press draws.
+        DrawLine1.EnableSelect = False
     End Sub
     ''' <summary>
     ''' Fills CI(1) to CI(CountLevels) from ColSet1 according to each level's colour code. CI(0) is
@@ -471,8 +478,9 @@ ErrHand:
     Private Sub ContMap_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
     End Sub
     ''' <summary>
-    ''' Redraws the band template on DrawLine5 after clearing its old lines. Lines are drawn only
-    ''' when DepBand is "XY Plot", using the Roof coordinate arrays at indices 1 to NumBands.
+    ''' Redraws the template read by Open Template on DrawLine5 after clearing its old lines. Lines
+    ''' are drawn only when GraphType is "XY Plot", one from (TemplateX, TrueResPolyx) to
+    ''' (TemplateY, TrueResPolyy) for each of the indices 1 to TotalTX.
     ''' </summary>
     Public Sub PlotTemplate()
         Dim TemplateLines() As DrawLineItem
@@ -488,13 +496,13 @@ ErrHand:
 
         DrawLine5.Pen.Style = System.Drawing.Drawing2D.DashStyle.Solid
         Dim X1 As Single, X2 As Single, Y1 As Single, Y2 As Single, i As Integer
-        If DepBand = "XY Plot" Then
-            For i = 1 To NumBands
+        If GraphType = "XY Plot" Then
+            For i = 1 To TotalTX
                 ReDim Preserve TemplateLines(i)
-                X1 = RoofLoCoordsX(i)
-                X2 = RoofHiCoordsX(i)
-                Y1 = RoofLoCoordsY(i)
-                Y2 = RoofHiCoordsY(i)
+                X1 = TemplateX(i)
+                X2 = TrueResPolyx(i)
+                Y1 = TemplateY(i)
+                Y2 = TrueResPolyy(i)
                 Dim x11, Y11, x22, Y22 As Single
                 x11 = X1
                 Y11 = X2

@@ -28,7 +28,7 @@ Partial Public Class ContMap
     Dim STR2() As String
     Dim LineHatch() As System.Drawing.Drawing2D.HatchStyle
     Dim Color_Lines() As System.Drawing.Color
-    Dim UndoSym1() As Boolean
+    Dim UndoSym1(0) As Boolean
     Dim DrawLine1_Active() As Boolean
     Dim UndoText_Visible() As Boolean
     Dim UndoLine_Color As Boolean
@@ -127,7 +127,7 @@ Erase1:
         ' chart.
         Line_Draw = True
         DrawLine1.Active = True
-        DrawLine1.Pen.Color = Global_Color
+        DrawLine1.Pen.Color = LineColor
         DrawLine1.Pen.Width = 1
         DrawLine1.Style = DrawLineStyle.Line
         DrawLine1.EnableDraw = True
@@ -145,7 +145,7 @@ Erase1:
     End Sub
     Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs) Handles ToolStripButton4.Click
         ' Seed the dialog with the current box width so it opens with the last setting.
-        LineWidth1 = BoxLineWidth
+        LineWidth1 = LineWidth
         boxoptions1.ShowDialog()
 
 
@@ -155,15 +155,15 @@ Erase1:
             Cancel1 = 0
             Exit Sub
         End If
-        BoxLineWidth = LineWidth1
-        BoxLineStyle = LineStyle1
+        LineWidth = LineWidth1
+        LineStyle = LineStyle1
 
         'Note: LineStyle1 is used because custom dash style assigned to it through boxoptions1
         BoxDraw1()
 
     End Sub
     Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs) Handles ToolStripButton5.Click
-        LineWidth1 = BoxLineWidth
+        LineWidth1 = LineWidth
         boxoptions1.ShowDialog()
 
 
@@ -173,8 +173,8 @@ Erase1:
             Cancel1 = 0
             Exit Sub
         End If
-        BoxLineWidth = LineWidth1
-        BoxLineStyle = LineStyle1
+        LineWidth = LineWidth1
+        LineStyle = LineStyle1
 
         'Note: LineStyle1 is used because custom dash style assigned to it through boxoptions1
         LineDraw1()
@@ -206,7 +206,7 @@ Erase1:
 
         ' Walk LastLine back past undo entries whose text box is already inactive, so one click
         ' removes something still on the chart. Reaching 0 disables Undo and stops the walk.
-        Do While (UndoAction(LastLine) = "UndoText" And RectTool(Line9).Active = False)
+        Do While (UndoAction(LastLine) = "UndoText" And CurrText(UndoText).Active = False)
             LastLine = LastLine - 1
             If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
@@ -215,7 +215,7 @@ Erase1:
             End If
         Loop
         ' Skip line entries whose line is already inactive, the same way as for text.
-        Do While (UndoAction(LastLine) = "UndoLine" And DrawLine1_Active(Line11) = False)
+        Do While (UndoAction(LastLine) = "UndoLine" And CurrShapeDeleted(UndoLine) = False)
             LastLine = LastLine - 1
             If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
@@ -234,27 +234,27 @@ Erase1:
         Loop
 
         If UndoAction(LastLine) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
-            ' Resync Line11 with the tool's real line count, so Line11 - 1 always addresses the
+            ' Resync UndoLine with the tool's real line count, so UndoLine - 1 always addresses the
             ' last line in DrawLine1.Lines.
-            If Line11 <> DrawLine1.Lines.Count Then Line11 = DrawLine1.Lines.Count
-            DrawLine1.Selected = DrawLine1.Lines(Line11 - 1)
+            If UndoLine <> DrawLine1.Lines.Count Then UndoLine = DrawLine1.Lines.Count
+            DrawLine1.Selected = DrawLine1.Lines(UndoLine - 1)
+            ' The removed line is kept so that Redo can put it back.
+            RedoLine = DrawLine1.Selected
             DrawLine1.DeleteSelected()
-            Line11 = Line11 - 1
+            UndoLine = UndoLine - 1
             LastLine = LastLine - 1
             Mess1 = "UndoLine"
+            ToolStripMenuItem11.Enabled = True
             ' Shrink the per-line arrays to the new count and keep the earlier entries. For
-            ' example, with 3 lines, Line11 becomes 2 and each array's upper bound becomes 2.
-            ReDim Preserve ObjLineStyle(Line11)
-            ReDim Preserve STR2(Line11)
-            ReDim Preserve LineHatch(Line11)
-            ReDim Preserve Color_Lines(Line11)
-            ReDim Preserve ObjLineWidth(Line11)
-            ReDim Preserve ObjLineStyle(Line11)
-            ReDim Preserve Line_AL1(Line11)
-            ReDim Preserve Line_AL2(Line11)
-            ReDim Preserve D1(Line11)
-            ReDim Preserve D2(Line11)
-            ReDim Preserve DrawLine1_Active(Line11)
+            ' example, with 3 lines, UndoLine becomes 2 and each array's upper bound becomes 2.
+            ' The drawing record (ShapeName, ShapeWidth, LineStyles ...) keeps its entries for Redo.
+            ReDim Preserve STR2(UndoLine)
+            ReDim Preserve Color_Lines(UndoLine)
+            ReDim Preserve Line_AL1(UndoLine)
+            ReDim Preserve Line_AL2(UndoLine)
+            ReDim Preserve D1(UndoLine)
+            ReDim Preserve D2(UndoLine)
+            ReDim Preserve CurrShapeDeleted(UndoLine)
             If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
                 LastLine = 0
@@ -263,31 +263,31 @@ Erase1:
             ' Only one drawn item is undone per call.
             Exit Sub
         End If
-        ' Text boxes are numbered from 1 by Line9, so RectTool(0) is never removed here.
-        If UndoAction(LastLine) = "UndoText" And Line9 > 0 Then 'Line9 is the text no.
-            If UndoAction(LastLine) = "UndoText" And RectTool.Length > 0 Then
-                ' Line9 is lowered first, so Line9 + 1 below is the text box being removed.
-                Line9 = Line9 - 1
+        ' Text boxes are numbered from 1 by UndoText, so CurrText(0) is never removed here.
+        If UndoAction(LastLine) = "UndoText" And UndoText > 0 Then 'UndoText is the text no.
+            If UndoAction(LastLine) = "UndoText" And CurrText.Length > 0 Then
+                ' UndoText is lowered first, so UndoText + 1 below is the text box being removed.
+                UndoText = UndoText - 1
                 LastLine = LastLine - 1
-                ' End the edit before the annotation is deactivated and disposed.
-                CType(RectTool(Line9 + 1), Annotation).EndEdit()
-                RectTool(Line9 + 1).Active = False
-                RectTool(Line9 + 1).Dispose()
+                ' End the edit before the annotation is deactivated; it stays on the chart for Redo.
+                CType(CurrText(UndoText + 1), Annotation).EndEdit()
+                CurrText(UndoText + 1).Active = False
                 Mess1 = "UndoText"
+                ToolStripMenuItem11.Enabled = True
                 ' Shrink the per-text arrays to the new text count.
-                ReDim Preserve TextColor_ArrowSize(Line9)
-                ReDim Preserve Text_line(Line9)
-                ReDim Preserve Text_Angle3(Line9)
-                ReDim Preserve Undotxt(Line9)
-                ReDim Preserve Undotext6(Line9)
-                ReDim Preserve undotext7(Line9)
-                ReDim Preserve Undotext_symbol(Line9)
-                ReDim Preserve Undotext31(Line9)
-                ReDim Preserve Undotext41(Line9)
-                ReDim Preserve Undotext51(Line9)
-                ReDim Preserve Undotext52(Line9)
-                ReDim Preserve Undotext52(Line9)
-                ReDim Preserve UndoText_Visible(Line9)
+                ReDim Preserve TextColor_ArrowSize(UndoText)
+                ReDim Preserve Text_line(UndoText)
+                ReDim Preserve Text_Angle3(UndoText)
+                ReDim Preserve Undotxt(UndoText)
+                ReDim Preserve Undotext6(UndoText)
+                ReDim Preserve undotext7(UndoText)
+                ReDim Preserve Undotext_symbol(UndoText)
+                ReDim Preserve Undotext31(UndoText)
+                ReDim Preserve Undotext41(UndoText)
+                ReDim Preserve Undotext51(UndoText)
+                ReDim Preserve Undotext52(UndoText)
+                ReDim Preserve Undotext52(UndoText)
+                ReDim Preserve UndoText_Visible(UndoText)
                 If LastLine <= 0 Then
                     Me.UndoDrawToolStripMenuItem.Enabled = False
                     LastLine = 0
@@ -299,6 +299,7 @@ Erase1:
 
         If UndoAction(LastLine) = "UndoSymbol" And ScaleSymbol > 0 Then
             Mess1 = "UndoSymbol"
+            ToolStripMenuItem11.Enabled = True
             ' Hide the symbol before its slot is dropped by the ReDim calls below.
             UndoSym1(ScaleSymbol) = False
             ScaleSymbol = ScaleSymbol - 1

@@ -284,16 +284,16 @@ ManualError:
 
     Private Sub BoxDraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BoxDraToolStripMenuItem.Click
         ' The dialog starts from the last accepted width.
-        LineWidth1 = LineW1
+        LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         ' Cancel1 = -1 marks a cancelled dialog. It is reset to 0 so the next dialog starts clear,
-        ' and LineW1 and LineS1 keep their old values.
+        ' and LineWidth and LineStyle keep their old values.
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
+            LineWidth = LineWidth1
+            LineStyle = LineStyle1
             BoxDraw1()
         End If
 
@@ -302,14 +302,14 @@ ManualError:
     End Sub
 
     Private Sub LineDrawToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LineDrawToolStripMenuItem.Click
-        LineWidth1 = LineW1
+        LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
+            LineWidth = LineWidth1
+            LineStyle = LineStyle1
             LineDraw1()
         End If
 
@@ -336,14 +336,14 @@ ManualError:
 
 
     Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
-        LineWidth1 = LineW1
+        LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
+            LineWidth = LineWidth1
+            LineStyle = LineStyle1
             Ellipse1()
         End If
     End Sub
@@ -354,14 +354,14 @@ ManualError:
     End Sub
 
     Private Sub BoxDrawingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
-        LineWidth1 = LineW1
+        LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         Else
-            LineW1 = LineWidth1
-            LineS1 = LineStyle1
+            LineWidth = LineWidth1
+            LineStyle = LineStyle1
 
             Ellipse1()
         End If
@@ -379,6 +379,16 @@ ManualError:
         LegendScrollBar1.Active = True
         Exit Sub
 PrintFail:
+        Exit Sub
+    End Sub
+
+
+    ' Page Setup: the page settings of PrintDocument1, the document PageSetupDialog1 is set on.
+    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
+        On Error GoTo PageSetupFail
+        PageSetupDialog1.ShowDialog()
+        Exit Sub
+PageSetupFail:
         Exit Sub
     End Sub
 
