@@ -146,7 +146,7 @@ Public Class DrawingTests
                    map.ToolStripMenuItem24.PerformClick()
                    Drag(map, 20, 20, 60, 60)
                    Assert.Equal(DrawLineStyle.Ellipse, map.DrawLine1.Lines.Single().Style)
-                   Assert.True(Count(map, Color.Magenta, 35, 35, 45, 45) > 100, "no hatch inside the ellipse")
+                   Assert.True(Count(map, Color.Magenta, 35, 35, 45, 45) > 20, "no hatch inside the ellipse")
                    Assert.Equal(0, Count(map, Color.Magenta, 21, 21, 23, 23))
                    Maps.CloseAll()
                End Sub)

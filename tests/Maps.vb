@@ -18,6 +18,8 @@ Public Module Maps
     ''' <summary>Browses to the file and plots it with the given method (0-3 kriging, 4 inverse
     ''' distance); returns the map window once the grid is shown. Runs on the UI thread.</summary>
     Public Function Plot(ByVal file As String, ByVal filterIndex As Integer, Optional ByVal method As Integer = 1, Optional ByVal nodes As Integer = 20) As Contour3DMS.ContMap
+        ' A map left open by a failed test would refuse this plot.
+        CloseAll()
         Dim dialog = Contour3DMS.My.Forms.ContOpt3d
         dialog.Show()
         Ui.AnswerFile(file, filterIndex)
