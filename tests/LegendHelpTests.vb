@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 
 ''' <summary>
 ''' Symbol legends, grid statistics and the Help menu of a plotted map, tried through ContMap's

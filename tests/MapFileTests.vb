@@ -200,14 +200,17 @@ Public Class MapFileTests
     Public Sub PrintDiagramShowsThePreviewAndPageSetupItsDialog()
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
-                   Ui.Answer(Sub(f)
-                                 Assert.IsType(Of PrintPreviewDialog)(f)
-                                 f.Close()
-                             End Sub)
+                   ' Where no printer is installed, Mono puts up its own messages over the preview and
+                   ' instead of the Page Setup dialog.
+                   Dim previewed = False
+                   Ui.AnswerRest = Sub(f)
+                                       If TypeOf f Is PrintPreviewDialog Then previewed = True
+                                       f.Close()
+                                   End Sub
                    map.PrintDiagramToolStripMenuItem.PerformClick()
-                   ' Without a printer Mono answers Page Setup with a message instead of its dialog.
-                   Ui.Answer(Sub(f) f.Close())
+                   Assert.True(previewed)
                    map.ToolStripMenuItem1.PerformClick()
+                   Ui.AnswerRest = Nothing
                    Maps.CloseAll()
                End Sub)
     End Sub

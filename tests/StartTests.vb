@@ -1,5 +1,3 @@
-Imports System.Diagnostics
-
 Public Class StartTests
     Private Shared Function X(ByVal args As String) As String
         Dim p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})

@@ -10,6 +10,8 @@ Public Module Ui
     Private Host As Control
     Private Unexpected As String
     Private WaitedSince As Date
+    ''' <summary>Answers any window that comes while no answer is queued, when set.</summary>
+    Public AnswerRest As Action(Of Form)
 
     Private Sub Start()
         Dim t As New Thread(AddressOf Loop1)
@@ -42,6 +44,7 @@ Public Module Ui
         Host.Invoke(New MethodInvoker(Sub()
                                           Answers.Clear()
                                           Unexpected = Nothing
+                                          AnswerRest = Nothing
                                           WaitedSince = Date.Now
                                           Try
                                               action()
@@ -98,6 +101,8 @@ Public Module Ui
                 modal.Close()
             End Try
             WaitedSince = Date.Now
+        ElseIf AnswerRest IsNot Nothing Then
+            AnswerRest(modal)
         ElseIf (Date.Now - WaitedSince).TotalSeconds > 5 Then
             Unexpected = modal.GetType().Name & " '" & modal.Text & "'"
             modal.Close()

@@ -3,7 +3,6 @@
 ' mapping over the plot rectangle, and plain drawing of lines, ticks, labels, titles and grids.
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
-Imports System.Linq
 Imports Steema.TeeChart.Drawing
 
 Namespace Steema.TeeChart

@@ -3,7 +3,6 @@
 ' series is given x = column coordinate, y = value (height, colour), z = row coordinate; it is
 ' drawn as a plain map seen from above: X along the Bottom axis, Z along the Left axis.
 Imports System.Drawing.Imaging
-Imports System.Linq
 Imports System.Runtime.InteropServices
 Imports Steema.TeeChart.Drawing
 

@@ -1,7 +1,5 @@
 ' Stand-in for the rock classification wizard, an outside program that Contour3DMS's Help menu
 ' starts as AppPath/wrwizard.exe. It only opens a window saying what it is.
-Imports System.Drawing
-Imports System.Windows.Forms
 
 Module Wizard
     Sub Main()
