@@ -368,6 +368,7 @@ ErrorHandler2:
         'this subroutine tells the annoatations the desired default values for size and style
         'initialize the annotation subroutine
         LastClick1 = New Annotation(TChart1.Chart)
+        CurrentAnnotation = LastClick1
         ' With percent units, Left and Top are read as percentages of the chart, not pixels.
         LastClick1.PositionUnits = PositionUnits.Percent
         LastClick1.AllowEdit = False

@@ -7,9 +7,12 @@ Imports Steema.TeeChart.Tools
 ''' undo, redo, Delete All and the Delete key, as a user does them after a plot.
 ''' </summary>
 Public Class DrawingTests
-    ''' <summary>Raises a mouse event of the chart at a pixel, as the mouse does.</summary>
+    ''' <summary>Raises a mouse event of the chart at a pixel, as the mouse does: the release
+    ''' raises Click before MouseUp.</summary>
     Friend Shared Sub Mouse(ByVal map As Contour3DMS.ContMap, ByVal name As String, ByVal p As Point)
-        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+        Dim args As New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
+        If name = "OnMouseUp" Then GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {args})
+        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {args})
     End Sub
 
     ''' <summary>The pixel of a map point (x, y values of the plotted hill, 0 to 100).</summary>

@@ -209,9 +209,9 @@ Public Class FormatTests
                    map.TChart1.Draw()
                    Dim a = map.TChart1.Axes.Bottom, y = map.Contour1.CalcYPosValue(map.TChart1.Axes.Left.Minimum) + 10
                    Dim min = a.Minimum
-                   Raise(map.TChart1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 400, y, 0))
-                   Raise(map.TChart1, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 1, 300, y, 0))
-                   Raise(map.TChart1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 300, y, 0))
+                   DrawingTests.Mouse(map, "OnMouseDown", New Point(400, y))
+                   DrawingTests.Mouse(map, "OnMouseMove", New Point(300, y))
+                   DrawingTests.Mouse(map, "OnMouseUp", New Point(300, y))
                    Assert.True(a.Minimum > min + 1, "axis not scrolled")
                    Maps.CloseAll()
                End Sub)

@@ -13,7 +13,7 @@ Public Class MapViewTests
 
     ' Raises a mouse event (OnMouseDown, OnMouseMove, OnMouseUp) on the chart, as a real mouse does.
     Private Shared Sub Mouse(ByVal map As Contour3DMS.ContMap, ByVal name As String, ByVal x As Integer, ByVal y As Integer)
-        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        DrawingTests.Mouse(map, name, New Point(x, y))
     End Sub
 
     ' Types the text into the toolbar or menu text box and presses Enter.
@@ -153,6 +153,9 @@ Public Class MapViewTests
                        Enter(map.ToolStripTextBox2, number)
                        Assert.StartsWith("Point " & Kriging.nk & vbCrLf, callout().Text)
                    Next
+                   ' A click on the chart hides the callout.
+                   DrawingTests.ClickAt(map, 40, 50)
+                   Assert.Null(callout())
                End Sub)
     End Sub
 
