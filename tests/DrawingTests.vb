@@ -174,6 +174,27 @@ Public Class DrawingTests
     End Sub
 
     <Fact>
+    Public Sub KeysTypedOnTheScreenGoIntoThePlacedTextNotToTheMenus()
+        Dim map As Contour3DMS.ContMap = Nothing
+        Dim keys As Process = Nothing
+        Ui.Run(Sub()
+                   map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
+                   map.ToolStripButton1.PerformClick()
+                   Dim p = map.TChart1.PointToScreen(Pixel(map, 40, 50))
+                   ' The keys reach the chart through the message loop, as a user's do; the
+                   ' mnemonics of the menus are F, E, O and H.
+                   keys = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1 sleep 1 key shift+h o l e space e f Return mousemove restore") With {.UseShellExecute = False})
+               End Sub)
+        keys.WaitForExit()
+        Threading.Thread.Sleep(1000)
+        Ui.Run(Sub()
+                   Assert.Equal("Hole ef", Texts(map).Single().Text)
+                   Assert.DoesNotContain(map.MenuStrip1.Items.OfType(Of ToolStripMenuItem)(), Function(m) m.DropDown.Visible)
+                   Maps.CloseAll()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SymbolToolPlacesTheChosenCharacterWhereClicked()
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)

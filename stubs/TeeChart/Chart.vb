@@ -234,6 +234,17 @@ Public Class TChart
         MyBase.OnKeyDown(e)
     End Sub
 
+    ' While an annotation is edited, typed characters, Enter, Esc and Backspace are the chart's
+    ' own; otherwise the form keeps its keys (menu mnemonics, Enter).
+    Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+        Return Chart.Editing IsNot Nothing OrElse MyBase.IsInputChar(charCode)
+    End Function
+
+    Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
+        If Chart.Editing IsNot Nothing AndAlso (keyData = Keys.Enter OrElse keyData = Keys.Escape OrElse keyData = Keys.Back) Then Return True
+        Return MyBase.IsInputKey(keyData)
+    End Function
+
     Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
         If Chart.Editing IsNot Nothing Then
             Chart.Editing.EditKey(e.KeyChar)
