@@ -72,6 +72,26 @@ Public Class PlotTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AutomaticContourLevelsSpanTheGridAndChosenOnesAreDrawn()
+        Ui.Run(Sub()
+                   Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
+                   Assert.Equal(Kriging.ContLevels + 1, map.Contour1.Levels.Count)
+                   Assert.Equal(Kriging.ZCoord3D.Min(), map.Contour1.Levels.First().UpToValue, 1)
+                   Assert.Equal(Kriging.ZCoord3D.Max(), map.Contour1.Levels.Last().UpToValue, 1)
+                   ' The options dialog starts from the choices kept in Kriging.
+                   Kriging.UseAutoCont = False
+                   Kriging.ContMin = 40
+                   Kriging.ContMax = 90
+                   Kriging.ContLevels = 5
+                   map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
+                   Kriging.UseAutoCont = True
+                   Kriging.ContLevels = 10
+                   Assert.Equal({40.0, 50, 60, 70, 80}, map.Contour1.Levels.Take(5).Select(Function(l) l.UpToValue))
+                   Maps.CloseAll()
+               End Sub)
+    End Sub
+
     Private Shared Function PointsFile(ParamArray lines() As String) As String
         Dim file = Path.GetTempFileName()
         IO.File.WriteAllLines(file, lines)
