@@ -344,6 +344,12 @@ Partial Public Class ContMap
     Private Sub ShowGridToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowGridToolStripMenuItem.Click
         ShowGridsBool1 = Not ShowGridsBool1
         ShowGridToolStripMenuItem.Checked = ShowGridsBool1
+        TChart1.Axes.Top.Grid.Visible = ShowGridsBool1
+        TChart1.Axes.Left.Grid.Visible = ShowGridsBool1
+        TChart1.Axes.Bottom.Grid.Visible = ShowGridsBool1
+        TChart1.Axes.Right.Grid.Visible = ShowGridsBool1
+        TChart1.Axes.Depth.Grid.Visible = ShowGridsBool1
+        TChart1.Axes.DepthTop.Grid.Visible = ShowGridsBool1
         InitActiveSeries()
     End Sub
 

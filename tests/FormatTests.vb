@@ -86,6 +86,11 @@ Public Class FormatTests
                    Assert.True(map.TChart1.Axes.Bottom.Grid.Visible And map.TChart1.Axes.Left.Grid.Visible)
                    map.ShowGridToolStripMenuItem.PerformClick()
                    Assert.False(map.TChart1.Axes.Bottom.Grid.Visible Or map.TChart1.Axes.Left.Grid.Visible)
+                   map.ColorGridToolStripMenuItem.PerformClick()
+                   map.ShowGridToolStripMenuItem.PerformClick()
+                   Assert.True(map.TChart1.Axes.Bottom.Grid.Visible And map.TChart1.Axes.Left.Grid.Visible)
+                   map.ShowGridToolStripMenuItem.PerformClick()
+                   Assert.False(map.TChart1.Axes.Bottom.Grid.Visible Or map.TChart1.Axes.Left.Grid.Visible)
                    Maps.CloseAll()
                End Sub)
     End Sub
