@@ -215,13 +215,12 @@ Errhand:
                     Return
                 End If
             Case Else
+                ContourThreadType = 1
                 i = KrigingCreate()
-                ' When the kriging object already exists (-1), this returns before
-                ' ContourThreadType is set, so the previously selected method stays in effect.
+                ' An existing kriging object (-1) is used again.
                 If i = InvDstCreateExist Then
                     Return
                 End If
-                ContourThreadType = 1
         End Select
         On Error GoTo LABEL0
         Return

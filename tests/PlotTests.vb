@@ -31,6 +31,21 @@ Public Class PlotTests
     End Sub
 
     <Fact>
+    Public Sub EachPlotOfARunGetsTheGridOfItsOwnMethod()
+        Ui.Run(Sub()
+                   Dim file = Maps.DataFile(".csv", ",")
+                   Maps.Plot(file, 3, 1)
+                   Dim kriged = Kriging.ZCoord3D.ToArray()
+                   Maps.Plot(file, 3, 4)
+                   Dim inverse = Kriging.ZCoord3D.ToArray()
+                   Maps.Plot(file, 3, 1)
+                   Assert.NotEqual(kriged, inverse)
+                   Assert.Equal(kriged, Kriging.ZCoord3D)
+                   Maps.CloseAll()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AllFilesIsRefusedAndTooFewPointsAreNotPlotted()
         Ui.Run(Sub()
                    Dim dialog = Contour3DMS.My.Forms.ContOpt3d
