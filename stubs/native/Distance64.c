@@ -15,10 +15,6 @@
  *   InvDstSetData        copies n points (x, y, z); points with a non-finite coordinate
  *                        or value are dropped.  -1 if none is left.
  *   InvDstSetGrid        copies nColumn column and nRow row coordinates.
- *   InvDstSetGridEx      the same plus pType, one int per node in the order of
- *                        GetValues (row by row, column fastest), copied and kept:
- *                        0 = compute the node, nonzero = blanked node, which is not
- *                        computed and gets the missing value.  SetGrid clears the flags.
  *   Search radius        only points within it count; 0 (default) = no limit.
  *   Power                weight 1/d^power, default 2; a negative power is refused.
  *   Nearest points       only the N nearest points (within the radius) count;
@@ -26,22 +22,17 @@
  *   Tolerance            a node within this distance of a data point takes the value of
  *                        the nearest such point (of their mean when several are equally
  *                        near); default 0, so only a node exactly on a point.
- *   Plateau radius       points nearer than it weigh as if they were at that distance:
- *                        weight 1/max(d, plateau)^power; default 0 (no plateau).  It
- *                        flattens peaks around points; the tolerance still applies first.
- *   Missing value        for a node with no point in reach and for blanked nodes; default 0.
- *   Every setter returns the value in force after it (negative radius, tolerance,
- *   plateau or count are taken as 0); setters return 0 / -2 without the object.
+ *   A node with no point in reach gets 0.
+ *   Every setter returns the value in force after it (negative radius, tolerance
+ *   or count are taken as 0); setters return 0 / -2 without the object.
  *   InvDstCalculateInThread  starts the grid on its own pthread and returns at once
  *                        (0; -1 without data or grid, or if already running).
  *   InvDstIsFinish       1 once a grid is complete, 0 while running, before any start,
- *                        after Cancel, or after new data or grid are set.
- *   InvDstGetCurrentProgress  percent of grid rows done, 0..100 (there is no max call).
- *   InvDstCancel         stops a running calculation and waits for it; 0, or -2.
+ *                        or after new data or grid are set.
  *   InvDstGetValues      copies columns x rows values row by row, column fastest (the
  *                        order ContOpt3d.SaveKriging reads).  0 when the grid is
- *                        complete, 1 when not (rows not yet done hold the missing
- *                        value), -1 without a grid, -2 without the object.
+ *                        complete, 1 when not (rows not yet done hold 0), -1 without
+ *                        a grid, -2 without the object.
  * Setting data or grid while a calculation runs first cancels it; the other settings
  * apply to the next calculation.  Points are kept in a bucket grid, so a search radius
  * or a nearest-point count only looks at nearby points.
@@ -158,15 +149,15 @@ static int knn(const Index *ix, double px, double py, int k, double lim2, int *o
 }
 
 /* ---- inverse distance weighting ---- */
-typedef struct { double radius, power, tol, plateau, missing; int nearest; } Par;
+typedef struct { double radius, power, tol; int nearest; } Par;
 
 typedef struct {
     Index ix;
-    int nc, nr, *type;               /* type: per-node blank flags, or NULL */
+    int nc, nr;
     double *gx, *gy, *val;           /* grid columns, rows, nc * nr results */
     Par set, run;                    /* settings in force / of the running calculation */
     pthread_t th;
-    int has_thread, running, finished, cancel, rows_done;
+    int has_thread, running, finished, cancel;
     int *nb; double *nd;             /* nearest-point buffers of a run */
 } Idw;
 
@@ -177,14 +168,13 @@ typedef struct { double sw, swz, hitd, hitz, neard, nearz; int hitn; } Acc;
 
 static void add(Acc *a, const Par *p, double dd, double z)
 {
-    double t = p->plateau * p->plateau, w;
+    double w;
     if (dd <= p->tol * p->tol) { /* within tolerance: the nearest such point decides */
         if (a->hitn == 0 || dd < a->hitd) { a->hitd = dd; a->hitz = z; a->hitn = 1; }
         else if (dd == a->hitd) { a->hitz += z; a->hitn++; }
         return;
     }
     if (dd < a->neard) { a->neard = dd; a->nearz = z; }
-    if (dd < t) dd = t;
     w = p->power == 2 ? 1 / dd : pow(dd, -p->power / 2);
     a->sw += w; a->swz += w * z;
 }
@@ -217,7 +207,7 @@ static double node(Idw *o, const Par *p, double px, double py)
     }
     if (a.hitn) return a.hitz / a.hitn;
     if (a.sw > 0 && isfinite(a.swz / a.sw)) return a.swz / a.sw;
-    return a.neard < HUGE_VAL ? a.nearz : p->missing; /* weights under/overflowed, or none */
+    return a.neard < HUGE_VAL ? a.nearz : 0; /* weights under/overflowed, or none */
 }
 
 static void run(Idw *o)
@@ -231,11 +221,10 @@ static void run(Idw *o)
         for (c = 0; c < o->nc; c++) {
             pthread_mutex_lock(&mu); stop = o->cancel; pthread_mutex_unlock(&mu);
             if (stop) break;
-            row[c] = o->type && o->type[(size_t)r * o->nc + c] ? o->run.missing
-                                                                : node(o, &o->run, o->gx[c], o->gy[r]);
+            row[c] = node(o, &o->run, o->gx[c], o->gy[r]);
         }
         pthread_mutex_lock(&mu);
-        if (!stop) { memcpy(o->val + (size_t)r * o->nc, row, o->nc * sizeof(double)); o->rows_done++; }
+        if (!stop) memcpy(o->val + (size_t)r * o->nc, row, o->nc * sizeof(double));
         pthread_mutex_unlock(&mu);
     }
     free(o->nb); free(o->nd); o->nb = NULL; o->nd = NULL;
@@ -256,9 +245,9 @@ static void stop_run(Idw *o) /* cancel a running calculation and wait for it */
 
 static void free_grid(Idw *o)
 {
-    free(o->gx); free(o->gy); free(o->val); free(o->type);
-    o->gx = o->gy = o->val = NULL; o->type = NULL;
-    o->nc = o->nr = 0; o->finished = 0; o->rows_done = 0;
+    free(o->gx); free(o->gy); free(o->val);
+    o->gx = o->gy = o->val = NULL;
+    o->nc = o->nr = 0; o->finished = 0;
 }
 
 int InvDstCreate(void)
@@ -280,7 +269,7 @@ int InvDstDelete(void)
     return 0;
 }
 
-int InvDstSetGridEx(int nColumn, double *pCoordX, int nRow, double *pCoordY, int *pType)
+int InvDstSetGrid(int nColumn, double *pCoordX, int nRow, double *pCoordY)
 {
     size_t nn;
     if (!D) return -2;
@@ -290,17 +279,11 @@ int InvDstSetGridEx(int nColumn, double *pCoordX, int nRow, double *pCoordY, int
     nn = (size_t)nColumn * nRow;
     D->gx = malloc(nColumn * sizeof(double)); D->gy = malloc(nRow * sizeof(double));
     D->val = malloc(nn * sizeof(double));
-    if (pType && (D->type = malloc(nn * sizeof(int)))) memcpy(D->type, pType, nn * sizeof(int));
-    if (!D->gx || !D->gy || !D->val || (pType && !D->type)) { free_grid(D); return -1; }
+    if (!D->gx || !D->gy || !D->val) { free_grid(D); return -1; }
     memcpy(D->gx, pCoordX, nColumn * sizeof(double)); memcpy(D->gy, pCoordY, nRow * sizeof(double));
     D->nc = nColumn; D->nr = nRow;
-    while (nn--) D->val[nn] = D->set.missing;
+    while (nn--) D->val[nn] = 0;
     return 0;
-}
-
-int InvDstSetGrid(int nColumn, double *pCoordX, int nRow, double *pCoordY)
-{
-    return InvDstSetGridEx(nColumn, pCoordX, nRow, pCoordY, NULL);
 }
 
 int InvDstSetData(int n, double *pX, double *pY, double *pZ)
@@ -321,8 +304,6 @@ double InvDstGetPower(void) { return D ? D->set.power : 0; }
 double InvDstSetPower(double dPower) { if (!D) return 0; if (dPower >= 0 && isfinite(dPower)) D->set.power = dPower; return D->set.power; }
 double InvDstGetTolerance(void) { return D ? D->set.tol : 0; }
 double InvDstSetTolerance(double dTolerance) { if (!D) return 0; D->set.tol = dTolerance > 0 ? dTolerance : 0; return D->set.tol; }
-double InvDstSetPlateauRadius(double PlateauRadius) { if (!D) return 0; D->set.plateau = PlateauRadius > 0 ? PlateauRadius : 0; return D->set.plateau; }
-double InvDstSetMissingValue(double dMissingValue) { if (!D) return 0; D->set.missing = dMissingValue; return D->set.missing; }
 
 int InvDstCalculateInThread(void)
 {
@@ -335,8 +316,8 @@ int InvDstCalculateInThread(void)
     if (D->has_thread) { pthread_join(D->th, NULL); D->has_thread = 0; }
     D->run = D->set;
     pthread_mutex_lock(&mu);
-    for (i = 0; i < (size_t)D->nc * D->nr; i++) D->val[i] = D->run.missing;
-    D->running = 1; D->finished = 0; D->cancel = 0; D->rows_done = 0;
+    for (i = 0; i < (size_t)D->nc * D->nr; i++) D->val[i] = 0;
+    D->running = 1; D->finished = 0; D->cancel = 0;
     pthread_mutex_unlock(&mu);
     if (pthread_create(&D->th, NULL, thread_main, D)) {
         pthread_mutex_lock(&mu); D->running = 0; pthread_mutex_unlock(&mu);
@@ -352,21 +333,6 @@ int InvDstIsFinish(void)
     if (!D) return 0;
     pthread_mutex_lock(&mu); f = D->finished; pthread_mutex_unlock(&mu);
     return f;
-}
-
-int InvDstGetCurrentProgress(void)
-{
-    int p;
-    if (!D || D->nr < 1) return 0;
-    pthread_mutex_lock(&mu); p = (int)(100.0 * D->rows_done / D->nr); pthread_mutex_unlock(&mu);
-    return p;
-}
-
-int InvDstCancel(void)
-{
-    if (!D) return -2;
-    stop_run(D);
-    return 0;
 }
 
 int InvDstGetValues(double *dV)

@@ -30,13 +30,8 @@
  *                            means, do not reproduce data points.  Returns 0 or 1.
  *   KrigingCalculateInThread starts the grid on its own pthread and returns at once
  *                            (0; -1 without data or grid, or if already running).
- *   KrigingCalculate         the same in the calling thread; 0 when the grid is done.
  *   KrigingIsFinish          1 once a grid is complete, 0 while running, before any
- *                            start, after Cancel, or after new data or grid are set.
- *   KrigingGetCurrentProgress / KrigingGetMaxProgressBar   rows done / rows in the grid.
- *   KrigingCancel            stops a running calculation and waits for it; 0, or -2.
- *   KrigingGetEstimation     point-kriging estimate at (x, y) with the settings in force
- *                            (NaN when there is no object or no data).
+ *                            start, or after new data or grid are set.
  *   KrigingGetValues         copies columns x rows values row by row, column fastest
  *                            (the order ContOpt3d.SaveKriging reads).  0 when the grid is
  *                            complete, 1 when it is not (rows not yet done hold 0),
@@ -184,7 +179,7 @@ typedef struct {
     int model, block;
     double c0, c1, range;
     pthread_t th;
-    int has_thread, running, finished, cancel, rows_done;
+    int has_thread, running, finished, cancel;
     Par run;
 } Krig;
 
@@ -312,7 +307,7 @@ static void run(Krig *k)
             row[c] = krige(&k->ix, &k->run, k->gx[c], k->gy[r], spacing(k->gx, k->nc, c), bh);
         }
         pthread_mutex_lock(&mu);
-        if (!stop) { memcpy(k->val + (size_t)r * k->nc, row, k->nc * sizeof(double)); k->rows_done++; }
+        if (!stop) memcpy(k->val + (size_t)r * k->nc, row, k->nc * sizeof(double));
         pthread_mutex_unlock(&mu);
     }
     pthread_mutex_lock(&mu);
@@ -341,7 +336,7 @@ static int begin(Krig *k) /* prepare a run; -1 if it cannot start */
     k->run = make_par(k);
     pthread_mutex_lock(&mu);
     for (i = 0; i < (size_t)k->nc * k->nr; i++) k->val[i] = 0;
-    k->running = 1; k->finished = 0; k->cancel = 0; k->rows_done = 0;
+    k->running = 1; k->finished = 0; k->cancel = 0;
     pthread_mutex_unlock(&mu);
     return 0;
 }
@@ -388,7 +383,7 @@ int KrigingSetGridCoordinate(int nX, double *pX, int nY, double *pY)
     stop_run(K);
     free(K->gx); free(K->gy); free(K->val);
     K->gx = K->gy = K->val = NULL;
-    K->nc = K->nr = 0; K->finished = 0; K->rows_done = 0;
+    K->nc = K->nr = 0; K->finished = 0;
     if (nX < 1 || nY < 1 || !pX || !pY) return -1;
     K->gx = malloc(nX * sizeof(double)); K->gy = malloc(nY * sizeof(double));
     K->val = calloc((size_t)nX * nY, sizeof(double));
@@ -437,46 +432,12 @@ int KrigingCalculateInThread(void)
     return 0;
 }
 
-int KrigingCalculate(void)
-{
-    if (!K) return -2;
-    if (begin(K)) return -1;
-    run(K);
-    return K->finished ? 0 : -1;
-}
-
 int KrigingIsFinish(void)
 {
     int f;
     if (!K) return 0;
     pthread_mutex_lock(&mu); f = K->finished; pthread_mutex_unlock(&mu);
     return f;
-}
-
-int KrigingGetCurrentProgress(void)
-{
-    int p;
-    if (!K) return 0;
-    pthread_mutex_lock(&mu); p = K->rows_done; pthread_mutex_unlock(&mu);
-    return p;
-}
-
-int KrigingGetMaxProgressBar(void) { return K ? K->nr : 0; }
-
-int KrigingCancel(void)
-{
-    if (!K) return -2;
-    stop_run(K);
-    return 0;
-}
-
-double KrigingGetEstimation(double dX, double dY)
-{
-    Par p;
-    if (!K || !K->ix.n) return NAN;
-    p = make_par(K);
-    p.block = 0;
-    return krige(&K->ix, &p, dX, dY, 0, 0);
 }
 
 int KrigingGetValues(double *dV)
