@@ -18,7 +18,7 @@ Public Class BoxOptions1
         If ComboBox2.Items.Count = 0 Then
             For Each n As String In [Enum].GetNames(GetType(HatchStyle))
                 ' Min, Max and LargeGrid are other names for Horizontal and Cross.
-                If n <> "Min" AndAlso n <> "Max" AndAlso n <> "LargeGrid" Then ComboBox2.Items.Add(n)
+                If n <> "Min" And n <> "Max" And n <> "LargeGrid" Then ComboBox2.Items.Add(n)
             Next
         End If
         NumericUpDown1.Value = CDec(Math.Max(1, Math.Min(10, Math.Round(LineWidth1))))

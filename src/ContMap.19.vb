@@ -230,7 +230,8 @@ Partial Public Class ContMap
     ''' state for the formatting methods.
     ''' </summary>
     Private Sub EnableMinorTicksToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles TrueToolStripMenuItem6.Click
-        ShowTicklbspBool1 = True : ShowMinorTicks1 = True
+        ShowTicklbspBool1 = True
+        ShowMinorTicks1 = True
         Contour1.Chart.Axes.Left.MinorTicks.Visible = True
         Contour1.Chart.Axes.Bottom.MinorTicks.Visible = True
         Contour1.Chart.Axes.Right.MinorTicks.Visible = True
@@ -244,7 +245,8 @@ Partial Public Class ContMap
     End Sub
 
     Private Sub DisableMinorTicksToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles FalseToolStripMenuItem6.Click
-        ShowTicklbspBool1 = False : ShowMinorTicks1 = False
+        ShowTicklbspBool1 = False
+        ShowMinorTicks1 = False
         Contour1.Chart.Axes.Left.MinorTicks.Visible = False
         Contour1.Chart.Axes.Bottom.MinorTicks.Visible = False
         Contour1.Chart.Axes.Right.MinorTicks.Visible = False

@@ -229,7 +229,10 @@ Partial Public Class ContMap
 
         AxesForeColor = ColorTranslator.FromOle(AxesFontColor1)
         ' The four views' formatting methods each draw the axes in one colour of their own.
-        axb_clr = AxesForeColor : ucTestColor1 = AxesForeColor : TickColor = AxesForeColor : AxesColor = AxesForeColor
+        axb_clr = AxesForeColor
+        ucTestColor1 = AxesForeColor
+        TickColor = AxesForeColor
+        AxesColor = AxesForeColor
         TitleTitle = TitleFont1
         TitleTitleSize = TitleFontSize1
         Dim TheStyle2 As FontStyle
@@ -282,7 +285,10 @@ Partial Public Class ContMap
         AxesTitle3(4) = AxesTitle(4)
         ' The four views' formatting methods read the bottom (1) and left (2) axis titles from
         ' these arrays.
-        c_par = AxesTitle3 : ucTextG = AxesTitle3 : AxisTitles = AxesTitle3 : SubTitle = AxesTitle3
+        c_par = AxesTitle3
+        ucTextG = AxesTitle3
+        AxisTitles = AxesTitle3
+        SubTitle = AxesTitle3
 
         TitleTitle3 = Title11
         UndoDrawToolStripMenuItem.Enabled = False

@@ -325,7 +325,9 @@ Partial Public Class ContMap
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiagramColorToolStripMenuItem.Click
         If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         axb_clr = ColorDialog1.Color
-        ucTestColor1 = axb_clr : TickColor = axb_clr : AxesColor = axb_clr
+        ucTestColor1 = axb_clr
+        TickColor = axb_clr
+        AxesColor = axb_clr
         InitActiveSeries()
     End Sub
 
@@ -366,7 +368,9 @@ Partial Public Class ContMap
             Case Else
                 BordNum1 = 2
         End Select
-        ShowSCbiasVal1 = BordNum1 : BorderType = BordNum1 : TIT = BordNum1
+        ShowSCbiasVal1 = BordNum1
+        BorderType = BordNum1
+        TIT = BordNum1
         InitActiveSeries()
     End Sub
 

@@ -14,8 +14,12 @@ Public Class Font2
         If Not Me.Visible Then Exit Sub
         ' Closing without OK counts as Cancel; OK_Button_Click clears it.
         Cancel1 = -1
-        SymFont = If(NewSymbolFont, New Font("Arial", 12.0!))
-        SymColor = If(NewSymbolColor.IsEmpty, Color.Black, NewSymbolColor)
+        If NewSymbolFont Is Nothing Then
+            SymFont = New Font("Arial", 12.0!)
+        Else
+            SymFont = NewSymbolFont
+        End If
+        SymColor = IIf(NewSymbolColor.IsEmpty, Color.Black, NewSymbolColor)
         NumericUpDown1.Value = Math.Max(33, Math.Min(255, SelSymbol))
         NumericUpDown2.Value = CDec(Math.Round(((GlobStrike Mod 360) + 360) Mod 360))
         ShowChoices()

@@ -22,10 +22,10 @@ Public Class Gridstats
     End Sub
 
     ' Up to 4 decimals; very large or very small values in scientific notation.
-    Private Shared Function Fmt(ByVal v As Double) As String
-        If Double.IsNaN(v) OrElse Double.IsInfinity(v) Then Return "n/a"
+    Private Function Fmt(ByVal v As Double) As String
+        If Double.IsNaN(v) Or Double.IsInfinity(v) Then Return "n/a"
         Dim a As Double = Math.Abs(v)
-        If a >= 1.0E+12 OrElse (a > 0 AndAlso a < 0.0001) Then Return v.ToString("0.####E+0")
+        If a >= 1.0E+12 Or (a > 0 And a < 0.0001) Then Return v.ToString("0.####E+0")
         Return v.ToString("#,##0.####")
     End Function
 

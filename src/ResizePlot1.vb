@@ -11,14 +11,14 @@ Public Class ResizePlot1
         ' Closing without OK counts as Cancel; OK_Button_Click clears it.
         Cancel1 = True
         ' A size that has not been set (0) shows as A4 landscape.
-        NumericUpDown1.Value = Clamp(If(XplotSize > 0, XplotSize, 29.7!), NumericUpDown1)
-        NumericUpDown2.Value = Clamp(If(YplotSize > 0, YplotSize, 21.0!), NumericUpDown2)
+        NumericUpDown1.Value = Clamp(IIf(XplotSize > 0, XplotSize, 29.7!), NumericUpDown1)
+        NumericUpDown2.Value = Clamp(IIf(YplotSize > 0, YplotSize, 21.0!), NumericUpDown2)
         CheckBox1.Checked = AutosizeMap1
         CheckBox1_CheckedChanged(Nothing, EventArgs.Empty)
     End Sub
 
     ' Rounds v to the box's decimal places and limits it to the box's range.
-    Private Shared Function Clamp(ByVal v As Single, ByVal box As NumericUpDown) As Decimal
+    Private Function Clamp(ByVal v As Single, ByVal box As NumericUpDown) As Decimal
         Dim d As Decimal = Math.Round(CDec(v), box.DecimalPlaces)
         Return Math.Max(box.Minimum, Math.Min(box.Maximum, d))
     End Function

@@ -13,11 +13,11 @@ Public Class StrikeSymb1
         ' A direction outside 0-360 (e.g. -90) is shown as the same direction within it.
         NumericUpDown1.Value = Clamp(((GlobStrikeVal Mod 360) + 360) Mod 360, NumericUpDown1)
         NumericUpDown2.Value = Clamp(GlobStrikePat, NumericUpDown2)
-        NumericUpDown3.Value = Clamp(If(GlobStrikeSize > 0, GlobStrikeSize, 12.0!), NumericUpDown3)
+        NumericUpDown3.Value = Clamp(IIf(GlobStrikeSize > 0, GlobStrikeSize, 12.0!), NumericUpDown3)
     End Sub
 
     ' Rounds v to the box's decimal places and limits it to the box's range.
-    Private Shared Function Clamp(ByVal v As Single, ByVal box As NumericUpDown) As Decimal
+    Private Function Clamp(ByVal v As Single, ByVal box As NumericUpDown) As Decimal
         Dim d As Decimal = Math.Round(CDec(v), box.DecimalPlaces)
         Return Math.Max(box.Minimum, Math.Min(box.Maximum, d))
     End Function
