@@ -343,13 +343,6 @@ ErrorHandler2:
             ReDim Preserve UndoAction(LastLine)
             UndoAction(LastLine) = "UndoText"
         End If
-
-        If Mess1 = "UndoSymbol" Then
-            ScaleSymbol += 1
-            LastLine += 1
-            ReDim Preserve UndoAction(LastLine)
-            UndoAction(LastLine) = "UndoSymbol"
-        End If
         ' The items up to the counts are shown again, and can be undone again.
         SetVisible1()
         UndoDrawToolStripMenuItem.Enabled = True

@@ -50,6 +50,9 @@ Partial Public Class ContMap
     Dim ContourItems1 As Integer
     Dim PlaneLabelX1() As Single
     Dim PlaneLabelY1() As Single
+    Dim TChartWidth1 As Single
+    Dim TChartHeight1 As Single
+    Dim FullScreen As Boolean
     Dim ErrorString As String
     Dim DrawAnn1() As Steema.TeeChart.Tools.RectangleTool
     Dim DrawAnn2() As Steema.TeeChart.Tools.RectangleTool

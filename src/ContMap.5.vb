@@ -299,7 +299,6 @@ Erase1:
 
         If UndoAction(LastLine) = "UndoSymbol" And ScaleSymbol > 0 Then
             Mess1 = "UndoSymbol"
-            ToolStripMenuItem11.Enabled = True
             ' Hide the symbol before its slot is dropped by the ReDim calls below.
             UndoSym1(ScaleSymbol) = False
             ScaleSymbol = ScaleSymbol - 1

@@ -399,8 +399,6 @@ Handler:
         Me.DrawLine7.Active = False
 
         DrawLine1.EnableDraw = False
-        ' What was deleted cannot be redone.
-        ToolStripMenuItem11.Enabled = False
 
         LastLine = 0
         TChart1.Draw()

@@ -256,10 +256,10 @@ SymbError:
         On Error GoTo ManualError
         Dim Process1 As New System.Diagnostics.Process
 
-        ' UseShellExecute opens the PDF in the program associated with .pdf files. The manual is
-        ' in the program's folder AppPath. Failures are ignored.
+        ' UseShellExecute opens the PDF in the program associated with .pdf files. The file name
+        ' is resolved against the current directory. Failures are ignored.
         Process1.StartInfo.UseShellExecute = True
-        Process1.StartInfo.FileName = AppPath + "/ContourMSManual.pdf"
+        Process1.StartInfo.FileName = "ContourMSManual.pdf"
         Process1.Start()
 
         Exit Sub

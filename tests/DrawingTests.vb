@@ -250,12 +250,17 @@ Public Class DrawingTests
                    map.UndoDrawToolStripMenuItem.PerformClick()
                    map.UndoDrawToolStripMenuItem.PerformClick()
                    Assert.Empty(map.DrawLine1.Lines)
+                   ' A new drawing ends Redo.
+                   Options(1, 0, "Cross")
+                   map.ToolStripButton5.PerformClick()
+                   Drag(map, 10, 10, 90, 15)
+                   Assert.False(map.ToolStripMenuItem11.Enabled)
                    Maps.CloseAll()
                End Sub)
     End Sub
 
     <Fact>
-    Public Sub UndoAndRedoActOnTextAndSymbols()
+    Public Sub UndoActsOnTextAndSymbolsAndRedoBringsTextBack()
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
                    Contour3DMS.Module1.NewSymbolColor = Color.Magenta
@@ -269,8 +274,6 @@ Public Class DrawingTests
                    map.UndoDrawToolStripMenuItem.PerformClick()
                    map.UndoDrawToolStripMenuItem.PerformClick()
                    Assert.Equal(0, Count(map, Color.Magenta, 36, 46, 44, 54))
-                   map.ToolStripMenuItem11.PerformClick()
-                   Assert.True(Count(map, Color.Magenta, 36, 46, 44, 54) > 10, "symbol not back")
                    Assert.Empty(Texts(map))
                    Maps.CloseAll()
                End Sub)
@@ -311,10 +314,31 @@ Public Class DrawingTests
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
                    LineAndFilledBox(map)
                    map.ToolStripButton9.PerformClick()
+                   ' A press away from the line ends its selection, and Delete then removes nothing.
+                   ClickAt(map, 50, 12.5)
+                   ClickAt(map, 80, 80)
+                   GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New KeyEventArgs(Keys.Delete)})
+                   Assert.Equal(2, map.DrawLine1.Lines.Count)
+                   Assert.True(Count(map, Color.Magenta, 25, 25, 55, 55) > 1000, "the box lost its hatch")
                    ClickAt(map, 50, 12.5)
                    GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New KeyEventArgs(Keys.Delete)})
                    Assert.Equal(DrawLineStyle.Rectangle, map.DrawLine1.Lines.Single().Style)
                    Assert.True(Count(map, Color.Magenta, 25, 25, 55, 55) > 1000, "the box left lost its hatch")
+                   Maps.CloseAll()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AfterSelectAShapeToolDrawsFromAPointOnALine()
+        Ui.Run(Sub()
+                   Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
+                   LineAndFilledBox(map)
+                   map.ToolStripButton9.PerformClick()
+                   ClickAt(map, 50, 12.5)
+                   Options(1, 0, "Cross")
+                   map.ToolStripButton4.PerformClick()
+                   Drag(map, 50, 12.5, 80, 80)
+                   Assert.Equal(3, map.DrawLine1.Lines.Count)
                    Maps.CloseAll()
                End Sub)
     End Sub

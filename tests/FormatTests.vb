@@ -136,8 +136,7 @@ Public Class FormatTests
                End Sub)
     End Sub
 
-    ' The formatting methods of the four views each applied nothing before their arrays were
-    ' allocated; each view reads its own border type and colour.
+    ' Each of the four views applies the formatting, reading its own border type and colour.
     <Fact>
     Public Sub EveryViewTakesTheFormatting()
         Ui.Run(Sub()
@@ -190,8 +189,7 @@ Public Class FormatTests
                End Sub)
     End Sub
 
-    ' The minor tick choice was kept under a name the formatting methods do not read, so the next
-    ' formatting step hid the minor ticks again.
+    ' The minor tick choice holds through the next formatting step.
     <Fact>
     Public Sub MinorTicksStayAsChosenThroughLaterFormatting()
         Ui.Run(Sub()
@@ -222,8 +220,7 @@ Public Class FormatTests
                End Sub)
     End Sub
 
-    ' Paper size set the size under names the resizing code does not read, and the scroll bars
-    ' lay behind the chart.
+    ' Paper size sizes the chart, and the scroll bars in front of it move it.
     <Fact>
     Public Sub PaperSizeSizesTheChartWithScrollBarsThatMoveIt()
         Ui.Run(Sub()
@@ -261,7 +258,7 @@ Public Class FormatTests
                End Sub)
     End Sub
 
-    ' A map that fills its window used to collapse and move aside when the window was resized.
+    ' A map that fills its window keeps filling it when the window is resized.
     <Fact>
     Public Sub ResizingTheWindowKeepsTheChartFillingIt()
         Ui.Run(Sub()

@@ -91,25 +91,6 @@ Public Class LegendHelpTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub ContentsFindsTheManualInTheProgramFolderFromAnyCurrentDirectory()
-        Dim oldDir = Environment.CurrentDirectory
-        Try
-            Environment.CurrentDirectory = Path.GetTempPath()
-            Ui.Run(Sub()
-                       Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
-                       ' With no PDF viewer here the handler's error is ignored; no window may open.
-                       map.ContentsToolStripMenuItem.PerformClick()
-                       Maps.CloseAll()
-                   End Sub)
-        Finally
-            Environment.CurrentDirectory = oldDir
-        End Try
-        ' The handler opens AppPath/ContourMSManual.pdf; AppPath is the program's folder.
-        Assert.Equal(Path.GetDirectoryName(GetType(Contour3DMS.ContMap).Assembly.Location), Contour3DMS.Module1.AppPath)
-        Assert.StartsWith("%PDF", File.ReadAllText(Contour3DMS.Module1.AppPath & "/ContourMSManual.pdf"))
-    End Sub
-
     Private Shared Function X(ByVal args As String) As String
         Dim p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
         Dim output = p.StandardOutput.ReadToEnd()

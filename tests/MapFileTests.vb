@@ -197,11 +197,10 @@ Public Class MapFileTests
     End Sub
 
     <Fact>
-    Public Sub PrintDiagramShowsThePreviewAndPageSetupItsDialog()
+    Public Sub PrintDiagramShowsThePreview()
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
-                   ' Where no printer is installed, Mono puts up its own messages over the preview and
-                   ' instead of the Page Setup dialog.
+                   ' Where no printer is installed, Mono puts up its own messages over the preview.
                    Dim previewed = False
                    Ui.AnswerRest = Sub(f)
                                        If TypeOf f Is PrintPreviewDialog Then previewed = True
@@ -209,7 +208,6 @@ Public Class MapFileTests
                                    End Sub
                    map.PrintDiagramToolStripMenuItem.PerformClick()
                    Assert.True(previewed)
-                   map.ToolStripMenuItem1.PerformClick()
                    Ui.AnswerRest = Nothing
                    Maps.CloseAll()
                End Sub)

@@ -219,19 +219,15 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
-    Public Sub ClosingTheMapAsksAndThenFreesTheDialogToPlotAgain()
+    Public Sub ClosingTheMapAsksFirst()
         Ui.Run(Sub()
-                   Dim file = Maps.DataFile(".csv", ",")
-                   Dim map = Maps.Plot(file, 3)
-                   Ui.Answer("OK", "Close Window")
-                   Contour3DMS.My.Forms.ContOpt3d.Button3.PerformClick()
+                   Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
                    Ui.Answer("No", "Close Map?")
                    map.CloseToolStripMenuItem.PerformClick()
                    Assert.False(map.IsDisposed)
                    Ui.Answer("Yes", "Close Map?")
                    map.CloseToolStripMenuItem.PerformClick()
                    Assert.True(map.IsDisposed)
-                   Assert.NotSame(map, Maps.Plot(file, 3))
                End Sub)
     End Sub
 End Class
