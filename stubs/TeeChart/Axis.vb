@@ -9,7 +9,6 @@ Namespace Steema.TeeChart
 
 Public Enum AxisLabelStyle
     Auto
-    Value
     None
 End Enum
 
@@ -106,17 +105,6 @@ Public Class Axis
     Public ReadOnly Property Grid As New ChartPen With {.Color = Color.Silver, .Style = DashStyle.Dot}
     Public ReadOnly Property MinorGrid As New ChartPen With {.Color = Color.Gainsboro, .Style = DashStyle.Dot, .Visible = False}
     Public ReadOnly Property AxisPen As New ChartPen With {.Width = 2}
-
-    Public Property Automatic As Boolean
-        Get
-            Return AutomaticMinimum AndAlso AutomaticMaximum
-        End Get
-        Set(v As Boolean)
-            AutomaticMinimum = v
-            AutomaticMaximum = v
-            c.Invalidate()
-        End Set
-    End Property
 
     Public Property Minimum As Double
         Get

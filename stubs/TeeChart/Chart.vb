@@ -23,12 +23,10 @@ Public Enum ZoomDirections
 End Enum
 
 Public Enum LegendStyles
-    Auto
     Values
 End Enum
 
 Public Enum LegendTextStyles
-    Plain
     LeftValue
 End Enum
 
@@ -105,11 +103,6 @@ Public Class TChart
     Public ReadOnly Property Printer As ChartPrinter
         Get
             Return Chart.Printer
-        End Get
-    End Property
-    Public ReadOnly Property Export As ChartExport
-        Get
-            Return Chart.Export
         End Get
     End Property
 

@@ -15,7 +15,6 @@ Public Structure PointDouble
 End Structure
 
 Public Enum ImageMode
-    Normal
     Stretch
 End Enum
 

@@ -20,7 +20,6 @@ Public Class GetPointerStyleEventArgs
 End Class
 
 Public Class SeriesMarks
-    Public Property Visible As Boolean
     Public ReadOnly Property Font As New ChartFont
 End Class
 
@@ -532,11 +531,6 @@ End Class
 Public Class Line
     Inherits Series
     Public Property [Function] As Functions.Smoothing
-
-    Public Sub Add(x As Double, y As Double)
-        XValues.Add(x) : YValues.Add(y) : Colors.Add(Color.Empty)
-        Changed()
-    End Sub
 
     Private Function Points() As PointF()
         Dim bx = ch.Axes.Bottom, ly = ch.Axes.Left

@@ -15,7 +15,6 @@ End Enum
 Public Enum ScrollBarDrawStyle
     Always
     WhenNeeded
-    Never
 End Enum
 
 ' A tool joins a chart through chart.Tools.Add(tool) or the constructor taking the chart.
@@ -67,9 +66,6 @@ End Class
 Public Class DrawLine
     Inherits Tool
     Public Sub New()
-    End Sub
-    Public Sub New(c As Chart)
-        MyBase.New(c)
     End Sub
 
     Public ReadOnly Property Lines As New List(Of DrawLineItem)
@@ -421,9 +417,6 @@ Public Class Rotate
     Inherits Tool
     Public Sub New()
     End Sub
-    Public Sub New(c As Chart)
-        MyBase.New(c)
-    End Sub
     Public Property Speed As Integer
 End Class
 
@@ -432,9 +425,6 @@ End Class
 Public Class LegendScrollBar
     Inherits Tool
     Public Sub New()
-    End Sub
-    Public Sub New(c As Chart)
-        MyBase.New(c)
     End Sub
     Friend Const BarWidth As Integer = 14
     Public Property AutoRepeat As Boolean
@@ -490,9 +480,6 @@ Public Class AxisScroll
     Inherits Tool
     Public Sub New()
     End Sub
-    Public Sub New(c As Chart)
-        MyBase.New(c)
-    End Sub
     Private held As Axis, last As Point
 
     Friend Overrides Function MouseDown(e As MouseEventArgs) As Boolean
@@ -531,9 +518,6 @@ End Class
 Public Class ChartImage
     Inherits Tool
     Public Sub New()
-    End Sub
-    Public Sub New(c As Chart)
-        MyBase.New(c)
     End Sub
     Public Property Image As Image
     Public Property ImageMode As ImageMode = ImageMode.Stretch
