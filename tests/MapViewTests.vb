@@ -11,11 +11,6 @@ Public Class MapViewTests
         Ui.Run(AddressOf Maps.CloseAll)
     End Sub
 
-    ' Raises a mouse event (OnMouseDown, OnMouseMove, OnMouseUp) on the chart, as a real mouse does.
-    Private Shared Sub Mouse(ByVal map As Contour3DMS.ContMap, ByVal name As String, ByVal x As Integer, ByVal y As Integer)
-        DrawingTests.Mouse(map, name, New Point(x, y))
-    End Sub
-
     ' Types the text into the toolbar or menu text box and presses Enter.
     Private Shared Sub Enter(ByVal box As ToolStripTextBox, ByVal text As String)
         box.Text = text
@@ -133,7 +128,7 @@ Public Class MapViewTests
     Public Sub PointerPositionShowsInTheToolbar()
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
-                   Mouse(map, "OnMouseMove", map.Contour1.CalcXPosValue(25), map.Contour1.CalcYPosValue(75))
+                   DrawingTests.Mouse(map, "OnMouseMove", DrawingTests.Pixel(map, 25, 75))
                    Assert.InRange(CDbl(map.XToolStripTextBox1.Text), 24, 26)
                    Assert.InRange(CDbl(map.YToolStripTextBox1.Text), 74, 76)
                End Sub)
@@ -187,11 +182,7 @@ Public Class MapViewTests
     Public Sub ToggleItemsSwitchMouseZoomRotateSidesPensWallsAndAxes()
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
-                   Dim drag = Sub()
-                                  Mouse(map, "OnMouseDown", map.Contour1.CalcXPosValue(20), map.Contour1.CalcYPosValue(80))
-                                  Mouse(map, "OnMouseMove", map.Contour1.CalcXPosValue(60), map.Contour1.CalcYPosValue(40))
-                                  Mouse(map, "OnMouseUp", map.Contour1.CalcXPosValue(60), map.Contour1.CalcYPosValue(40))
-                              End Sub
+                   Dim drag = Sub() DrawingTests.Drag(map, 20, 80, 60, 40)
                    Dim span1 = Span(map)
                    map.FalseToolStripMenuItem4.PerformClick()
                    drag()
