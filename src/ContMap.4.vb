@@ -287,10 +287,10 @@ Partial Public Class ContMap
             ' Capacity only reserves room and adds no entries. Setting it below the list's current
             ' Count throws, and that error would send the load to ErrHand.
             lev.Capacity = Kriging.ContLevels + 1
-            ' Levels needs at least ContLevels entries, and ContLevelsVal needs indices 0 to
-            ' ContLevels - 1. A shorter array raises an error that ends in ErrHand. The Double
+            ' Levels needs ContLevels + 1 entries, and ContLevelsVal needs indices 0 to
+            ' ContLevels. A shorter array raises an error that ends in ErrHand. The Double
             ' loop index is converted to an Integer list index.
-            For i As Double = 0 To Kriging.ContLevels - 1
+            For i As Double = 0 To Kriging.ContLevels
                 lev(i).UpToValue = Kriging.ContLevelsVal(i)
             Next
             ' This only drops the local reference; Contour1.Levels keeps its entries.

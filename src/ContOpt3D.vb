@@ -251,9 +251,6 @@ error1:
         Dim ofd1 As New OpenFileDialog
         ofd1.Filter = "Contour3DMS Files (*.plt)|*.plt|Tab Delimited  (*.txt,*.dat)|*.txt;*.dat|" & "Comma Delimited (*.csv)|*.csv|" & "All Files (*.*)|*.*"
         If ofd1.ShowDialog(Me) = DialogResult.OK Then
-            ' Filename1 and Filter1 are set before the filter check, so they keep the picked file
-            ' even when "All Files" is rejected.
-            Filename1 = ofd1.FileName
             Filter1 = ofd1.FilterIndex
 
             ' FilterIndex is 1-based and follows the order of the Filter string.
@@ -272,6 +269,7 @@ error1:
                     MessageBox.Show(mesg2, mesg1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
             End Select
+            Filename1 = ofd1.FileName
             TextBox1.Text = Filename1
         End If
         Exit Sub

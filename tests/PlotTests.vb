@@ -50,13 +50,16 @@ Public Class PlotTests
         Ui.Run(Sub()
                    Dim dialog = Contour3DMS.My.Forms.ContOpt3d
                    dialog.Show()
+                   Dim twoPoints = Maps.DataFile(".csv", ",", 2)
+                   Ui.AnswerFile(twoPoints, 3)
+                   dialog.Button1.PerformClick()
+                   ' A refused pick leaves the accepted file, which is the one plotted.
                    Ui.AnswerFile(Maps.DataFile(".csv", ","), 4)
                    Ui.Answer("OK", "Cannot Open")
                    dialog.Button1.PerformClick()
-                   Assert.Equal("filename", dialog.TextBox1.Text)
+                   Assert.Equal(twoPoints, dialog.TextBox1.Text)
+                   Assert.Equal(twoPoints, Module1.Filename1)
 
-                   Ui.AnswerFile(Maps.DataFile(".csv", ",", 2), 3)
-                   dialog.Button1.PerformClick()
                    Ui.Answer("OK")
                    Ui.Answer("OK", "No Data to Plot")
                    dialog.Button3.PerformClick()
@@ -102,7 +105,7 @@ Public Class PlotTests
                    map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
                    Kriging.UseAutoCont = True
                    Kriging.ContLevels = 10
-                   Assert.Equal({40.0, 50, 60, 70, 80}, map.Contour1.Levels.Take(5).Select(Function(l) l.UpToValue))
+                   Assert.Equal({40.0, 50, 60, 70, 80, 90}, map.Contour1.Levels.Select(Function(l) l.UpToValue))
                    Maps.CloseAll()
                End Sub)
     End Sub
