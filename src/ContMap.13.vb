@@ -420,10 +420,10 @@ L0:
                         DrawLine1.DeleteSelected()
                         UndoDrawToolStripMenuItem.Enabled = False
                         ' In the 2D views each branch marks its entry false, calls CompactObjects,
-                        ' and then lowers LastLine.
+                        ' and then lowers ContDrawingNObj.
                         CurrShapeDeleted(SelectedObjIndex) = False
                         CompactObjects()
-                        LastLine = LastLine - 1
+                        ContDrawingNObj = ContDrawingNObj - 1
                         ContLineSelected = False
                     End If
                     If ContPolySelected Then
@@ -437,7 +437,7 @@ L0:
                         ContPolySelected = False
                         ContPolyPar(SelectedObjIndex) = False
                         CompactObjects()
-                        LastLine = LastLine - 1
+                        ContDrawingNObj = ContDrawingNObj - 1
                         ContPolySelected = False
                     End If
                     ' An active DrawLine7 means a text item is selected, and deactivating it also
@@ -447,14 +447,14 @@ L0:
                         UndoDrawToolStripMenuItem.Enabled = False
                         UndoSym1(SelectedObjIndex) = False
                         CompactObjects()
-                        LastLine = LastLine - 1
+                        ContDrawingNObj = ContDrawingNObj - 1
                     End If
                 Else
                     ' In the 3D views only lines can be deleted, and no flag arrays are updated.
                     If ContLineSelected Then
                         DrawLine1.DeleteSelected()
                         UndoDrawToolStripMenuItem.Enabled = False
-                        LastLine = LastLine - 1
+                        ContDrawingNObj = ContDrawingNObj - 1
                         ContLineSelected = False
                     End If
                 End If

@@ -141,6 +141,23 @@ Public Class DrawingTests
     End Sub
 
     <Fact>
+    Public Sub ALinePressOutsideThePlotKeepsTheNextFilledBoxHatched()
+        Ui.Run(Sub()
+                   Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
+                   DrawColor(map, Color.Magenta)
+                   Options(1, 0, "Cross")
+                   map.ToolStripButton5.PerformClick()
+                   Mouse(map, "OnMouseDown", New Point(5, 5))
+                   Mouse(map, "OnMouseUp", New Point(5, 5))
+                   Options(1, 0, "Cross")
+                   map.ToolStripButton12.PerformClick()
+                   Drag(map, 20, 20, 60, 60)
+                   Assert.True(Count(map, Color.Magenta, 25, 25, 55, 55) > 1000, "no hatch inside the box")
+                   Maps.CloseAll()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub FilledEllipseIsHatchedInside()
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
@@ -313,6 +330,8 @@ Public Class DrawingTests
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
                    LineAndFilledBox(map)
+                   map.ToolStripButton1.PerformClick()
+                   ClickAt(map, 75, 40)
                    Dim pressDelete = Sub() GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New KeyEventArgs(Keys.Delete)})
                    map.ToolStripButton9.PerformClick()
                    ' A press away from the line ends its selection, and Delete then removes nothing.
@@ -325,6 +344,12 @@ Public Class DrawingTests
                    pressDelete()
                    Assert.Equal(DrawLineStyle.Rectangle, map.DrawLine1.Lines.Single().Style)
                    Assert.True(Count(map, Color.Magenta, 25, 25, 55, 55) > 1000, "the box left lost its hatch")
+                   ' The deleted line keeps its undo entry: Undo takes the text, then the box.
+                   map.ToolStripButton2.PerformClick()
+                   Assert.Empty(Texts(map))
+                   Assert.Single(map.DrawLine1.Lines)
+                   map.ToolStripButton2.PerformClick()
+                   Assert.Empty(map.DrawLine1.Lines)
                    Maps.CloseAll()
                End Sub)
     End Sub

@@ -110,8 +110,8 @@ Public Class DrawLine
         If fSelected IsNot Nothing AndAlso Lines.Contains(fSelected) Then fSelected.PaintHandles(g)
     End Sub
 
-    ' A press on a line selects it (EnableSelect); otherwise in the plot it starts a new one
-    ' in the tool's Style (EnableDraw), finished where the mouse is released.
+    ' A press on a line selects it (EnableSelect); otherwise anywhere on the chart it starts a
+    ' new one in the tool's Style (EnableDraw), finished where the mouse is released.
     Friend Overrides Function MouseDown(e As MouseEventArgs) As Boolean
         If e.Button <> MouseButtons.Left Then Return False
         If EnableSelect Then
@@ -124,7 +124,7 @@ Public Class DrawLine
             Next
             If fSelected IsNot Nothing Then Selected = Nothing
         End If
-        If EnableDraw AndAlso ch.PlotRect.Contains(e.Location) Then
+        If EnableDraw Then
             drawing = New DrawLineItem(Me) With {.StartPos = ValueAt(e.Location), .EndPos = ValueAt(e.Location)}
             Return True
         End If
