@@ -1,8 +1,13 @@
 ''' <summary>
 ''' Read-only list of the grid statistics computed by Kriging.Gridstats1. The values are read in
-''' Load, so each new window shows the statistics current when it opens.
+''' Load and at each Show, so a window that is already open shows the statistics current then.
 ''' </summary>
 Public Class Gridstats
+    Public Shadows Sub Show()
+        Gridstats_Load(Me, EventArgs.Empty)
+        MyBase.Show()
+    End Sub
+
     Private Sub Gridstats_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ListView1.Items.Clear()
         AddRow("Number of grid nodes", Kriging.GridNum.ToString("#,##0"))

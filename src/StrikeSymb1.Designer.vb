@@ -65,6 +65,7 @@ Partial Class StrikeSymb1
         '
         Me.NumericUpDown2.Location = New System.Drawing.Point(160, 40)
         Me.NumericUpDown2.Maximum = New Decimal(New Integer() {255, 0, 0, 0})
+        Me.NumericUpDown2.Minimum = New Decimal(New Integer() {33, 0, 0, 0})
         Me.NumericUpDown2.Name = "NumericUpDown2"
         Me.NumericUpDown2.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown2.TabIndex = 3

@@ -226,6 +226,13 @@ Public Class DrawingTests
     Public Sub StrikeToolPlacesItsPatternWhereClicked()
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
+                   ' The pattern the program starts with: the dialog offers a character that draws.
+                   Contour3DMS.Module1.GlobStrikePat = 0
+                   Ui.Answer("OK", "Strike Symbol")
+                   map.ToolStripButton14.PerformClick()
+                   Assert.Equal(0, Count(map, Color.Black, 65, 15, 75, 25))
+                   ClickAt(map, 70, 20)
+                   Assert.True(Count(map, Color.Black, 65, 15, 75, 25) > 0, "no strike symbol with the defaults")
                    Ui.Answer(Sub(f)
                                  Dim d = CType(f, Contour3DMS.StrikeSymb1)
                                  d.NumericUpDown1.Value = 90

@@ -63,6 +63,12 @@ Public Class LegendHelpTests
                    For Each row In expected
                        Assert.True(Math.Abs(row.Item2 - value(row.Item1)) < 0.0001, row.Item1 & " differs")
                    Next
+                   ' With the window open, new statistics are shown at the next Show.
+                   For i = 0 To 399
+                       Kriging.GlardV(i) = 2 * Kriging.GlardV(i)
+                   Next
+                   map.ToolStripMenuItem17.PerformClick()
+                   Assert.Equal(2 * mean, value("Mean"), 4)
                    shown.Close()
                    Maps.CloseAll()
                End Sub)
