@@ -220,16 +220,16 @@ Partial Public Class ContMap
 ErrorHandler2:
     End Sub
     ''' <summary>
-    ''' Worked example: height 400, XMinTrueAxis 10, XMaxTrueAxis 50 and XUser1 30 give (30 - 10) *
-    ''' (400 / 50) = 160. The division is in Single, so an XMaxTrueAxis of zero raises no error and
+    ''' Worked example: width 400, XMinTrueAxis 10, XMaxTrueAxis 50 and XUser1 30 give (30 - 10) *
+    ''' (400 / 40) = 200. The division is in Single, so an empty axis range raises no error and
     ''' gives an infinite or NaN result.
     ''' </summary>
     Public Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
 
         'Just translates user coordinates (values) to pixel coordinates
-        Dim Height1 As Single
-        Height1 = TChart1.Height
-        XPix1 = (XUser1 - XMinTrueAxis) * (Height1 / XMaxTrueAxis)
+        Dim Width1 As Single
+        Width1 = TChart1.Width
+        XPix1 = (XUser1 - XMinTrueAxis) * (Width1 / (XMaxTrueAxis - XMinTrueAxis))
 
     End Sub
     Public Sub ConvXtoPix2(ByRef XUser1 As Single, ByRef YUser1 As Single, ByRef XPix1 As Single)
@@ -244,15 +244,15 @@ ErrorHandler2:
 
     End Sub
     ''' <summary>
-    ''' Same formula as ConvXtoPix, using the Y bounds. Example: height 400, YMinTrueAxis 0,
-    ''' YMaxTrueAxis 100 and YUser1 25 give 25 * 4 = 100.
+    ''' Same formula as ConvXtoPix, using the height and the Y bounds. Example: height 400,
+    ''' YMinTrueAxis 20, YMaxTrueAxis 120 and YUser1 45 give 25 * 4 = 100.
     ''' </summary>
     Public Sub ConvYtoPix(ByRef YUser1 As Single, ByRef YPix1 As Single)
 
         'Just translates user coordinates (values) to pixel coordinates
         Dim Height1 As Single
         Height1 = TChart1.Height
-        YPix1 = (YUser1 - YMinTrueAxis) * (Height1 / YMaxTrueAxis)
+        YPix1 = (YUser1 - YMinTrueAxis) * (Height1 / (YMaxTrueAxis - YMinTrueAxis))
 
     End Sub
     ''' <summary>

@@ -247,6 +247,8 @@ L0:
                 ValXOrd(i) = XPos
                 ValYOrd(i) = YPos
                 g.RotateLabel(Convert.ToInt32(XPos), Convert.ToInt32(YPos), CStr(Chr(CInt(SymbString(i)))), -CompRound(i))
+                TextFont.Dispose()
+                TextFamily.Dispose()
             End If
         Next
 
@@ -321,6 +323,8 @@ L0:
                         ObjPath.AddEllipse(ObjRect)
                         EllipseRegion = New System.Drawing.Region(ObjPath)
                         g.FillRegion(EllipseBrush, EllipseRegion)
+                        EllipseBrush.Dispose()
+                        EllipseRegion.Dispose()
                     Case "FilledBox"
                         ObjRect.Height = ObjHeight
                         ObjRect.Width = ObjWidth
@@ -328,7 +332,10 @@ L0:
                         ObjPath.AddRectangle(ObjRect)
                         BoxRegion = New System.Drawing.Region(ObjPath)
                         g.FillRegion(BoxBrush, BoxRegion)
+                        BoxBrush.Dispose()
+                        BoxRegion.Dispose()
                 End Select
+                ObjPath.Dispose()
             Next
         End If
 
@@ -381,10 +388,9 @@ L1:
                     e.Text = Format(Kriging.ContLevelsVal(CInt(Kriging.ContLevels - e.Index)), "###0.0##")
             End Select
         Else
-            ' For the other series, the chart's own text is parsed back with Val and reformatted.
-            ' Val reads a "." decimal point whatever the locale and stops at the first character
-            ' it cannot read.
-            Dim LegendValue As Single = CSng(Val(e.Text))
+            ' For the other series, the chart's own text is parsed back and reformatted. CSng reads
+            ' it in the current culture, as the chart wrote it.
+            Dim LegendValue As Single = CSng(e.Text)
             Select Case Kriging.ContDecPoints
                 Case 0
                     e.Text = Format(LegendValue, "###0")

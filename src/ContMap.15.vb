@@ -217,7 +217,8 @@ there:
 
             FileString = DataFile.ReadLine
             ' Each line must hold at least four numeric fields, in the order X, true X, Y, true Y.
-            ' Fewer fields or a non-numeric field raises an error and jumps to the message box.
+            ' Fewer fields or a non-numeric field raises an error, closes the file and jumps to the
+            ' message box.
             CSV = Split(FileString, Delimiter1)
             TemplateX(NPoints) = CSV(0)
             TrueResPolyx(NPoints) = CSV(1)
@@ -235,6 +236,7 @@ there:
         Exit Sub
 there:
         ErrorString = Err.Description
+        If MyStream IsNot Nothing Then MyStream.Close()
         MsgBox(ErrorString, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
@@ -258,7 +260,7 @@ there:
     Private Sub PSort1()
         Dim I As Integer
         Dim j As Integer
-        Dim iTemp As Single
+        Dim iTemp As Double
         Dim sTemp As String
         Dim cTemp As System.Drawing.Color
         Dim Changes As Boolean
@@ -267,7 +269,7 @@ there:
             ' 1 gives {1,3,2} and pass 2 gives {1,2,3}.
             For j = Levels - 1 To I Step -1
                 If LabValues(j - 1) > LabValues(j) Then
-                    ' iTemp is Single, so values swapped through it are held at Single precision.
+                    ' iTemp is Double, so the Double level values keep their precision.
                     iTemp = LabValues(j - 1)
                     LabValues(j - 1) = LabValues(j)
                     LabValues(j) = iTemp

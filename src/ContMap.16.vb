@@ -66,7 +66,7 @@ Partial Public Class ContMap
 
         ToolStripButton2.Enabled = False
 
-        ' Any error jumps to the end without a message. The flags and counters below are then left
+        ' Any error jumps to the end, which reports it. The flags and counters below are then left
         ' as they were, so a failure in the tool cleanup leaves the drawing state unchanged.
         On Error GoTo Line0
 
@@ -144,7 +144,7 @@ Partial Public Class ContMap
 
         Exit Sub
 Line0:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Delete Error")
     End Sub
     ' Version 1.7.4
     Private Sub IsoSurfaceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DSurfaceMapToolStripMenuItem.Click
@@ -702,7 +702,7 @@ Line0:
     End Sub
 
     ''' <summary>
-    ''' Builds a 1-based list of distinct symbols from entries 0 to SymbolNum. SymbolValue2 and
+    ''' Builds a 1-based list of distinct symbols from entries 1 to SymbolNum. SymbolValue2 and
     ''' StringArray2 must each hold at least SymbolNum + 1 entries, and PaletteColor at least
     ''' SymbolNum + 1, or the error handler ends the sub with a partial list.
     ''' </summary>
@@ -723,13 +723,14 @@ Line0:
         NumSymbol2 = 0
         ' Test Symbol Name
         For i = 0 To SymbolNum - 1
-            ' An entry counts only if no later entry has the same value and the same name. Of each
-            ' repeated pair, the last occurrence survives. Example: values 5, 7, 5, 9 at indices 0
-            ' to 3 with equal names give NumSymbol2 = 2, because index 0 is skipped (index 2
-            ' repeats it) and indices 1 and 2 count.
-            For j = (i + 1) To SymbolNum
+            ' Entry i + 1 counts only if no later entry has the same value and the same name. Of
+            ' each repeated pair, the last occurrence survives. Example: values 5, 7, 5, 9 at
+            ' entries 1 to 4 with equal names give NumSymbol2 = 3: entry 1 is skipped (entry 3
+            ' repeats it) and entries 2, 3 and 4 count.
+            EnterFlag = False
+            For j = (i + 2) To SymbolNum
 
-                If SymbolValue2(j) = SymbolValue2(i) And StringArray2(j) = StringArray2(i) Then
+                If SymbolValue2(j) = SymbolValue2(i + 1) And StringArray2(j) = StringArray2(i + 1) Then
                     EnterFlag = True
 
                     Exit For
@@ -742,7 +743,7 @@ Line0:
 
             Next j
 
-            ' EnterFlag is set on every pass of the inner loop, which always runs at least once,
+            ' EnterFlag is cleared before the inner loop, which does not run for the last entry,
             ' so here it only reflects whether a match ended that loop.
             If EnterFlag = False Then
 

@@ -100,7 +100,7 @@ Partial Public Class ContMap
     ' Array of annotation y values
     Dim VarRec() As RectangleTool
     'Rectangle variables
-    Dim ContPoint(0) As RectangleTool
+    Dim ContPoint(-1) As RectangleTool
     'Countour point variables
     Dim CompX() As Single
     'CO-ORDINATES
@@ -108,8 +108,9 @@ Partial Public Class ContMap
     'CO-ORDINATES
 
     Private Sub ToolStripMenuItem33_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem33.Click
-        ' Any parse or read error jumps to L0. That closes channel 1 and restores the cursor, but
-        ' RedrawPlan is not called, so whatever was read before the error stays in the arrays.
+        ' Any parse or read error jumps to L0. That closes channel 1, restores the cursor and
+        ' reports the error, but RedrawPlan is not called, so whatever was read before the error
+        ' stays in the arrays.
         On Error GoTo L0
         OpenFileDialog1.Filter = "Plan file (*.pln)|*.pln|All Files (*.*)|*.*"
         If OpenFileDialog1.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then
@@ -139,10 +140,11 @@ Partial Public Class ContMap
         UnDoStatus()
         Delete1_Click()
         ' Delete1_Click (Delete All) reports a cancel as -1. The flag is reset so it does not block
-        ' the next load, and the plan file is closed unread.
+        ' the next load, the plan file is closed unread and the cursor restored.
         If Module1.Cancel1 = -1 Then
             Module1.Cancel1 = 0
             FileClose(1)
+            System.Windows.Forms.Cursor.Current = Cursors.Default
             Exit Sub
         End If
         ' Each pass reads one complete plan. Every section begins with skipped label lines
@@ -296,6 +298,7 @@ Partial Public Class ContMap
 L0:
         FileClose(1)
         System.Windows.Forms.Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
     ''' <summary>
@@ -345,8 +348,8 @@ L0:
     Public Sub RedrawPlan()
         On Error GoTo L0
         Dim i As Integer
-        ' ContPoint starts with the one slot 0, so the first redraw has no old rectangles to remove.
-        For i = 1 To UBound(ContPoint, 1)
+        ' ContPoint starts empty, so the first redraw has no old rectangles to remove.
+        For i = 0 To UBound(ContPoint, 1)
             ContPoint(i).EndEdit()
             ContPoint(i).Active = False
             ContPoint(i).Dispose()
@@ -364,8 +367,9 @@ L0:
         RedrawPlan2()
         PointCount = 0
         Exit Sub
-' Errors here are swallowed with no message.
+' Errors here are reported, and the plan is left as far as it was redrawn.
 L0:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Redraw Error")
     End Sub
 
 End Class

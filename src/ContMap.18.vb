@@ -61,8 +61,7 @@ Partial Public Class ContMap
     Public Sub RedrawPlan2()
         Dim Point2 As Steema.TeeChart.Drawing.PointDouble
         Dim Point1 As Steema.TeeChart.Drawing.PointDouble
-        ' Any runtime error jumps to Err1, which does nothing. The rest of the redraw is skipped
-        ' with no message.
+        ' Any runtime error jumps to Err1, which reports it. The rest of the redraw is skipped.
         On Error GoTo Err1
 
         ' The contour is repainted first so the value-to-pixel conversions below use its current
@@ -182,7 +181,7 @@ Partial Public Class ContMap
                 End If
             End If
 
-            Dim Area As New GraphicsPath
+            Dim Area As GraphicsPath
 
             ' These names must match the strings stored in ShapeName exactly. Any other value draws
             ' nothing. The filled types use the same outline styles as Box and Ellipse here.
@@ -238,7 +237,7 @@ Partial Public Class ContMap
         TChart1.Draw()
         Exit Sub
 Err1:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Redraw Error")
     End Sub
 
 

@@ -260,8 +260,8 @@ Partial Public Class ContMap
 
     Private Sub ChangeToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ChangeToolStripMenuItem.Click
 
-        ' Any failure below, such as a file that is not a readable image, jumps to Err1. That only
-        ' resets the cursor, so no message is shown.
+        ' Any failure below, such as a file that is not a readable image, jumps to Err1. That
+        ' resets the cursor and reports the error.
         On Error GoTo Err1
 
         OpenFileDialog1.Filter = _
@@ -290,7 +290,8 @@ Partial Public Class ContMap
         ' Image.FromFile keeps the file locked for as long as the image is in use.
         Dim image1 As System.Drawing.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
 
-        'chartimage of TChart
+        'chartimage of TChart; the image it replaces is let go, with its file
+        If ChartImage1.Image IsNot Nothing Then ChartImage1.Image.Dispose()
         ChartImage1.Image = image1
         ' Stretch fills the whole chart with the image whatever its proportions.
         ChartImage1.ImageMode = Steema.TeeChart.Drawing.ImageMode.Stretch
@@ -301,13 +302,14 @@ Partial Public Class ContMap
 
 Err1:
         System.Windows.Forms.Cursor.Current = Cursors.Default
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
     Private Sub RemoveToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles RemoveToolStripMenuItem.Click
-        ' Only hides the background image; the image stays on ChartImage1 and is replaced by the
-        ' next load.
+        ' Hides the background image and lets it go, with its file; the next load sets a new one.
         ChartImage1.Active = False
+        If ChartImage1.Image IsNot Nothing Then ChartImage1.Image.Dispose()
+        ChartImage1.Image = Nothing
     End Sub
 
 

@@ -115,7 +115,7 @@ Partial Public Class ContMap
                         DrawLine7.EnableDraw = False
                         DrawLine7.Pen.Color = Sclr
                         DrawLine7.Pen.Width = 1
-                        DrawLine7.EnableSelect = True
+                        DrawLine7.EnableSelect = False
                         DrawLine7.Active = True
                         DrawLine7.Lines.Clear()
                         DrawLine7.Pen.Style = DashStyle.Solid
@@ -204,8 +204,7 @@ Partial Public Class ContMap
                     End If
 
                 End If
-                ' Cleared for each popup that was not hit. The grid branch below does not clear
-                ' it.
+                ' Cleared for each popup that was not hit, as in the grid branch below.
                 InsidePopup = False
             ElseIf ColorGrid1.Active Then
                 If PointInPopup(i) = True Then
@@ -251,6 +250,7 @@ Partial Public Class ContMap
                     End If
 
                 End If
+                InsidePopup = False
             End If
 
 

@@ -50,8 +50,8 @@ Partial Public Class ContMap
 
     ''' <summary>
     ''' Sets up the window, the axes and all four grid series from the Kriging results, leaving only
-    ''' the contour series active. Any error jumps to ErrHand, which disposes the chart and leaves
-    ''' the form open without it.
+    ''' the contour series active. Any error jumps to ErrHand, which disposes the chart, reports
+    ''' the error and leaves the form open without the chart.
     ''' </summary>
     Private Sub ContMap_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         On Error GoTo ErrHand
@@ -123,7 +123,7 @@ Partial Public Class ContMap
         TChart1.Chart.Axes.Bottom.MinimumOffset = 0
         TChart1.Chart.Axes.Right.MinimumOffset = 0
         TChart1.Chart.Axes.Left.MinimumOffset = 0
-        TChart1.Chart.Axes.Top.MaximumOffset = 0
+        TChart1.Chart.Axes.Top.MinimumOffset = 0
         TChart1.Chart.Axes.Bottom.MaximumOffset = 0
         TChart1.Chart.Axes.Right.MaximumOffset = 0
         TChart1.Chart.Axes.Left.MaximumOffset = 0
@@ -293,9 +293,10 @@ Partial Public Class ContMap
             For i As Double = 0 To Kriging.ContLevels
                 lev(i).UpToValue = Kriging.ContLevelsVal(i)
             Next
-            ' This only drops the local reference; Contour1.Levels keeps its entries.
+            ' This only drops the local reference; Contour1.Levels keeps its entries, which the
+            ' chart no longer recalculates.
             lev = Nothing
-            Contour1.CreateAutoLevels()
+            Contour1.AutomaticLevels = False
         End With
 
         DTables = 0
@@ -311,6 +312,7 @@ Partial Public Class ContMap
 
 ErrHand:
         TChart1.Dispose()
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Contour Map Error")
         Exit Sub
     End Sub
 
@@ -442,9 +444,9 @@ ErrHand:
             ' ReDim Preserve grows CI by one slot for each level and keeps the colours already
             ' stored.
             ReDim Preserve CI(k)
-            ' A code outside 1 to 14 is replaced by 5 and written back into Color, so the next
+            ' A code outside 1 to 15 is replaced by 5 and written back into Color, so the next
             ' call sees 5 as well.
-            If Color(k) < 1 Or Color(k) > 14 Then Color(k) = 5
+            If Color(k) < 1 Or Color(k) > 15 Then Color(k) = 5
             If Color(k) = 1 Then CI(k) = ColSet1(1)
             If Color(k) = 2 Then CI(k) = ColSet1(2)
             If Color(k) = 3 Then CI(k) = ColSet1(3)
@@ -479,8 +481,8 @@ ErrHand:
     End Sub
     ''' <summary>
     ''' Redraws the template read by Open Template on DrawLine5 after clearing its old lines. Lines
-    ''' are drawn only when GraphType is "XY Plot", one from (TemplateX, TrueResPolyx) to
-    ''' (TemplateY, TrueResPolyy) for each of the indices 1 to TotalTX.
+    ''' are drawn only when GraphType is "XY Plot", one from (TemplateX, TemplateY) to
+    ''' (TrueResPolyx, TrueResPolyy) for each of the indices 1 to TotalTX.
     ''' </summary>
     Public Sub PlotTemplate()
         Dim TemplateLines() As DrawLineItem
@@ -505,8 +507,8 @@ ErrHand:
                 Y2 = TrueResPolyy(i)
                 Dim x11, Y11, x22, Y22 As Single
                 x11 = X1
-                Y11 = X2
-                x22 = Y1
+                Y11 = Y1
+                x22 = X2
                 Y22 = Y2
                 TemplateLines(i) = New DrawLineItem(Me.DrawLine5)
                 TemplateLines(i).StartPos = New Steema.TeeChart.Drawing.PointDouble(x11, Y11)
@@ -530,6 +532,7 @@ err:
     ''' </summary>
     Public Sub PlotXY()
         On Error GoTo ErrHand
+        TChart1.Clear()
         If FirstTimeMap = False Then
             YMax = CMax
             YMin = CMin
@@ -608,7 +611,6 @@ err:
         TChart1.Chart.Axes.Left.MinimumOffset = 0
         TChart1.Chart.Axes.Right.MaximumOffset = 0
         TChart1.Chart.Axes.Right.MinimumOffset = 0
-        TChart1.Clear()
         If FirstTimeMap = True Then
             ' The automatic ranges are copied back into the fields so they can be used as the
             ' current range.

@@ -99,7 +99,7 @@ Partial Public Class ContMap
         Dim Color() As Integer = SampleColor
         ReDim Preserve ColorsInt(I)
         ' Out-of-range codes are rewritten in Color itself to 5, so the caller's data changes.
-        If Color(I) < 1 Or Color(I) > 14 Then Color(I) = 5
+        If Color(I) < 1 Or Color(I) > 15 Then Color(I) = 5
         If Color(I) = 1 Then ColorsInt(I) = ColSet1(1) 'Color of the points read from the input file
         If Color(I) = 2 Then ColorsInt(I) = ColSet1(2)
         If Color(I) = 3 Then ColorsInt(I) = ColSet1(3)
@@ -327,6 +327,7 @@ Erase1:
         ' No branch matched, so LastLine stays as it is.
         Exit Sub
 ErrorPart:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Undo Error")
     End Sub
 
     Private Sub UndoDelete()
@@ -378,6 +379,7 @@ ErrorPart:
         End If
         Exit Sub
 ErrorPart:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Undo Error")
     End Sub
 
 

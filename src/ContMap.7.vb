@@ -141,8 +141,8 @@ GetSymbError:
         SymbLeg1.RichTextBoxPrintCtrl1.Rtf = ""
 
 
-        ' The box is hidden while the legend is built. If an error jumps to SymbError, it is never
-        ' shown again.
+        ' The box is hidden while the legend is built. If an error jumps to SymbError, it is shown
+        ' there with what was built and the error is reported.
         SymbLeg1.RichTextBoxPrintCtrl1.Visible = False
 
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
@@ -195,6 +195,8 @@ GetSymbError:
 
         Exit Sub
 SymbError:
+        SymbLeg1.RichTextBoxPrintCtrl1.Visible = True
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Symbol Legend Error")
         Exit Sub
 
     End Sub
@@ -372,13 +374,15 @@ ManualError:
 
         On Error GoTo PrintFail
 
-        ' An error in the preview jumps past the next line, and the legend scroll bar then stays
-        ' inactive.
+        ' An error in the preview jumps to PrintFail, which turns the legend scroll bar back on
+        ' and reports it.
         LegendScrollBar1.Active = False
         TChart1.Printer.Preview()
         LegendScrollBar1.Active = True
         Exit Sub
 PrintFail:
+        LegendScrollBar1.Active = True
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Print Error")
         Exit Sub
     End Sub
 
@@ -464,21 +468,27 @@ PageSetupFail:
     Private Sub SaveDiagramAsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
 
         ' Show opens the editor without waiting, so this method returns while the editor is still
-        ' open. The legend scroll bar is not turned back on here.
+        ' open. The legend scroll bar is turned back on when the editor closes.
+        On Error GoTo DialogFail
         Dim export_editor As New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
         LegendScrollBar1.Active = False
+        AddHandler export_editor.FormClosed, AddressOf ExportEditor_FormClosed
         export_editor.Text = "Export Diagram"
 
 
         ' Show the dialog.
 
         export_editor.Show()
-        On Error GoTo DialogFail
 
         Exit Sub
 DialogFail:
+        LegendScrollBar1.Active = True
 
         Exit Sub
+    End Sub
+
+    Private Sub ExportEditor_FormClosed(sender As Object, e As FormClosedEventArgs)
+        LegendScrollBar1.Active = True
     End Sub
 
     Private Sub ContMap_SizeChanged(sender As Object, e As EventArgs)

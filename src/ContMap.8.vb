@@ -63,8 +63,8 @@ Partial Public Class ContMap
     Private RectZ() As Steema.TeeChart.Tools.RectangleTool
 
     Public Sub InitVariables()
-        ' Any runtime error jumps to the empty Err label, so every step after the failing line is
-        ' skipped and nothing is reported.
+        ' Any runtime error jumps to the Err label, which reports it. Every step after the failing
+        ' line is skipped.
         On Error GoTo Err
 
         ReDim CurrText(0)
@@ -373,6 +373,7 @@ Partial Public Class ContMap
         End If
         Exit Sub
 Err:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Contour Map Error")
     End Sub
     Public Sub GetPlotType()
         On Error GoTo Err
@@ -450,7 +451,7 @@ Err:
                 .Item(I).UpToValue = Kriging.ContLevelsVal(I)
             Next
         End With
-        Contour1.CreateAutoLevels()
+        Contour1.AutomaticLevels = False
         With Contour1.Chart
             .Axes.Bottom.Labels.RoundFirstLabel = True
             .Axes.Right.Labels.RoundFirstLabel = True
@@ -462,5 +463,6 @@ Err:
 
         Exit Sub
 Err:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Contour Map Error")
     End Sub
 End Class

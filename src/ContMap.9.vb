@@ -39,7 +39,7 @@ Partial Public Class ContMap
         TChart1.Chart.Axes.Bottom.MinimumOffset = 0
         TChart1.Chart.Axes.Right.MinimumOffset = 0
         TChart1.Chart.Axes.Left.MinimumOffset = 0
-        TChart1.Chart.Axes.Top.MaximumOffset = 0
+        TChart1.Chart.Axes.Top.MinimumOffset = 0
 
         TChart1.Chart.Axes.Bottom.MaximumOffset = 0
         TChart1.Chart.Axes.Right.MaximumOffset = 0

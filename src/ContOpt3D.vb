@@ -76,6 +76,7 @@ Public Class ContOpt3d
             mesg2 = "No Data to Plot"
             mesg = MessageBox.Show(mesg1, mesg2, MessageBoxButtons.OK, MessageBoxIcon.Question)
             WaitForm1.Close()
+            Me.Cursor = Windows.Forms.Cursors.Default
             Exit Sub
         End If
         ' Cleared so that SaveKriging opens ContMap rather than the 3D chart.
@@ -95,6 +96,10 @@ Public Class ContOpt3d
 
         Exit Sub
 Button3_Click_err:
+        WaitForm1.Close()
+        Cursor.Current = Cursors.Default
+        Me.Cursor = Windows.Forms.Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plot Error")
     End Sub
 
     Public Sub SaveKriging()
@@ -217,6 +222,10 @@ Button3_Click_err:
         End If
         Exit Sub
 SaveKriging_err:
+        WaitForm1.Close()
+        Cursor.Current = Cursors.Default
+        Me.Cursor = Windows.Forms.Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plot Error")
     End Sub
     Public Sub SaveKrigingFile(ByVal sFile As String)
         Dim i1 As Single

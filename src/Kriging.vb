@@ -182,9 +182,10 @@ Module Kriging
         GlnNumMaxPoint = nData
         inpFile.Close()
         Return
-' Reached on any failure, including a short line or a value that does not convert, and
-' GlnNumMaxPoint keeps its previous value.
+' Reached on any failure, including a short line or a value that does not convert. The file is
+' closed and GlnNumMaxPoint keeps its previous value.
 Errhand:
+        If inpFile IsNot Nothing Then inpFile.Close()
         MsgBox("File " & sFile & " is missing")
     End Sub
     Public Sub InitGridding()
@@ -205,6 +206,7 @@ Errhand:
         InvDstMaxPoints = 1000000
         GlnNumMaxPoint = 0
         Dim i As Integer
+        On Error GoTo LABEL0
         ' KrigModel 4 selects inverse distance weighting. Every other value creates the kriging
         ' object and is later passed to it as the model.
         Select Case KrigModel
@@ -222,7 +224,6 @@ Errhand:
                     Return
                 End If
         End Select
-        On Error GoTo LABEL0
         Return
 LABEL0:
         MsgBox("Function KrigingCreate is missing")
@@ -302,7 +303,13 @@ LABEL0:
         End Select
     End Sub
     Public Sub CancelThread()
-        FinishKrigingThread()
+        XYGraph1.Timer2.Enabled = False
+        Select Case ContourThreadType
+            Case 1
+                KrigingCancel()
+            Case 2
+                InvDstCancel()
+        End Select
     End Sub
     Public Sub KrigingInThread()
         Dim dC0 As Double
@@ -419,7 +426,7 @@ LABEL0:
         Dim xgrid As Single
         Dim gridcellvol As Double
         Dim dref2 As Double
-        Dim dsold As Single
+        Dim dsold As Double
         Dim ldrMedian As Integer
         Dim gfl1 As Boolean
         ' Any runtime error ends the routine without a message, and the statistics not yet reached

@@ -107,6 +107,7 @@ Public Class MapFileTests
                    Ui.Answer("No", "Delete All?")
                    map.ToolStripMenuItem33.PerformClick()
                    Assert.Equal(2, map.DrawLine1.Lines.Count)
+                   Assert.Equal(Cursors.Default, Cursor.Current)
                    Ui.AnswerFile(plan, 1)
                    Ui.Answer("Yes", "Delete All?")
                    map.ToolStripMenuItem33.PerformClick()
@@ -120,7 +121,8 @@ Public Class MapFileTests
         Ui.Run(Sub()
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
                    Assert.Equal(0, DrawingTests.Count(map, Color.Black, 29, 39, 31, 41))
-                   Ui.AnswerFile(TempFile("wells.dht", "10,20,50,60", "50,60,90,20"), 1)
+                   ' Each row holds X, true X, Y, true Y: a line from (X, Y) to (true X, true Y).
+                   Ui.AnswerFile(TempFile("wells.dht", "10,50,20,60", "50,90,60,20"), 1)
                    map.OpenTemplateToolStripMenuItem.PerformClick()
                    Assert.Equal(2, map.DrawLine5.Lines.Count)
                    Assert.Equal(90, map.DrawLine5.Lines(1).EndPos.X)

@@ -120,6 +120,15 @@ Public Class MapViewTests
                    texts = LegendTexts(map)
                    Assert.NotEmpty(texts)
                    Assert.All(texts, Sub(t) Assert.Matches("^-?\d+[.,]\d\d$", t))
+                   ' Where the decimal mark is a comma, the values keep their decimals.
+                   Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                   Try
+                       texts = LegendTexts(map)
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = culture
+                   End Try
+                   Assert.Contains(texts, Function(t) t.Contains(",") And Not t.EndsWith(",00"))
                    Kriging.ContDecPoints = 1
                End Sub)
     End Sub

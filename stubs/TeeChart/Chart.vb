@@ -3,7 +3,6 @@
 ' header, walls, zoom, printer, export, legend). It paints plainly with GDI+.
 Imports System.ComponentModel
 Imports System.Drawing.Printing
-Imports System.Globalization
 Imports Steema.TeeChart.Drawing
 Imports Steema.TeeChart.Styles
 Imports Steema.TeeChart.Tools
@@ -622,7 +621,7 @@ Public Class Legend
         Dim values As New List(Of Double)
         s.LegendItems(values, colors)
         For i = 0 To values.Count - 1
-            Dim e As New GetLegendTextEventArgs With {.Index = i, .Text = values(i).ToString("0.###", CultureInfo.InvariantCulture)}
+            Dim e As New GetLegendTextEventArgs With {.Index = i, .Text = values(i).ToString("0.###")}
             c.Parent.RaiseLegendText(e)
             texts.Add(e.Text)
         Next

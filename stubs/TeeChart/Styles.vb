@@ -425,18 +425,8 @@ Public Class ColorGrid
     End Property
 End Class
 
-' A value set through UpToValue is the program's own, and CreateAutoLevels keeps it.
 Public Class ContourLevel
-    Friend Value As Double, Chosen As Boolean
     Public Property UpToValue As Double
-        Get
-            Return Value
-        End Get
-        Set(v As Double)
-            Value = v
-            Chosen = True
-        End Set
-    End Property
 End Class
 
 Public Class ContourMarks
@@ -455,14 +445,13 @@ Public Class Contour
     Public ReadOnly Property ContourMarks As New ContourMarks
 
     ' NumLevels levels evenly over the data's value range, the first at the minimum and the
-    ' last at the maximum; a level whose value the program set keeps that value.
+    ' last at the maximum.
     Public Sub CreateAutoLevels()
         Dim mn, mx As Double
         Range(2, mn, mx)
-        If Levels.Count > NumLevels Then Levels.RemoveRange(NumLevels, Levels.Count - NumLevels)
+        Levels.Clear()
         For k = 0 To NumLevels - 1
-            If k = Levels.Count Then Levels.Add(New ContourLevel)
-            If Not Levels(k).Chosen Then Levels(k).Value = mn + (mx - mn) * k / Math.Max(1, NumLevels - 1)
+            Levels.Add(New ContourLevel With {.UpToValue = mn + (mx - mn) * k / Math.Max(1, NumLevels - 1)})
         Next
         Repaint()
     End Sub

@@ -27,6 +27,7 @@
  *   or count are taken as 0); setters return 0 / -2 without the object.
  *   InvDstCalculateInThread  starts the grid on its own pthread and returns at once
  *                        (0; -1 without data or grid, or if already running).
+ *   InvDstCancel         stops a running calculation and waits for it; 0, or -2.
  *   InvDstIsFinish       1 once a grid is complete, 0 while running, before any start,
  *                        or after new data or grid are set.
  *   InvDstGetValues      copies columns x rows values row by row, column fastest (the
@@ -326,6 +327,8 @@ int InvDstCalculateInThread(void)
     D->has_thread = 1;
     return 0;
 }
+
+int InvDstCancel(void) { if (!D) return -2; stop_run(D); return 0; }
 
 int InvDstIsFinish(void)
 {

@@ -30,6 +30,7 @@
  *                            means, do not reproduce data points.  Returns 0 or 1.
  *   KrigingCalculateInThread starts the grid on its own pthread and returns at once
  *                            (0; -1 without data or grid, or if already running).
+ *   KrigingCancel            stops a running calculation and waits for it; 0, or -2.
  *   KrigingIsFinish          1 once a grid is complete, 0 while running, before any
  *                            start, or after new data or grid are set.
  *   KrigingGetValues         copies columns x rows values row by row, column fastest
@@ -431,6 +432,8 @@ int KrigingCalculateInThread(void)
     K->has_thread = 1;
     return 0;
 }
+
+int KrigingCancel(void) { if (!K) return -2; stop_run(K); return 0; }
 
 int KrigingIsFinish(void)
 {
