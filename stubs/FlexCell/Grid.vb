@@ -1,5 +1,5 @@
 ' Stand-in for the FlexCell grid control, written from Contour3DMS's callers: only the
-' row/column change event arguments that src/ContMap.13.vb names.
+' row/column change event arguments that src/ContMap.ChartEvents.vb names.
 Namespace FlexCell
 Public Class Grid
     Public Class RowColChangeEventArgs
