@@ -55,7 +55,7 @@ Partial Public Class ContMap
     Dim ContTextFontUnderline() As Boolean
     Dim ContTextFontColor() As Color
     Dim ContTextAngle() As Single
-    Dim SymbString() As Single
+    Dim SymbCharCode() As Single
     Dim ContTextX() As Single
     Dim ContTextY() As Single
     Dim ContDrawTextNObj As Integer
@@ -203,11 +203,11 @@ L0:
                 Descent = LineSpacing - Ascent
                 LineHeight = g.Font.DrawingFont.Height
                 CharHeight = g.Font.DrawingFont.Height
-                ' Each text item is drawn as one character whose code is SymbString(i). For
+                ' Each text item is drawn as one character whose code is SymbCharCode(i). For
                 ' example, 65 gives "A".
-                CharWidth = g.TextWidth(CStr(Chr(CInt(SymbString(i)))))
-                Dim TextAngle As Double = CompRound(i)
-                ' The angle is negated, matching the -CompRound passed to RotateLabel.
+                CharWidth = g.TextWidth(CStr(Chr(CInt(SymbCharCode(i)))))
+                Dim TextAngle As Double = CompAngle(i)
+                ' The angle is negated, matching the -CompAngle passed to RotateLabel.
                 ' NormalRad is the direction at right angles to the text.
                 AngleRad = -TextAngle * 3.1415926 / 180.0
                 NormalRad = 1.5707963 - AngleRad
@@ -246,7 +246,7 @@ L0:
                 ReDim Preserve ValYOrd(i)
                 ValXOrd(i) = XPos
                 ValYOrd(i) = YPos
-                g.RotateLabel(Convert.ToInt32(XPos), Convert.ToInt32(YPos), CStr(Chr(CInt(SymbString(i)))), -CompRound(i))
+                g.RotateLabel(Convert.ToInt32(XPos), Convert.ToInt32(YPos), CStr(Chr(CInt(SymbCharCode(i)))), -CompAngle(i))
                 TextFont.Dispose()
                 TextFamily.Dispose()
             End If
@@ -427,7 +427,7 @@ L0:
                         UndoDrawToolStripMenuItem.Enabled = False
                         ' In the 2D views each branch marks its entry false, calls CompactObjects,
                         ' and then lowers ContDrawingNObj.
-                        CurrShapeDeleted(SelectedObjIndex) = False
+                        CurrShapeExists(SelectedObjIndex) = False
                         CompactObjects()
                         ContDrawingNObj = ContDrawingNObj - 1
                         ContLineSelected = False

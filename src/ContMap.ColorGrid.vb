@@ -7,8 +7,8 @@ Partial Public Class ContMap
 
     Dim ucCount As Integer
     Dim ucCountD As Integer
-    Dim ucTextG() As String
-    Dim ucTestColor1 As Color
+    Dim ColorGridAxisTitles() As String
+    Dim ColorGridAxesColor As Color
     Dim XMinTrueAxis As Single
     Dim XMaxTrueAxis As Single
     Dim YMinTrueAxis As Single
@@ -70,10 +70,10 @@ Partial Public Class ContMap
         ColorGrid1.Chart.Axes.Left.Labels.Font.Strikeout = AxesFontStrikeOut1
         ColorGrid1.Chart.Axes.Top.Labels.Font.Strikeout = AxesFontStrikeOut1
 
-        ColorGrid1.Chart.Axes.Bottom.Labels.Font.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Right.Labels.Font.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Left.Labels.Font.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Top.Labels.Font.Color = ucTestColor1
+        ColorGrid1.Chart.Axes.Bottom.Labels.Font.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Right.Labels.Font.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Left.Labels.Font.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Top.Labels.Font.Color = ColorGridAxesColor
 
         ColorGrid1.Chart.Axes.Bottom.Title.Font.Name = AxesTFont1
         ColorGrid1.Chart.Axes.Right.Title.Font.Name = AxesTFont1
@@ -105,21 +105,21 @@ Partial Public Class ContMap
         ColorGrid1.Chart.Axes.Left.Title.Font.Strikeout = AxesTFontStrikeOut1
         ColorGrid1.Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
 
-        ColorGrid1.Chart.Axes.Bottom.Title.Font.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Right.Title.Font.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Left.Title.Font.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Top.Title.Font.Color = ucTestColor1
+        ColorGrid1.Chart.Axes.Bottom.Title.Font.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Right.Title.Font.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Left.Title.Font.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Top.Title.Font.Color = ColorGridAxesColor
 
         ColorGrid1.Chart.Axes.Bottom.Title.AutoSize = True
         ColorGrid1.Chart.Axes.Right.Title.AutoSize = True
         ColorGrid1.Chart.Axes.Left.Title.AutoSize = True
         ColorGrid1.Chart.Axes.Top.Title.AutoSize = True
 
-        ColorGrid1.Chart.Axes.Bottom.AxisPen.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Left.AxisPen.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Right.AxisPen.Color = ucTestColor1
+        ColorGrid1.Chart.Axes.Bottom.AxisPen.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Left.AxisPen.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Right.AxisPen.Color = ColorGridAxesColor
 
-        ColorGrid1.Chart.Axes.Top.AxisPen.Color = ucTestColor1
+        ColorGrid1.Chart.Axes.Top.AxisPen.Color = ColorGridAxesColor
 
         ColorGrid1.Chart.Axes.Left.Ticks.Length = 7
         ColorGrid1.Chart.Axes.Right.Ticks.Length = 7
@@ -131,15 +131,15 @@ Partial Public Class ContMap
         ColorGrid1.Chart.Axes.Bottom.Ticks.Width = 1
         ColorGrid1.Chart.Axes.Top.Ticks.Width = 1
 
-        ColorGrid1.Chart.Axes.Bottom.Ticks.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Left.Ticks.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Right.Ticks.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Top.Ticks.Color = ucTestColor1
+        ColorGrid1.Chart.Axes.Bottom.Ticks.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Left.Ticks.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Right.Ticks.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Top.Ticks.Color = ColorGridAxesColor
 
-        ColorGrid1.Chart.Axes.Bottom.MinorTicks.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Left.MinorTicks.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Right.MinorTicks.Color = ucTestColor1
-        ColorGrid1.Chart.Axes.Top.MinorTicks.Color = ucTestColor1
+        ColorGrid1.Chart.Axes.Bottom.MinorTicks.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Left.MinorTicks.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Right.MinorTicks.Color = ColorGridAxesColor
+        ColorGrid1.Chart.Axes.Top.MinorTicks.Color = ColorGridAxesColor
 
         ' AXES TICK LABELS AND TICK MARKS VISIBILITY IF THE USER CHOOSES NO TICKS
         Select Case TickMarksToolStripMenuItem.Checked
@@ -205,9 +205,9 @@ Partial Public Class ContMap
                 ColorGrid1.Chart.Axes.Left.Visible = True
                 ColorGrid1.Chart.Axes.Top.Visible = True
         End Select
-        ' ucTextG is read at indexes 1 and 2, so it must hold at least three elements.
-        ColorGrid1.Chart.Axes.Bottom.Title.Text = ucTextG(1)
-        ColorGrid1.Chart.Axes.Left.Title.Text = ucTextG(2)
+        ' ColorGridAxisTitles is read at indexes 1 and 2, so it must hold at least three elements.
+        ColorGrid1.Chart.Axes.Bottom.Title.Text = ColorGridAxisTitles(1)
+        ColorGrid1.Chart.Axes.Left.Title.Text = ColorGridAxisTitles(2)
         ' Each step is one tenth of the data range, giving about ten labelled steps. For example,
         ' a bottom range of 0 to 50 gives an increment of 5. The top axis takes the bottom range
         ' and the right axis takes the left range, so opposite axes share the same steps.
@@ -311,19 +311,19 @@ ErrorHandler2:
         YCoord1 = CInt(ConvCoord)
 
     End Sub
-    Private Sub Undo11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
+    Private Sub ToolStripMenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
 
         Redo1()
 
     End Sub
     ''' <summary>
-    ''' Restores the item last undone, chosen by Mess1, and pushes its kind onto the UndoAction stack
-    ''' so it can be undone again. If Mess1 matches no kind, nothing is restored, but redo is still
+    ''' Restores the item last undone, chosen by LastUndoneKind, and pushes its kind onto the UndoAction stack
+    ''' so it can be undone again. If LastUndoneKind matches no kind, nothing is restored, but redo is still
     ''' disabled.
     ''' </summary>
     Public Sub Redo1()
 
-        If Mess1 = "UndoLine" Then
+        If LastUndoneKind = "UndoLine" Then
             LastLine += 1
             ' The counter goes up first. Lines is zero-based, so the line put back (kept by Undo1)
             ' is at index UndoLine - 1.
@@ -334,7 +334,7 @@ ErrorHandler2:
             UndoAction(LastLine) = "UndoLine"
         End If
 
-        If Mess1 = "UndoText" Then
+        If LastUndoneKind = "UndoText" Then
             UndoText += 1
             LastLine += 1
             ' CurrText is used from index 1, so the count after the increment is the slot to

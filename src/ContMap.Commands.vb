@@ -14,14 +14,14 @@ Partial Public Class ContMap
     Dim SymbColor() As Color
     Dim SymbolNumber As Integer
     Dim SymbDesc() As String
-    Dim SymbOrientationTolerance() As Single
+    Dim SymbLegendCode() As Single
     Dim SymbType() As Single
     Dim SymbDescription1() As String
     Dim RockSymbDesc() As String
     Dim BoxCount As Integer
     Dim LineW1 As Single
     Dim LineS1 As System.Drawing.Drawing2D.DashStyle
-    Dim UndoClick1 As Boolean
+    Dim SelectMode As Boolean
     Dim SymbLColor() As Color
     Dim xoff1 As Single
     Dim yoff1 As Single
@@ -33,7 +33,7 @@ Partial Public Class ContMap
     Dim Yval() As Single
     Dim ReviseViewX As Single
     Dim ReviseViewY As Single
-    Dim ConvertUnit As Boolean
+    Dim FitMapToWindow As Boolean
     Private BoxAnn() As RectangleTool
     Private LabelAnn() As RectangleTool
     Private AnnLine3() As RectangleTool
@@ -68,15 +68,15 @@ Partial Public Class ContMap
                     ' Each pass grows these four arrays by one and fills the new top slot, so they
                     ' are used from index 1 to SymbCount and slot 0 is never written. Each of the
                     ' SymbolNumber symbols gets its own entry, repeats included.
-                    ReDim Preserve SymbOrientationTolerance(SymbCount), SymbType(SymbCount), SymbDesc(SymbCount), SymbLColor(SymbCount)
+                    ReDim Preserve SymbLegendCode(SymbCount), SymbType(SymbCount), SymbDesc(SymbCount), SymbLColor(SymbCount)
 
                     ' ConvertSymbol runs before the copies below, so they read
                     ' SymbolList(increment) as it stands after that call.
                     ConvertSymbol(increment)
                     SymbType(SymbCount) = SymbolList(increment)
-                    ' SymbOrientationTolerance gets the same value as SymbType. DisplaySymbols
+                    ' SymbLegendCode gets the same value as SymbType. DisplaySymbols
                     ' turns this value into the character it draws in the symbol font.
-                    SymbOrientationTolerance(SymbCount) = SymbolList(increment)
+                    SymbLegendCode(SymbCount) = SymbolList(increment)
                     ' The description source depends on the checked menu item:
                     ' SampleToolStripMenuItem uses SymbDescription1 and RocknameToolStripMenuItem
                     ' uses RockSymbDesc. If neither is checked, SymbCount stays 0 and the arrays
@@ -100,11 +100,11 @@ Partial Public Class ContMap
                     SymbCount = SymbCount + 1
 
 
-                    ReDim Preserve SymbOrientationTolerance(SymbCount), SymbType(SymbCount), SymbDesc(SymbCount), SymbLColor(SymbCount)
+                    ReDim Preserve SymbLegendCode(SymbCount), SymbType(SymbCount), SymbDesc(SymbCount), SymbLColor(SymbCount)
 
                     ConvertSymbol(increment)
                     SymbType(SymbCount) = SymbolList(increment)
-                    SymbOrientationTolerance(SymbCount) = SymbolList(increment)
+                    SymbLegendCode(SymbCount) = SymbolList(increment)
                     SymbDesc(SymbCount) = RockSymbDesc(increment)
                     SymbLColor(SymbCount) = SymbColor(increment)
 
@@ -179,7 +179,7 @@ GetSymbError:
 
             ' The value becomes a character code drawn in the DrillSymbol font. For example, 65
             ' inserts Chr(65) and the font decides the glyph shown.
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(CInt(SymbOrientationTolerance(Counter1)))
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(CInt(SymbLegendCode(Counter1)))
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
 
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
@@ -355,7 +355,7 @@ ManualError:
         Color1()
     End Sub
 
-    Private Sub BoxDrawingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
         LineWidth1 = LineWidth
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
@@ -458,11 +458,11 @@ PageSetupFail:
 
     End Sub
 
-    Private Sub UnDoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripButton9.Click
+    Private Sub ToolStripButton9_Click(sender As Object, e As EventArgs) Handles ToolStripButton9.Click
         UnDoStatus()
         DrawLine1.EnableSelect = True
-        ' UndoClick1 is set only after UnDoStatus has run.
-        UndoClick1 = True
+        ' SelectMode is set only after UnDoStatus has run.
+        SelectMode = True
     End Sub
 
     Private Sub SaveDiagramAsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
@@ -514,8 +514,8 @@ DialogFail:
         On Error GoTo ChartSizeError
         ' Scroll bars appear when the chart, at the paper size it is given below, is wider than the
         ' form or taller than the client area below the tool and menu strips. A chart sized to the
-        ' window (ConvertUnit) always fits.
-        If ConvertUnit = False And (ReviseViewX > Me.Width Or ReviseViewY > ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height) Then
+        ' window (FitMapToWindow) always fits.
+        If FitMapToWindow = False And (ReviseViewX > Me.Width Or ReviseViewY > ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height) Then
 
             HScrollBar1.Height = 20
             VScrollBar1.Width = 20
@@ -561,9 +561,9 @@ DialogFail:
 
         If Me.WindowState = FormWindowState.Normal Then
             TChart1.Dock = DockStyle.None
-            ' With ConvertUnit the chart fills the area below the strips. Otherwise it keeps the
+            ' With FitMapToWindow the chart fills the area below the strips. Otherwise it keeps the
             ' fixed ReviseViewX by ReviseViewY size.
-            If ConvertUnit = True Then
+            If FitMapToWindow = True Then
                 TChart1.Height = ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
@@ -609,7 +609,7 @@ DialogFail:
 
         If Me.WindowState = FormWindowState.Maximized Then
             TChart1.Dock = DockStyle.None
-            If ConvertUnit = True Then
+            If FitMapToWindow = True Then
                 TChart1.Height = ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
@@ -704,7 +704,7 @@ ChartSizeError:
 
         If Me.WindowState = FormWindowState.Normal Then
             TChart1.Dock = DockStyle.None
-            If ConvertUnit = True Then
+            If FitMapToWindow = True Then
                 TChart1.Height = ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
@@ -743,7 +743,7 @@ ChartSizeError:
 
         If Me.WindowState = FormWindowState.Maximized Then
             TChart1.Dock = DockStyle.None
-            If ConvertUnit = True Then
+            If FitMapToWindow = True Then
                 TChart1.Height = ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else

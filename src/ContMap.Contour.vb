@@ -1,11 +1,11 @@
 Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
-    Private c_par() As String
-    Private axb_clr As Color
+    Private ContourAxisTitles() As String
+    Private ContourAxesColor As Color
     Private ShowGridsBool1 As Boolean
-    Private ShowTicklbspBool1 As Boolean
-    Private ShowSCbiasVal1 As Short
+    Private ShowContourMinorTicks1 As Boolean
+    Private ContourBorderType As Short
     Private LegRect() As Steema.TeeChart.Tools.RectangleTool
 
 
@@ -104,11 +104,11 @@ Partial Public Class ContMap
         Contour1.Chart.Axes.Left.Labels.Font.Strikeout = AxesFontStrikeOut1
         Contour1.Chart.Axes.Top.Labels.Font.Strikeout = AxesFontStrikeOut1
 
-        ' Labels, titles, axis lines and ticks all share the colour axb_clr.
-        Contour1.Chart.Axes.Bottom.Labels.Font.Color = axb_clr
-        Contour1.Chart.Axes.Right.Labels.Font.Color = axb_clr
-        Contour1.Chart.Axes.Left.Labels.Font.Color = axb_clr
-        Contour1.Chart.Axes.Top.Labels.Font.Color = axb_clr
+        ' Labels, titles, axis lines and ticks all share the colour ContourAxesColor.
+        Contour1.Chart.Axes.Bottom.Labels.Font.Color = ContourAxesColor
+        Contour1.Chart.Axes.Right.Labels.Font.Color = ContourAxesColor
+        Contour1.Chart.Axes.Left.Labels.Font.Color = ContourAxesColor
+        Contour1.Chart.Axes.Top.Labels.Font.Color = ContourAxesColor
 
         Contour1.Chart.Axes.Bottom.Title.Font.Name = AxesTFont1
         Contour1.Chart.Axes.Right.Title.Font.Name = AxesTFont1
@@ -140,20 +140,20 @@ Partial Public Class ContMap
         Contour1.Chart.Axes.Left.Title.Font.Strikeout = AxesTFontStrikeOut1
         Contour1.Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
 
-        Contour1.Chart.Axes.Bottom.Title.Font.Color = axb_clr
-        Contour1.Chart.Axes.Right.Title.Font.Color = axb_clr
-        Contour1.Chart.Axes.Left.Title.Font.Color = axb_clr
-        Contour1.Chart.Axes.Top.Title.Font.Color = axb_clr
+        Contour1.Chart.Axes.Bottom.Title.Font.Color = ContourAxesColor
+        Contour1.Chart.Axes.Right.Title.Font.Color = ContourAxesColor
+        Contour1.Chart.Axes.Left.Title.Font.Color = ContourAxesColor
+        Contour1.Chart.Axes.Top.Title.Font.Color = ContourAxesColor
 
         Contour1.Chart.Axes.Bottom.Title.AutoSize = True
         Contour1.Chart.Axes.Right.Title.AutoSize = True
         Contour1.Chart.Axes.Left.Title.AutoSize = True
         Contour1.Chart.Axes.Top.Title.AutoSize = True
 
-        Contour1.Chart.Axes.Bottom.AxisPen.Color = axb_clr
-        Contour1.Chart.Axes.Left.AxisPen.Color = axb_clr
-        Contour1.Chart.Axes.Right.AxisPen.Color = axb_clr
-        Contour1.Chart.Axes.Top.AxisPen.Color = axb_clr
+        Contour1.Chart.Axes.Bottom.AxisPen.Color = ContourAxesColor
+        Contour1.Chart.Axes.Left.AxisPen.Color = ContourAxesColor
+        Contour1.Chart.Axes.Right.AxisPen.Color = ContourAxesColor
+        Contour1.Chart.Axes.Top.AxisPen.Color = ContourAxesColor
 
         ' Tick length and width are fixed values, not taken from the user's settings.
         Contour1.Chart.Axes.Left.Ticks.Length = 7
@@ -166,15 +166,15 @@ Partial Public Class ContMap
         Contour1.Chart.Axes.Bottom.Ticks.Width = 1
         Contour1.Chart.Axes.Top.Ticks.Width = 1
 
-        Contour1.Chart.Axes.Bottom.Ticks.Color = axb_clr
-        Contour1.Chart.Axes.Left.Ticks.Color = axb_clr
-        Contour1.Chart.Axes.Right.Ticks.Color = axb_clr
-        Contour1.Chart.Axes.Top.Ticks.Color = axb_clr
+        Contour1.Chart.Axes.Bottom.Ticks.Color = ContourAxesColor
+        Contour1.Chart.Axes.Left.Ticks.Color = ContourAxesColor
+        Contour1.Chart.Axes.Right.Ticks.Color = ContourAxesColor
+        Contour1.Chart.Axes.Top.Ticks.Color = ContourAxesColor
 
-        Contour1.Chart.Axes.Bottom.MinorTicks.Color = axb_clr
-        Contour1.Chart.Axes.Left.MinorTicks.Color = axb_clr
-        Contour1.Chart.Axes.Right.MinorTicks.Color = axb_clr
-        Contour1.Chart.Axes.Top.MinorTicks.Color = axb_clr
+        Contour1.Chart.Axes.Bottom.MinorTicks.Color = ContourAxesColor
+        Contour1.Chart.Axes.Left.MinorTicks.Color = ContourAxesColor
+        Contour1.Chart.Axes.Right.MinorTicks.Color = ContourAxesColor
+        Contour1.Chart.Axes.Top.MinorTicks.Color = ContourAxesColor
 
         ' Inner ticks stay hidden whatever the tick-mark menu says.
         Contour1.Chart.Axes.Left.TicksInner.Visible = False
@@ -216,12 +216,12 @@ Partial Public Class ContMap
                 Contour1.Chart.Axes.Top.Ticks.Visible = True
 
 
-                ' Minor ticks follow ShowTicklbspBool1 only while tick marks are switched on. When
+                ' Minor ticks follow ShowContourMinorTicks1 only while tick marks are switched on. When
                 ' they are off, minor ticks are always hidden.
-                Contour1.Chart.Axes.Left.MinorTicks.Visible = ShowTicklbspBool1
-                Contour1.Chart.Axes.Right.MinorTicks.Visible = ShowTicklbspBool1
-                Contour1.Chart.Axes.Bottom.MinorTicks.Visible = ShowTicklbspBool1
-                Contour1.Chart.Axes.Top.MinorTicks.Visible = ShowTicklbspBool1
+                Contour1.Chart.Axes.Left.MinorTicks.Visible = ShowContourMinorTicks1
+                Contour1.Chart.Axes.Right.MinorTicks.Visible = ShowContourMinorTicks1
+                Contour1.Chart.Axes.Bottom.MinorTicks.Visible = ShowContourMinorTicks1
+                Contour1.Chart.Axes.Top.MinorTicks.Visible = ShowContourMinorTicks1
 
 
         End Select
@@ -235,7 +235,7 @@ Partial Public Class ContMap
 
         ' 1 shows bottom and left, 2 adds right, 3 shows all four axes. Any other value leaves
         ' axis visibility as it was.
-        Select Case ShowSCbiasVal1
+        Select Case ContourBorderType
 
             Case 1
                 Contour1.Chart.Axes.Right.Visible = False
@@ -258,10 +258,10 @@ Partial Public Class ContMap
         End Select
 
 
-        ' c_par must have elements at indices 1 and 2. Otherwise the error handler exits here and
+        ' ContourAxisTitles must have elements at indices 1 and 2. Otherwise the error handler exits here and
         ' the axis steps below keep their old values.
-        Contour1.Chart.Axes.Bottom.Title.Text = c_par(1)
-        Contour1.Chart.Axes.Left.Title.Text = c_par(2)
+        Contour1.Chart.Axes.Bottom.Title.Text = ContourAxisTitles(1)
+        Contour1.Chart.Axes.Left.Title.Text = ContourAxisTitles(2)
 
         ' Each axis gets a step of one tenth of its current range, giving about ten labelled
         ' steps. For example, an X range of 0 to 50 gives a step of 5. Top copies the bottom axis
@@ -324,10 +324,10 @@ Partial Public Class ContMap
     ''' </summary>
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiagramColorToolStripMenuItem.Click
         If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
-        axb_clr = ColorDialog1.Color
-        ucTestColor1 = axb_clr
-        TickColor = axb_clr
-        AxesColor = axb_clr
+        ContourAxesColor = ColorDialog1.Color
+        ColorGridAxesColor = ContourAxesColor
+        TickColor = ContourAxesColor
+        AxesColor = ContourAxesColor
         InitActiveSeries()
     End Sub
 
@@ -374,9 +374,9 @@ Partial Public Class ContMap
             Case Else
                 BordNum1 = 2
         End Select
-        ShowSCbiasVal1 = BordNum1
+        ContourBorderType = BordNum1
         BorderType = BordNum1
-        TIT = BordNum1
+        IsolineBorderType = BordNum1
         InitActiveSeries()
     End Sub
 

@@ -1073,7 +1073,7 @@ Partial Class ContMap
     Private iw As Single
     Private ix As Single
     Private iy As Boolean
-    Private iz As Integer
+    Private ScaleTickCount As Integer
     Private ៗᙂ As Boolean
     Private ja As String
     Private jb As Boolean
@@ -1083,8 +1083,8 @@ Partial Class ContMap
     Private jf As Short
     Private jg As Boolean
     Private jh As Integer
-    Private ji As Single
-    Private jj As Single
+    Private ScreenDpiX As Single
+    Private ScreenDpiY As Single
     Private jk As Integer
     Private jl As Boolean
     Private jm As Boolean

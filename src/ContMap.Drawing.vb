@@ -112,10 +112,10 @@ Partial Public Class ContMap
         ' down afterwards.
         Dim TotTextTemp As Integer = TotText
 
-        'Check for deleted lines, boxes and ellipses (TChart1_KeyDown clears CurrShapeDeleted)
+        'Check for deleted lines, boxes and ellipses (TChart1_KeyDown clears CurrShapeExists)
         NumIdentTex = 0
         For K = UndoLine To 1 Step -1
-            If CurrShapeDeleted(K) = False Then
+            If CurrShapeExists(K) = False Then
                 NumIdentTex = NumIdentTex + 1
                 For i = K To UndoLine - 1
                     ShapeName(i) = ShapeName(i + 1)
@@ -125,7 +125,7 @@ Partial Public Class ContMap
                     LineStyles(i) = LineStyles(i + 1)
                     CurrShapeXValue(i) = CurrShapeXValue(i + 1)
                     CurrShapeYValue(i) = CurrShapeYValue(i + 1)
-                    CurrShapeDeleted(i) = CurrShapeDeleted(i + 1)
+                    CurrShapeExists(i) = CurrShapeExists(i + 1)
                 Next
             End If
         Next

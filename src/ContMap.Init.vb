@@ -29,8 +29,8 @@ Partial Public Class ContMap
     Private AxesFont As Font
     Private AxesForeColor As Color
     Private AxesTitleColor As Color
-    Private TitleTitle As String
-    Private TitleTitleSize As Single
+    Private TitleFontName As String
+    Private TitleFontSize As Single
     Private AxesTitle3() As String
     Private LegAxLabColor As Color
     Private FontColor3 As Color
@@ -160,7 +160,7 @@ Partial Public Class ContMap
 
 
         ' The map opens filling the window; the Paper Size dialog can give it a fixed size instead.
-        ConvertUnit = AutosizeMap1
+        FitMapToWindow = AutosizeMap1
         GraphWidth = Me.Width
         GraphHeight = Me.Height
         ' Each value must lie within its scroll bar's Minimum and Maximum, or the error handler
@@ -229,12 +229,12 @@ Partial Public Class ContMap
 
         AxesForeColor = ColorTranslator.FromOle(AxesFontColor1)
         ' The four views' formatting methods each draw the axes in one colour of their own.
-        axb_clr = AxesForeColor
-        ucTestColor1 = AxesForeColor
+        ContourAxesColor = AxesForeColor
+        ColorGridAxesColor = AxesForeColor
         TickColor = AxesForeColor
         AxesColor = AxesForeColor
-        TitleTitle = TitleFont1
-        TitleTitleSize = TitleFontSize1
+        TitleFontName = TitleFont1
+        TitleFontSize = TitleFontSize1
         Dim TheStyle2 As FontStyle
         TheStyle2 = FontStyle.Regular
 
@@ -257,7 +257,7 @@ Partial Public Class ContMap
         TitleColor = ColorTranslator.FromOle(TitleFontColor1)
 
         ' The face and size are fixed here, and only the style comes from the saved title
-        ' settings; the saved name and size are kept in TitleTitle and TitleTitleSize.
+        ' settings; the saved name and size are kept in TitleFontName and TitleFontSize.
         TitleFont = New Font("Symbol", 8, TheStyle2, GraphicsUnit.Pixel)
 
         Dim TheStyle6 As FontStyle
@@ -285,10 +285,10 @@ Partial Public Class ContMap
         AxesTitle3(4) = AxesTitle(4)
         ' The four views' formatting methods read the bottom (1) and left (2) axis titles from
         ' these arrays.
-        c_par = AxesTitle3
-        ucTextG = AxesTitle3
+        ContourAxisTitles = AxesTitle3
+        ColorGridAxisTitles = AxesTitle3
         AxisTitles = AxesTitle3
-        SubTitle = AxesTitle3
+        IsolineAxisTitles = AxesTitle3
 
         TitleTitle3 = Title11
         UndoDrawToolStripMenuItem.Enabled = False

@@ -5,9 +5,9 @@ Imports Steema.TeeChart.Drawing
 Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
-    Private SubTitle() As String
+    Private IsolineAxisTitles() As String
     Private TickColor As System.Drawing.Color
-    Private TIT As Short
+    Private IsolineBorderType As Short
     Private RectangleZone() As Steema.TeeChart.Tools.RectangleTool
 
     ''' <summary>
@@ -167,9 +167,9 @@ Partial Public Class ContMap
         Me.IsoSurface1.Chart.Axes.Left.AxisPen.Width = BordSize1
         Me.IsoSurface1.Chart.Axes.Top.AxisPen.Width = BordSize1
 
-        ' TIT picks the visible axes: 1 shows left and bottom, 2 adds right, and 3 shows all four.
+        ' IsolineBorderType picks the visible axes: 1 shows left and bottom, 2 adds right, and 3 shows all four.
         ' Any other value leaves axis visibility unchanged.
-        Select Case TIT
+        Select Case IsolineBorderType
 
             Case 1
                 Me.IsoSurface1.Chart.Axes.Right.Visible = False
@@ -191,10 +191,10 @@ Partial Public Class ContMap
 
         End Select
 
-        ' SubTitle must hold index 2; index 0 is unused. Only the bottom and left titles are set,
+        ' IsolineAxisTitles must hold index 2; index 0 is unused. Only the bottom and left titles are set,
         ' so the right and top titles keep their text.
-        Me.IsoSurface1.Chart.Axes.Bottom.Title.Text = SubTitle(1)
-        Me.IsoSurface1.Chart.Axes.Left.Title.Text = SubTitle(2)
+        Me.IsoSurface1.Chart.Axes.Bottom.Title.Text = IsolineAxisTitles(1)
+        Me.IsoSurface1.Chart.Axes.Left.Title.Text = IsolineAxisTitles(2)
         ' Each step is a tenth of Surface1's data range, which gives about ten labelled steps. For
         ' example, an X range of 0 to 50 gives a step of 5. A flat range gives a step of 0.
         Me.IsoSurface1.Chart.Axes.Top.Increment = (Me.Surface1.Chart.Axes.Bottom.MaxXValue - Me.Surface1.Chart.Axes.Bottom.MinXValue) / 10

@@ -398,7 +398,7 @@ ErrHand:
     ''' on DrawLine1.
     ''' </summary>
     Public Sub UnDoStatus()
-        UndoClick1 = False
+        SelectMode = False
         Line_Draw = False
         BoxDraw = False
         InsCircle = False

@@ -376,9 +376,9 @@ there:
         On Error GoTo there
         If WindowState = FormWindowState.Normal Then
             Me.TChart1.Dock = System.Windows.Forms.DockStyle.None
-            ' ConvertUnit (autosize) fills the client area under the strips. Otherwise the paper
+            ' FitMapToWindow (autosize) fills the client area under the strips. Otherwise the paper
             ' size ReviseViewX/ReviseViewY is used.
-            If ConvertUnit = True Then
+            If FitMapToWindow = True Then
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
@@ -415,7 +415,7 @@ there:
         End If
         If WindowState = FormWindowState.Maximized Then
             Me.TChart1.Dock = System.Windows.Forms.DockStyle.None
-            If ConvertUnit = True Then
+            If FitMapToWindow = True Then
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else

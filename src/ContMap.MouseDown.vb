@@ -7,9 +7,9 @@ Partial Public Class ContMap
 
     ' Drawing state: the press position, the undo order, and one set of arrays per kind of item.
     ' The undo order is LastLine/UndoAction (ContMap.Undo); the symbols (ScaleSymbol, ContMap.Undo) keep
-    ' their position in ContTextX/ContTextY, character in SymbString, style in CompFont,
+    ' their position in ContTextX/ContTextY, character in SymbCharCode, style in CompFont,
     ' CompTextSize, CompBold, CompItalic, ContTextFontUnderline, CompObjectColor, angle in
-    ' CompRound and visibility in UndoSym1 (ContMap.Undo, .ChartEvents and .OpenPlan); texts keep
+    ' CompAngle and visibility in UndoSym1 (ContMap.Undo, .ChartEvents and .OpenPlan); texts keep
     ' their font name in AxTextFont and string in AxisText (ContMap.OpenPlan).
     Dim OldX, OldY As Single
     Dim UndoText, UndoLine As Integer
@@ -29,7 +29,7 @@ Partial Public Class ContMap
     Dim LineStyles() As DashStyle
     Dim ShapeHatchStyle() As HatchStyle
     Dim CurrShapeXValue(), CurrShapeYValue() As Double
-    Dim CurrShapeDeleted(0) As Boolean
+    Dim CurrShapeExists(0) As Boolean
 
 #Region "MouseEvents"
     ''' <summary>
@@ -50,7 +50,7 @@ Partial Public Class ContMap
         ContLineSelected = False
         ' A newly placed item ends Redo, which could only bring back what the last Undo removed.
         If TextGraph Or ModifySymb2 Or Line_Draw Or Filledboxdownflag Or BoxDraw Or InsCircle Or FilledellipsedownFlag Then ToolStripMenuItem11.Enabled = False
-        If UndoClick1 = True Then CheckObject1(d.X, d.Y)
+        If SelectMode = True Then CheckObject1(d.X, d.Y)
         If TextGraph = True Then
             ' LastLine counts undo steps across all shape kinds, and UndoAction records which kind
             ' each step was. UndoText separately indexes the text-only arrays, so the two counters
@@ -169,7 +169,7 @@ Partial Public Class ContMap
             ReDim Preserve CurrSymbolY(ScaleSymbol)
             ReDim Preserve ContTextX(ScaleSymbol)
             ReDim Preserve ContTextY(ScaleSymbol)
-            ReDim Preserve SymbString(ScaleSymbol)
+            ReDim Preserve SymbCharCode(ScaleSymbol)
             ReDim Preserve CompTextSize(ScaleSymbol)
             ReDim Preserve CompObjectColor(ScaleSymbol)
             ReDim Preserve CompFont(ScaleSymbol)
@@ -177,7 +177,7 @@ Partial Public Class ContMap
             ReDim Preserve CompItalic(ScaleSymbol)
             ReDim Preserve CompBold(ScaleSymbol)
             ReDim Preserve UndoSym1(ScaleSymbol)
-            ReDim Preserve CompRound(ScaleSymbol)
+            ReDim Preserve CompAngle(ScaleSymbol)
             ' A symbol has no chart tool object. Its mouse position, data position and style exist
             ' only in these arrays.
             CurrSymbolX(ScaleSymbol) = d.X
@@ -205,7 +205,7 @@ Partial Public Class ContMap
             End If
 
             ' The symbol's character code in its font, chosen in the symbol or strike dialog.
-            SymbString(ScaleSymbol) = SymbSelected
+            SymbCharCode(ScaleSymbol) = SymbSelected
             ' CompFont receives the current font name, not any text.
             CompFont(ScaleSymbol) = TextFont
             CompTextSize(ScaleSymbol) = TextFontSize
@@ -214,7 +214,7 @@ Partial Public Class ContMap
             ContTextFontUnderline(ScaleSymbol) = TextFontUnderline
             CompObjectColor(ScaleSymbol) = TextColor
             UndoSym1(ScaleSymbol) = True
-            CompRound(ScaleSymbol) = SymbStrike
+            CompAngle(ScaleSymbol) = SymbStrike
             UndoDrawToolStripMenuItem.Enabled = True
 
             ' The chart is redrawn right after the arrays are filled, so the new entry is already
@@ -300,9 +300,9 @@ Partial Public Class ContMap
                     End If
                 End If
             End If
-            ReDim Preserve CurrShapeDeleted(UndoLine)
-            ' Each newly placed line-type entry starts with CurrShapeDeleted set to True.
-            CurrShapeDeleted(UndoLine) = True
+            ReDim Preserve CurrShapeExists(UndoLine)
+            ' Each newly placed line-type entry starts with CurrShapeExists set to True.
+            CurrShapeExists(UndoLine) = True
 
 
         End If
@@ -376,10 +376,10 @@ Partial Public Class ContMap
                 End If
             End If
 
-            ReDim Preserve CurrShapeDeleted(UndoLine)
+            ReDim Preserve CurrShapeExists(UndoLine)
 
 
-            CurrShapeDeleted(UndoLine) = True
+            CurrShapeExists(UndoLine) = True
 
 
         End If
@@ -446,9 +446,9 @@ Partial Public Class ContMap
                 End If
             End If
 
-            ReDim Preserve CurrShapeDeleted(UndoLine)
+            ReDim Preserve CurrShapeExists(UndoLine)
 
-            CurrShapeDeleted(UndoLine) = True
+            CurrShapeExists(UndoLine) = True
 
 
         End If
@@ -514,10 +514,10 @@ Partial Public Class ContMap
                 End If
             End If
 
-            ReDim Preserve CurrShapeDeleted(UndoLine)
+            ReDim Preserve CurrShapeExists(UndoLine)
 
 
-            CurrShapeDeleted(UndoLine) = True
+            CurrShapeExists(UndoLine) = True
 
         End If
         If FilledellipsedownFlag = True Then
@@ -583,10 +583,10 @@ Partial Public Class ContMap
                 End If
             End If
 
-            ReDim Preserve CurrShapeDeleted(UndoLine)
+            ReDim Preserve CurrShapeExists(UndoLine)
 
 
-            CurrShapeDeleted(UndoLine) = True
+            CurrShapeExists(UndoLine) = True
 
         End If
         Exit Sub

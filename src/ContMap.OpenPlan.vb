@@ -77,8 +77,8 @@ Partial Public Class ContMap
     ' point marker italic?
     Dim CompObjectColor() As Color
     ' point marker colour array
-    Dim CompRound() As Single
-    ' point marker rounding value
+    Dim CompAngle() As Single
+    ' point marker rotation angle (degrees)
     ' Axes colour
     Dim TitleColor As Color
     ' Title colour
@@ -228,20 +228,20 @@ Partial Public Class ContMap
             For xd = 1 To ScaleSymbol
                 ReDim Preserve ContTextX(xd)
                 ReDim Preserve ContTextY(xd)
-                ReDim Preserve SymbString(xd)
+                ReDim Preserve SymbCharCode(xd)
                 ReDim Preserve CompFont(xd)
                 ReDim Preserve CompObjectColor(xd)
                 ReDim Preserve CompBold(xd)
                 ReDim Preserve CompTextSize(xd)
                 ReDim Preserve CompItalic(xd)
-                ReDim Preserve CompRound(xd)
+                ReDim Preserve CompAngle(xd)
                 ReDim Preserve ContTextFontUnderline(xd)
                 TextLine = LineInput(1)
                 ContTextX(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
                 ContTextY(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
-                SymbString(xd) = CSng(Val(TextLine))
+                SymbCharCode(xd) = CSng(Val(TextLine))
                 TextLine = LineInput(1)
                 CompObjectColor(xd) = ColorConv.ConvertFromString(TextLine)
                 TextLine = LineInput(1)
@@ -253,7 +253,7 @@ Partial Public Class ContMap
                 TextLine = LineInput(1)
                 CompItalic(xd) = CBool(TextLine)
                 TextLine = LineInput(1)
-                CompRound(xd) = CSng(Val(TextLine))
+                CompAngle(xd) = CSng(Val(TextLine))
             Next
             TextLine = LineInput(1)
             TextLine = LineInput(1)

@@ -249,8 +249,8 @@ Err1:
         On Error GoTo ERH1
 
         For A = 1 To UndoLine
-            ReDim Preserve CurrShapeDeleted(A)
-            CurrShapeDeleted(A) = True
+            ReDim Preserve CurrShapeExists(A)
+            CurrShapeExists(A) = True
 
         Next
 
@@ -344,13 +344,13 @@ ERH1:
         For X5 = 1 To ScaleSymbol
             PrintLine(1, ContTextX(X5))
             PrintLine(1, ContTextY(X5))
-            PrintLine(1, SymbString(X5))
+            PrintLine(1, SymbCharCode(X5))
             PrintLine(1, x.ConvertToString(CompObjectColor(X5)))
             PrintLine(1, CompFont(X5))
             PrintLine(1, CompBold(X5))
             PrintLine(1, CompTextSize(X5))
             PrintLine(1, CompItalic(X5))
-            PrintLine(1, CompRound(X5))
+            PrintLine(1, CompAngle(X5))
         Next X5
 
         PrintLine(1, "[Axes Font]")

@@ -78,12 +78,12 @@ Partial Public Class ContMap
 
     Private Sub ResizePlotToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem25.Click
 
-        ' Called first so ji and jj hold the DPI before they are divided by. The pixel to
+        ' Called first so ScreenDpiX and ScreenDpiY hold the DPI before they are divided by. The pixel to
         ' centimetre round trip then hands the dialog the same size it already had.
         GetPapsize5()
 
-        XplotSize = CSng((ReviseViewX / ji) * 2.54)
-        YplotSize = CSng((ReviseViewY / jj) * 2.54)
+        XplotSize = CSng((ReviseViewX / ScreenDpiX) * 2.54)
+        YplotSize = CSng((ReviseViewY / ScreenDpiY) * 2.54)
 
         ResizePlot1.ShowDialog()
 
@@ -93,14 +93,14 @@ Partial Public Class ContMap
             Exit Sub
         End If
 
-        ConvertUnit = AutosizeMap1
+        FitMapToWindow = AutosizeMap1
 
         ' Converts the centimetres chosen in the dialog to pixels.
         GetPapsize5()
 
         ' Autosize overrides the paper size with the window size less the menu and tool strip
         ' heights.
-        If ConvertUnit = True Then
+        If FitMapToWindow = True Then
             ReviseViewX = Me.Width
             ReviseViewY = Me.Height - ToolStrip1.Height - MenuStrip1.Height
         End If
@@ -123,11 +123,11 @@ Partial Public Class ContMap
         ' The Graphics object is only needed to read the DPI and is disposed straight away to
         ' release its handle.
         Dim g As Graphics = CreateGraphics()
-        jj = g.DpiY
-        ji = g.DpiX
+        ScreenDpiY = g.DpiY
+        ScreenDpiX = g.DpiX
         g.Dispose()
-        ReviseViewX = CSng((XplotSize / 2.54) * ji)
-        ReviseViewY = CSng((YplotSize / 2.54) * jj)
+        ReviseViewX = CSng((XplotSize / 2.54) * ScreenDpiX)
+        ReviseViewY = CSng((YplotSize / 2.54) * ScreenDpiY)
     End Sub
 
     Private Sub HScrollBar1_Scroll(sender As Object, e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
@@ -180,8 +180,8 @@ Partial Public Class ContMap
     End Sub
 
     Private Sub ScaleTicksToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem28.Click
-        ' Preloads the dialog with the last tick count; iz is 0 until a count has been chosen.
-        NumTicks1 = iz
+        ' Preloads the dialog with the last tick count; ScaleTickCount is 0 until a count has been chosen.
+        NumTicks1 = ScaleTickCount
         SetTicks1.ShowDialog()
         ' CancelSelect is cleared so the next dialog starts uncancelled.
         If CancelSelect = True Then
@@ -190,27 +190,27 @@ Partial Public Class ContMap
         Else
             ' Each increment is the axis span divided by the count, e.g. an axis from 0 to 100
             ' with 5 ticks gets an increment of 20. The count must not be 0.
-            iz = NumTicks1
+            ScaleTickCount = NumTicks1
                 'CONTOUR
-                Contour1.Chart.Axes.Left.Increment = (Contour1.Chart.Axes.Left.Maximum - Contour1.Chart.Axes.Left.Minimum) / iz
-                Contour1.Chart.Axes.Right.Increment = (Contour1.Chart.Axes.Right.Maximum - Contour1.Chart.Axes.Right.Minimum) / iz
-                Contour1.Chart.Axes.Top.Increment = (Contour1.Chart.Axes.Top.Maximum - Contour1.Chart.Axes.Top.Minimum) / iz
-                Contour1.Chart.Axes.Bottom.Increment = (Contour1.Chart.Axes.Bottom.Maximum - Contour1.Chart.Axes.Bottom.Minimum) / iz
+                Contour1.Chart.Axes.Left.Increment = (Contour1.Chart.Axes.Left.Maximum - Contour1.Chart.Axes.Left.Minimum) / ScaleTickCount
+                Contour1.Chart.Axes.Right.Increment = (Contour1.Chart.Axes.Right.Maximum - Contour1.Chart.Axes.Right.Minimum) / ScaleTickCount
+                Contour1.Chart.Axes.Top.Increment = (Contour1.Chart.Axes.Top.Maximum - Contour1.Chart.Axes.Top.Minimum) / ScaleTickCount
+                Contour1.Chart.Axes.Bottom.Increment = (Contour1.Chart.Axes.Bottom.Maximum - Contour1.Chart.Axes.Bottom.Minimum) / ScaleTickCount
                 'SURFACE
-                Surface1.Chart.Axes.Left.Increment = (Surface1.Chart.Axes.Left.Maximum - Contour1.Chart.Axes.Left.Minimum) / iz
-                Surface1.Chart.Axes.Right.Increment = (Surface1.Chart.Axes.Right.Maximum - Contour1.Chart.Axes.Right.Minimum) / iz
-                Surface1.Chart.Axes.Top.Increment = (Surface1.Chart.Axes.Top.Maximum - Contour1.Chart.Axes.Top.Minimum) / iz
-                Surface1.Chart.Axes.Bottom.Increment = (Surface1.Chart.Axes.Bottom.Maximum - Contour1.Chart.Axes.Bottom.Minimum) / iz
+                Surface1.Chart.Axes.Left.Increment = (Surface1.Chart.Axes.Left.Maximum - Contour1.Chart.Axes.Left.Minimum) / ScaleTickCount
+                Surface1.Chart.Axes.Right.Increment = (Surface1.Chart.Axes.Right.Maximum - Contour1.Chart.Axes.Right.Minimum) / ScaleTickCount
+                Surface1.Chart.Axes.Top.Increment = (Surface1.Chart.Axes.Top.Maximum - Contour1.Chart.Axes.Top.Minimum) / ScaleTickCount
+                Surface1.Chart.Axes.Bottom.Increment = (Surface1.Chart.Axes.Bottom.Maximum - Contour1.Chart.Axes.Bottom.Minimum) / ScaleTickCount
                 'ISO SURFACE
-                IsoSurface1.Chart.Axes.Left.Increment = (IsoSurface1.Chart.Axes.Left.Maximum - Contour1.Chart.Axes.Left.Minimum) / iz
-                IsoSurface1.Chart.Axes.Right.Increment = (IsoSurface1.Chart.Axes.Right.Maximum - Contour1.Chart.Axes.Right.Minimum) / iz
-                IsoSurface1.Chart.Axes.Top.Increment = (IsoSurface1.Chart.Axes.Top.Maximum - Contour1.Chart.Axes.Top.Minimum) / iz
-                IsoSurface1.Chart.Axes.Bottom.Increment = (IsoSurface1.Chart.Axes.Bottom.Maximum - Contour1.Chart.Axes.Bottom.Minimum) / iz
+                IsoSurface1.Chart.Axes.Left.Increment = (IsoSurface1.Chart.Axes.Left.Maximum - Contour1.Chart.Axes.Left.Minimum) / ScaleTickCount
+                IsoSurface1.Chart.Axes.Right.Increment = (IsoSurface1.Chart.Axes.Right.Maximum - Contour1.Chart.Axes.Right.Minimum) / ScaleTickCount
+                IsoSurface1.Chart.Axes.Top.Increment = (IsoSurface1.Chart.Axes.Top.Maximum - Contour1.Chart.Axes.Top.Minimum) / ScaleTickCount
+                IsoSurface1.Chart.Axes.Bottom.Increment = (IsoSurface1.Chart.Axes.Bottom.Maximum - Contour1.Chart.Axes.Bottom.Minimum) / ScaleTickCount
                 'COLOR GRID
-                ColorGrid1.Chart.Axes.Left.Increment = (ColorGrid1.Chart.Axes.Left.Maximum - Contour1.Chart.Axes.Left.Minimum) / iz
-                ColorGrid1.Chart.Axes.Right.Increment = (ColorGrid1.Chart.Axes.Right.Maximum - Contour1.Chart.Axes.Right.Minimum) / iz
-                ColorGrid1.Chart.Axes.Top.Increment = (ColorGrid1.Chart.Axes.Top.Maximum - Contour1.Chart.Axes.Top.Minimum) / iz
-                ColorGrid1.Chart.Axes.Bottom.Increment = (ColorGrid1.Chart.Axes.Bottom.Maximum - Contour1.Chart.Axes.Bottom.Minimum) / iz
+                ColorGrid1.Chart.Axes.Left.Increment = (ColorGrid1.Chart.Axes.Left.Maximum - Contour1.Chart.Axes.Left.Minimum) / ScaleTickCount
+                ColorGrid1.Chart.Axes.Right.Increment = (ColorGrid1.Chart.Axes.Right.Maximum - Contour1.Chart.Axes.Right.Minimum) / ScaleTickCount
+                ColorGrid1.Chart.Axes.Top.Increment = (ColorGrid1.Chart.Axes.Top.Maximum - Contour1.Chart.Axes.Top.Minimum) / ScaleTickCount
+                ColorGrid1.Chart.Axes.Bottom.Increment = (ColorGrid1.Chart.Axes.Bottom.Maximum - Contour1.Chart.Axes.Bottom.Minimum) / ScaleTickCount
 
             ' Redraws so the new increments show at once.
             TChart1.Refresh()
@@ -226,11 +226,11 @@ Partial Public Class ContMap
     End Sub
 
     ''' <summary>
-    ''' ShowTicklbspBool1 (contour) and ShowMinorTicks1 (colour grid) keep the chosen minor tick
+    ''' ShowContourMinorTicks1 (contour) and ShowMinorTicks1 (colour grid) keep the chosen minor tick
     ''' state for the formatting methods.
     ''' </summary>
     Private Sub EnableMinorTicksToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles TrueToolStripMenuItem6.Click
-        ShowTicklbspBool1 = True
+        ShowContourMinorTicks1 = True
         ShowMinorTicks1 = True
         Contour1.Chart.Axes.Left.MinorTicks.Visible = True
         Contour1.Chart.Axes.Bottom.MinorTicks.Visible = True
@@ -245,7 +245,7 @@ Partial Public Class ContMap
     End Sub
 
     Private Sub DisableMinorTicksToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles FalseToolStripMenuItem6.Click
-        ShowTicklbspBool1 = False
+        ShowContourMinorTicks1 = False
         ShowMinorTicks1 = False
         Contour1.Chart.Axes.Left.MinorTicks.Visible = False
         Contour1.Chart.Axes.Bottom.MinorTicks.Visible = False

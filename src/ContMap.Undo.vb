@@ -52,7 +52,7 @@ Partial Public Class ContMap
     Dim ScaleSymbol As Integer
     Dim UndoAction() As String
     Dim LastLine As Integer
-    Dim Mess1 As String
+    Dim LastUndoneKind As String
     Dim Undotext51() As Single
     Dim Undotext52() As Single
     Dim RectTool() As Steema.TeeChart.Tools.RectangleTool
@@ -215,7 +215,7 @@ Erase1:
             End If
         Loop
         ' Skip line entries whose line is already inactive, the same way as for text.
-        Do While (UndoAction(LastLine) = "UndoLine" And CurrShapeDeleted(UndoLine) = False)
+        Do While (UndoAction(LastLine) = "UndoLine" And CurrShapeExists(UndoLine) = False)
             LastLine = LastLine - 1
             If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
@@ -243,7 +243,7 @@ Erase1:
             DrawLine1.DeleteSelected()
             UndoLine = UndoLine - 1
             LastLine = LastLine - 1
-            Mess1 = "UndoLine"
+            LastUndoneKind = "UndoLine"
             ToolStripMenuItem11.Enabled = True
             ' Shrink the per-line arrays to the new count and keep the earlier entries. For
             ' example, with 3 lines, UndoLine becomes 2 and each array's upper bound becomes 2.
@@ -254,7 +254,7 @@ Erase1:
             ReDim Preserve Line_AL2(UndoLine)
             ReDim Preserve D1(UndoLine)
             ReDim Preserve D2(UndoLine)
-            ReDim Preserve CurrShapeDeleted(UndoLine)
+            ReDim Preserve CurrShapeExists(UndoLine)
             If LastLine <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
                 LastLine = 0
@@ -272,7 +272,7 @@ Erase1:
                 ' End the edit before the annotation is deactivated; it stays on the chart for Redo.
                 CType(CurrText(UndoText + 1), Annotation).EndEdit()
                 CurrText(UndoText + 1).Active = False
-                Mess1 = "UndoText"
+                LastUndoneKind = "UndoText"
                 ToolStripMenuItem11.Enabled = True
                 ' Shrink the per-text arrays to the new text count.
                 ReDim Preserve TextColor_ArrowSize(UndoText)
@@ -298,7 +298,7 @@ Erase1:
         End If
 
         If UndoAction(LastLine) = "UndoSymbol" And ScaleSymbol > 0 Then
-            Mess1 = "UndoSymbol"
+            LastUndoneKind = "UndoSymbol"
             ' Hide the symbol before its slot is dropped by the ReDim calls below.
             UndoSym1(ScaleSymbol) = False
             ScaleSymbol = ScaleSymbol - 1
@@ -340,7 +340,7 @@ ErrorPart:
             If Line11 > DrawLine1.Lines.Count Then Line11 = DrawLine1.Lines.Count
             DrawLine1.Lines.Remove(DrawLine1.Lines(Line11 - 1))
             Line11 = Line11 - 1
-            Mess1 = "UndoLine"
+            LastUndoneKind = "UndoLine"
 
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
@@ -355,7 +355,7 @@ ErrorPart:
             RectTool(Line9).Active = False
             RectTool(Line9).Dispose()
             Line9 = Line9 - 1
-            Mess1 = "UndoText"
+            LastUndoneKind = "UndoText"
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
             LastLine = 0
@@ -365,7 +365,7 @@ ErrorPart:
         If UndoAction(LastLine) = "UndoSymbol" And ScaleSymbol > 0 Then
             ' The symbol is only hidden. ScaleSymbol and the symbol arrays keep their size.
             UndoSym1(ScaleSymbol) = False
-            Mess1 = "UndoSymbol"
+            LastUndoneKind = "UndoSymbol"
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
             LastLine = 0

@@ -147,7 +147,7 @@ Line0:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Delete Error")
     End Sub
     ' Version 1.7.4
-    Private Sub IsoSurfaceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DSurfaceMapToolStripMenuItem.Click
+    Private Sub DSurfaceMapToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DSurfaceMapToolStripMenuItem.Click
         Dim title As String
         Dim prompt As String
         Dim response As DialogResult
@@ -561,7 +561,7 @@ Line0:
 
     End Sub
 
-    Private Sub ColorGridToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripLabel1.Click
+    Private Sub ToolStripLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripLabel1.Click
 
     End Sub
 
