@@ -34,13 +34,11 @@ Public Class ContOpt3d
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim mesg1 As String
         On Error GoTo Button3_Click_err
         ' Only one contour map may be open at a time, so plotting stops until the existing map is
         ' closed.
         If ContLoaded = True Then
-            mesg1 = "Close Window"
-            MsgBox("Close existing contour map first", MsgBoxStyle.Exclamation, mesg1)
+            MsgBox("Close existing contour map first", MsgBoxStyle.Exclamation, "Close Window")
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
@@ -62,8 +60,6 @@ Public Class ContOpt3d
         Cursor.Current = Cursors.WaitCursor
         Me.Cursor = Windows.Forms.Cursors.WaitCursor
         ReadFile1()
-        Dim mesg2 As String
-        Dim mesg As DialogResult
         XMax1 = GlobXMax
         XMin1 = GlobXMin
         YMax1 = GlobYMax
@@ -72,9 +68,7 @@ Public Class ContOpt3d
         Kriging.GlobNum2 = Num
         ' Gridding is skipped unless Num is at least 3.
         If Num - 1 < 2 Then
-            mesg1 = "No Data to Plot"
-            mesg2 = "No Data to Plot"
-            mesg = MessageBox.Show(mesg1, mesg2, MessageBoxButtons.OK, MessageBoxIcon.Question)
+            MessageBox.Show("No Data to Plot", "No Data to Plot", MessageBoxButtons.OK, MessageBoxIcon.Question)
             WaitForm1.Close()
             Me.Cursor = Windows.Forms.Cursors.Default
             Exit Sub
@@ -155,10 +149,10 @@ Button3_Click_err:
         ' rather than the raw points.
         Kriging.ZMin = ZArr(0, 0)
         Kriging.ZMax = ZArr(0, 0)
-        For Xin = 0 To Kriging.GlnRowCount - 1
-            For Yin = 0 To Kriging.GlnColumnCount - 1
-                If Kriging.ZMin > ZArr(Yin, Xin) Then Kriging.ZMin = ZArr(Yin, Xin)
-                If Kriging.ZMax < ZArr(Yin, Xin) Then Kriging.ZMax = ZArr(Yin, Xin)
+        For Yin = 0 To Kriging.GlnRowCount - 1
+            For Xin = 0 To Kriging.GlnColumnCount - 1
+                If Kriging.ZMin > ZArr(Xin, Yin) Then Kriging.ZMin = ZArr(Xin, Yin)
+                If Kriging.ZMax < ZArr(Xin, Yin) Then Kriging.ZMax = ZArr(Xin, Yin)
             Next
         Next
 
@@ -189,7 +183,6 @@ Button3_Click_err:
             Kriging.ContLevelsVal(k1) = Kriging.ContLev1
 
         Next
-        Kriging.nk = Kriging.GlnRowCount * Kriging.GlnColumnCount
         ReDim Kriging.XCoord3D(Kriging.nk - 1)
         ReDim Kriging.YCoord3D(Kriging.nk - 1)
         ReDim Kriging.ZCoord3D(Kriging.nk - 1)
@@ -243,8 +236,8 @@ SaveKriging_err:
         On Error GoTo error1
         Kriging.nk = Kriging.GlnRowCount * Kriging.GlnColumnCount
         For lp = 0 To Kriging.nk - 1
-            ' Each hue adds GlStartHue + GlHueIncrement to the one before. Start 0.1 and increment
-            ' 0.05 give 0.15, 0.30, 0.45.
+            ' Each hue adds GlStartHue + GlHueIncrement to the one before. ContColors holds Integers,
+            ' so each sum is rounded as it is stored: start 10 and increment 5 give 15, 30, 45.
             Kriging.ContColors(lp) = g1 + Kriging.GlStartHue + Kriging.GlHueIncrement
             g1 = Kriging.ContColors(lp)
         Next
@@ -271,11 +264,7 @@ error1:
                     Delimiter1 = ","
                     Skip1 = 0
                 Case 4
-                    Dim mesg1 As String
-                    Dim mesg2 As String
-                    mesg1 = "Cannot Open"
-                    mesg2 = "Cannot Open this Filetype"
-                    MessageBox.Show(mesg2, mesg1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show("Cannot Open this Filetype", "Cannot Open", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
             End Select
             Filename1 = ofd1.FileName

@@ -232,9 +232,8 @@ LABEL0:
     ''' Deletes both native objects, whichever one was created.
     ''' </summary>
     Public Sub FCloseGridding()
-        Dim i As Integer
-        i = KrigingDelete()
-        i = InvDstDelete()
+        KrigingDelete()
+        InvDstDelete()
     End Sub
     ''' <summary>
     ''' Assumes at least one point is loaded. Index 0 seeds all four bounds, so with GlnNumMaxPoint
@@ -316,11 +315,10 @@ LABEL0:
         Dim dC1 As Double
         Dim nPointOrder As Integer
         Dim nResult As Integer
-        Dim nIntSwitch As Integer
-        Dim nGridIDVariable As Integer
-        Dim dStdDevGrid As Double
-        Dim dCellSpacing As Double
-        Dim dSillOrigin As Double
+        Dim nModel As Integer
+        Dim dRowSpacing As Double
+        Dim dColumnSpacing As Double
+        Dim dSill As Double
         Dim dXOrigin As Double
         Dim dYOrigin As Double
         Dim dRange As Double
@@ -341,9 +339,8 @@ LABEL0:
             MPointZ(nPointOrder - 1) = Min3A(nPointOrder - 1)
         Next nPointOrder
         GlnNumMaxPoint = GlobNum2
-        nIntSwitch = KrigType
         ' KrigType is passed as the block-kriging switch.
-        KrigingSetBlockKriging(nIntSwitch)
+        KrigingSetBlockKriging(KrigType)
         dXMin = GlobXMin
         dYMin = GlobYMin
         dXMax = GlobXMax
@@ -359,31 +356,30 @@ LABEL0:
         CalculateMaxDistance(dRange)
         dRange = KrigingSetRange(dRange)
         dRange = KrigingGetRange()
-        nGridIDVariable = KrigingGetModel()
-        nGridIDVariable = KrigingSetModel(KrigModel)
-        dSillOrigin = KrigingGetSill(dC0, dC1)
+        nModel = KrigingGetModel()
+        nModel = KrigingSetModel(KrigModel)
+        dSill = KrigingGetSill(dC0, dC1)
         ' The values read by KrigingGetSill are replaced by GlobdC0 and GlobdC1 before being set.
         dC0 = GlobdC0
         dC1 = GlobdC1
-        dSillOrigin = KrigingSetSill(dC0, dC1)
+        dSill = KrigingSetSill(dC0, dC1)
 
         ' Replaces the Glob extent read above with the extent of the points just copied, so the
         ' grid spans exactly the data.
         CalculateMinMaxPointsCoordinates(dXMin, dYMin, dXMax, dYMax)
 
-        dCellSpacing = (dXMax - dXMin) / (GlnColumnCount - 1)
-        ' dStdDevGrid holds the row step here: (dYMax - dYMin) / (GlnRowCount - 1).
-        dStdDevGrid = (dYMax - dYMin) / (GlnRowCount - 1)
+        dColumnSpacing = (dXMax - dXMin) / (GlnColumnCount - 1)
+        dRowSpacing = (dYMax - dYMin) / (GlnRowCount - 1)
         ' Generate the grid locations for Columns and rows originating from the X, Y Min values
         dXOrigin = dXMin
         For nPointOrder = 1 To GlnColumnCount
             GldColumnCoord(nPointOrder - 1) = dXOrigin
-            dXOrigin = dXOrigin + dCellSpacing
+            dXOrigin = dXOrigin + dColumnSpacing
         Next nPointOrder
         dYOrigin = dYMin
         For nPointOrder = 1 To GlnRowCount
             GldRowCoord(nPointOrder - 1) = dYOrigin
-            dYOrigin = dYOrigin + dStdDevGrid
+            dYOrigin = dYOrigin + dRowSpacing
         Next nPointOrder
         ' Now pass those values to the objects grid coordinate call
         ' so that it will calculate at those data locations
@@ -416,98 +412,86 @@ LABEL0:
     End Sub
     Public Sub Gridstats1()
 
-        Dim dtr As Single
-        Dim lnr As Single
-        Dim lnr1 As Single
-        Dim ldr2 As Double
-        Dim L3 As Double
-        Dim lnr2 As Single
-        Dim xl3 As Double
-        Dim xgrid As Single
-        Dim gridcellvol As Double
-        Dim dref2 As Double
-        Dim dsold As Double
-        Dim ldrMedian As Integer
-        Dim gfl1 As Boolean
+        Dim i As Single
+        Dim j As Single
+        Dim sumSquares As Double
+        Dim cellArea As Double
+        Dim halfCount As Double
+        Dim swapTemp As Double
+        Dim medianIndex As Integer
+        Dim swapped As Boolean
         ' Any runtime error ends the routine without a message, and the statistics not yet reached
         ' keep their last values.
         On Error GoTo Label0
-        lnr1 = nk
 
-        For lnr = 1 To lnr1 - 1
-            dtr = nk - 1
-            lnr2 = lnr
-            For xgrid = dtr To lnr2 Step -1
+        For i = 1 To nk - 1
+            For j = nk - 1 To i Step -1
                 ' This is an ascending bubble sort over indices 0 to nk - 1. Each pass carries the
-                ' smallest remaining value down to index lnr - 1.
-                If GlardV(xgrid - 1) > GlardV(xgrid) Then
-                    dsold = GlardV(xgrid - 1)
-                    GlardV(xgrid - 1) = GlardV(xgrid)
-                    GlardV(xgrid) = dsold
-                    gfl1 = True
+                ' smallest remaining value down to index i - 1.
+                If GlardV(j - 1) > GlardV(j) Then
+                    swapTemp = GlardV(j - 1)
+                    GlardV(j - 1) = GlardV(j)
+                    GlardV(j) = swapTemp
+                    swapped = True
                 End If
 
-            Next xgrid
-            ' A pass with no swap means the array is sorted, and setting lnr to nk ends the outer
+            Next j
+            ' A pass with no swap means the array is sorted, and setting i to nk ends the outer
             ' loop early.
-            If gfl1 = 0 Then
-                lnr = nk
+            If Not swapped Then
+                i = nk
             Else
-                gfl1 = False
+                swapped = False
             End If
 
-        Next lnr
+        Next i
 
         GridNum = nk
         GridMax = GlardV(nk - 1)
         GridMin = GlardV(0)
-        dref2 = nk / 2
+        halfCount = nk / 2
         ' An even nk averages the two middle values, and an odd nk takes the middle one. For
-        ' example, nk = 4 uses indices 1 and 2, while nk = 5 gives dref2 = 2.5 and index 2.
-        If (dref2 - Fix(dref2)) = 0 Then
-            ldr2 = GlardV(dref2 - 1) + GlardV(dref2)
-            GridMedian = ldr2 / 2
+        ' example, nk = 4 uses indices 1 and 2, while nk = 5 gives halfCount = 2.5 and index 2.
+        If (halfCount - Fix(halfCount)) = 0 Then
+            GridMedian = (GlardV(halfCount - 1) + GlardV(halfCount)) / 2
         Else
-            ldrMedian = dref2 - 0.5
-            GridMedian = GlardV(ldrMedian)
+            medianIndex = halfCount - 0.5
+            GridMedian = GlardV(medianIndex)
         End If
 
         GridSumma = 0
-        For lnr = 0 To nk - 1
-            GridSumma = GridSumma + GlardV(lnr)
-        Next lnr
+        For i = 0 To nk - 1
+            GridSumma = GridSumma + GlardV(i)
+        Next i
 
         GridMean = GridSumma / nk
-        L3 = 0
 
         GridVolume = 0
         GridArea = (XMax3D - XMin3D) * (YMax3D - YMin3D)
         ' Only positive cells add volume, each as XSpacing * YSpacing * value. With spacing 2 by
         ' 3, a cell of 5 adds 30 and a cell of -5 adds nothing.
-        For lnr = 0 To nk - 1
-            If GlardV(lnr) > 0 Then
-                L3 = XSpacing * YSpacing * GlardV(lnr)
-                GridVolume = GridVolume + L3
+        For i = 0 To nk - 1
+            If GlardV(i) > 0 Then
+                GridVolume = GridVolume + XSpacing * YSpacing * GlardV(i)
             End If
-        Next lnr
+        Next i
 
-        GridArea = (XMax3D - XMin3D) * (YMax3D - YMin3D)
         GridArea2 = 0
-        gridcellvol = XSpacing * YSpacing
+        cellArea = XSpacing * YSpacing
         ' GridArea2 is the area of the cells with a positive value. GridArea is the whole
         ' XMin3D..XMax3D by YMin3D..YMax3D rectangle.
-        For lnr = 0 To nk - 1
-            If GlardV(lnr) > 0 Then
-                GridArea2 = GridArea2 + gridcellvol
+        For i = 0 To nk - 1
+            If GlardV(i) > 0 Then
+                GridArea2 = GridArea2 + cellArea
             End If
-        Next lnr
-        xl3 = 0
+        Next i
+        sumSquares = 0
         ' The deviations are summed over the same nk grid values, from index 0, as the mean.
-        For lnr = 0 To nk - 1
-            xl3 = xl3 + (GridMean - GlardV(lnr)) ^ 2
-        Next lnr
+        For i = 0 To nk - 1
+            sumSquares = sumSquares + (GridMean - GlardV(i)) ^ 2
+        Next i
 
-        GridStdDev = (xl3 / (nk - 1)) ^ 0.5
+        GridStdDev = (sumSquares / (nk - 1)) ^ 0.5
         Return
 Label0:
 
@@ -515,9 +499,8 @@ Label0:
     Public Sub FinishKrigingThread()
 
 
-        Dim i As Integer
         On Error GoTo LABE0
-        i = KrigingGetValues(GlardV(0))
+        KrigingGetValues(GlardV(0))
         ' Plotfromfile chooses whether ContOpt3d or XYGraph1 saves the grid and has its cursor
         ' reset.
         If Plotfromfile Then
@@ -567,9 +550,8 @@ LABEL0:
         End If
     End Sub
     Public Sub FinishDistanceThread()
-        Dim i As Integer
         On Error GoTo LABEL0
-        i = InvDstGetValues(GlardV(0))
+        InvDstGetValues(GlardV(0))
         If Plotfromfile Then
             ContOpt3d.SaveKriging()
             ContOpt3d.Cursor = System.Windows.Forms.Cursors.Default
