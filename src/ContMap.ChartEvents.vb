@@ -74,7 +74,7 @@ Partial Public Class ContMap
         On Error GoTo L0
         Dim i, XPos, YPos As Integer
         Select Case e.KeyChar
-            Case Chr(13)
+            Case ControlChars.Cr
                 ' The previous point gets its own colour back before the new one turns red, so
                 ' only one point is highlighted at a time. This runs even when the typed value is
                 ' then rejected.
@@ -270,7 +270,7 @@ L0:
                         SymbY = Contour1.CalcYPosValue(PointY(i))
                         SymbHeight = g.Font.DrawingFont.Height
                         SymbTextWidth = g.TextWidth(CStr(Chr(CInt(SymbChar(i)))))
-                        SymbWidth = CSng(SymbTextWidth.ToString())
+                        SymbWidth = SymbTextWidth
                         ' Moves the origin back by half the glyph size so the symbol is centred on
                         ' the hole.
                         SymbX = SymbX - SymbWidth / 2
@@ -347,8 +347,7 @@ L1:
     End Sub
 
     Private Sub TChart1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.Click
-        ' A click on the chart hides the current annotation unless the click hit that annotation.
-        ' The flag is cleared after every click, so it shields only one click.
+        ' Nothing sets AnnotationClicked, so every click on the chart hides the point callout.
         If Not AnnotationClicked Then CurrentAnnotation.Active = False
         AnnotationClicked = False
     End Sub
@@ -444,7 +443,6 @@ L0:
                         ContPolyPar(SelectedObjIndex) = False
                         CompactObjects()
                         ContDrawingNObj = ContDrawingNObj - 1
-                        ContPolySelected = False
                     End If
                     ' An active DrawLine7 means a text item is selected, and deactivating it also
                     ' removes its handles.

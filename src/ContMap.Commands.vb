@@ -272,10 +272,8 @@ ManualError:
 
 
     Private Sub RockClassificationWizardToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
-        Dim DummyVar1 As Integer
-        ' Shell returns the process id of the started wizard. The path is joined with a forward
-        ' slash.
-        DummyVar1 = Shell(AppPath + "/wrwizard.exe", AppWinStyle.NormalFocus)
+        ' Starts the wizard; the path is joined with a forward slash.
+        Shell(AppPath + "/wrwizard.exe", AppWinStyle.NormalFocus)
     End Sub
 
 

@@ -2,7 +2,6 @@
 Partial Class ContMap
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
     Private dk As System.ComponentModel.IContainer
 
     <System.Diagnostics.DebuggerStepThrough()>

@@ -171,8 +171,8 @@ Partial Public Class ContMap
                     RectA(i).EndEdit()
                     ' Pixel positions are recomputed from the stored axis values, so the moved
                     ' label lands on the same data point as the one it replaces.
-                    RectA(i).Left = Contour1.CalcXPosValue(CType(AXtext(i), Double))
-                    RectA(i).Top = Contour1.CalcYPosValue(CType(AYtext(i), Double))
+                    RectA(i).Left = Contour1.CalcXPosValue(AXtext(i))
+                    RectA(i).Top = Contour1.CalcYPosValue(AYtext(i))
                 Next
             End If
         Next
@@ -266,7 +266,6 @@ Partial Public Class ContMap
         ReDim Preserve FillColor(ContBoxTotal)
         ReDim Preserve Boundcolor(ContBoxTotal)
         ReDim Preserve Thickness(ContBoxTotal)
-        ReDim Preserve LineBCon(ContBoxTotal)
         ReDim Preserve Xcontour(ContBoxTotal)
         ReDim Preserve Hcontour(ContBoxTotal)
         ReDim Preserve MinVoldHCON(ContBoxTotal)
@@ -284,7 +283,6 @@ Partial Public Class ContMap
         ReDim Preserve XtextGraph(TotText)
         ReDim Preserve YtextGraph(TotText)
         ReDim Preserve AXtext(TotText)
-        ReDim Preserve AYtext(TotText)
         ReDim Preserve AYtext(TotText)
         ReDim Preserve TextDraw(TotText)
 
@@ -595,7 +593,6 @@ Handler:
     Public Sub BoxDraw1()
         UnDoStatus()
 
-        ' NewContBox is not cleared by mouse movement, unlike BoxDraw.
         NewContBox = True    'This is for the new box
         BoxDraw = True    'NewBox
 
@@ -625,9 +622,9 @@ Handler:
 
 #Region "Sub Form_MouseMove"
     ''' <summary>
-    ''' Any mouse movement ends the pending edit modes, so a mode chosen from a menu lasts only
-    ''' until the pointer moves. NewContBox, InsCircle, InsRectangle and the DrawLine1 settings
-    ''' are not reset here.
+    ''' Ends the pending edit modes. No Handles clause binds it, so moving the mouse does not run
+    ''' it (the form's MouseMove is handled in ContMap.Load). NewContBox, InsCircle, InsRectangle
+    ''' and the DrawLine1 settings are not reset here.
     ''' </summary>
     Private Sub ContMap_MouseMove(ByVal Sender As Object, ByVal e As System.EventArgs)
 

@@ -390,7 +390,7 @@ Err:
     ''' 13.
     ''' </summary>
     Public Sub GetXCoord(ByRef Xcoord As Single, ByVal RightVal As Single, ByVal TopVal As Single)
-        Xcoord = RightVal + CType(Math.Abs((TopVal / 2)), Single)
+        Xcoord = RightVal + Math.Abs(TopVal / 2)
     End Sub
     Private Sub DoNothing(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub

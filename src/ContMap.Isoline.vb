@@ -11,7 +11,7 @@ Partial Public Class ContMap
     Private RectangleZone() As Steema.TeeChart.Tools.RectangleTool
 
     ''' <summary>
-    ''' Resets the contour view: removes drawn lines and zone markers, then applies the saved axis
+    ''' Resets the isoline view: removes drawn lines and zone markers, then applies the saved axis
     ''' fonts, one shared colour, tick marks, visible axes, titles and label steps.
     ''' </summary>
     Public Sub InitIsoline()

@@ -415,16 +415,13 @@ ErrHand:
         DataPoints = False
         Axes = False
         EraseLast = False
-        EditMode = False
         RotationMode = False
         ShowPaletteLegend = False
         ViewOrthogonal = False
         MultiLine = False
-        ShowPaletteLegend = False
         AutomaticMaterial = False
         FillArea = False
         ColorPicker = False
-        AutomaticMaterial = False
         ShowScrollBar = False
         LabelsChanged = False
         TitleWasChanged = False

@@ -318,8 +318,6 @@ there:
     ''' IsoSurface, Surface, ColorGrid, Contour.
     ''' </summary>
     Private Sub ChartLegendToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ChartLegendToolStripMenuItem.Click
-        Dim temp As Boolean
-        temp = True
         On Error GoTo there
         If ChartLegendToolStripMenuItem.Checked = False Then
             If IsoSurface1.Active = True Then
@@ -334,7 +332,7 @@ there:
             Me.TChart1.Legend.TextStyle = Steema.TeeChart.LegendTextStyles.LeftValue
             Me.TChart1.Legend.Visible = True
             ChartLegendToolStripMenuItem.Checked = True
-        ElseIf ChartLegendToolStripMenuItem.Checked = temp Then
+        ElseIf ChartLegendToolStripMenuItem.Checked = True Then
             Me.TChart1.Legend.Visible = False
             ChartLegendToolStripMenuItem.Checked = False
         End If

@@ -109,7 +109,6 @@ Partial Public Class ContMap
             ReDim Preserve StartTopTextOnGrid(UndoText)
             ReDim Preserve ShapeXValue(UndoText)
             ReDim Preserve ShapeYValue(UndoText)
-            ReDim Preserve ShapeYValue(UndoText)
 
             ReDim Preserve ShapeVisible(UndoText)
 
@@ -246,10 +245,6 @@ Partial Public Class ContMap
             DrawLine1.Pen.Color = LineColor
             DrawLine1.Pen.Width = LineWidth
             DrawLine1.Pen.Style = LineStyle
-
-
-            ReDim Preserve LineStyles(UndoLine)
-
 
             ' Selection on the drawing tool is turned off for line placement.
             DrawLine1.EnableSelect = False

@@ -116,7 +116,6 @@ Partial Public Class ContMap
         If OpenFileDialog1.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
-        OpenFileDialog1.FileName = OpenFileDialog1.FileName
         Module1.Filter1 = OpenFileDialog1.FilterIndex
         Dim FileName As String
         Dim LineNo As Integer

@@ -110,8 +110,6 @@ Partial Public Class ContMap
             CurrText(A).Shape.Visible = True
             CurrText(A).Active = True
 
-            CurrText(A).Shape.Visible = True
-
         Next
 
         For A = 1 To ScaleSymbol
@@ -273,7 +271,6 @@ ERH1:
         SaveFileDialog1.Filter = "Plan File(*.pln)|*.pln|All Files (*.*)|*.*"
         If SaveFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
-        SaveFileDialog1.FileName = SaveFileDialog1.FileName
         Filter1 = SaveFileDialog1.FilterIndex
         Dim FNN As String
         FNN = Me.SaveFileDialog1.FileName

@@ -169,7 +169,7 @@ Partial Public Class ContMap
 
     Private Sub ZoomPercToolStripTextBox1_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox1.KeyPress
         ' Only Enter applies the zoom; other keys just edit the text.
-        If e.KeyChar <> Chr(13) Then Exit Sub
+        If e.KeyChar <> ControlChars.Cr Then Exit Sub
         ' Val returns 0 for text that is not a number, so such text fails the range check.
         Dim zoom1 As Integer = CInt(Val(ToolStripTextBox1.Text))
         If zoom1 < 1 Or zoom1 > 1000 Then
@@ -272,8 +272,6 @@ Partial Public Class ContMap
             "TIFF Files|*.tif|Windows MetaFile|*.wmf"
 
         If OpenFileDialog1.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
-
-        OpenFileDialog1.FileName = OpenFileDialog1.FileName
 
         Filter1 = OpenFileDialog1.FilterIndex
 

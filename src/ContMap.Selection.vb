@@ -283,10 +283,8 @@ Partial Public Class ContMap
 
                         BoxIndex = i
                         InsideAnnotate = True
-                        BoxIndex = i
                         AnnoRectangles1(i).Shape.Pen.Visible = True
                         AnnoRectangles1(i).Shape.Pen.Color = Color.Black
-                        AnnoRectangles1(i).Shape.Pen.Visible = True
                         AnnoRectangles1(i).Shape.Transparent = False
 
                         Exit Sub
@@ -299,10 +297,8 @@ Partial Public Class ContMap
 
                         BoxIndex = i
                         InsideAnnotate = True
-                        BoxIndex = i
                         AnnoRectangles1(i).Shape.Pen.Visible = True
                         AnnoRectangles1(i).Shape.Pen.Color = Color.Black
-                        AnnoRectangles1(i).Shape.Pen.Visible = True
                         AnnoRectangles1(i).Shape.Transparent = False
 
                         Exit Sub

@@ -174,11 +174,10 @@ Partial Public Class ContMap
                 Surface1.Chart.Axes.Top.Ticks.Visible = False
         End Select
 
-        ' The border width is rounded to a whole pen width by CInt.
-        Surface1.Chart.Axes.Bottom.AxisPen.Width = CInt(BordSize1)
-        Surface1.Chart.Axes.Right.AxisPen.Width = CInt(BordSize1)
-        Surface1.Chart.Axes.Left.AxisPen.Width = CInt(BordSize1)
-        Surface1.Chart.Axes.Top.AxisPen.Width = CInt(BordSize1)
+        Surface1.Chart.Axes.Bottom.AxisPen.Width = BordSize1
+        Surface1.Chart.Axes.Right.AxisPen.Width = BordSize1
+        Surface1.Chart.Axes.Left.AxisPen.Width = BordSize1
+        Surface1.Chart.Axes.Top.AxisPen.Width = BordSize1
 
         ' Only 1, 2 and 3 are handled. Any other value leaves each axis's visibility as it was
         ' before this call.

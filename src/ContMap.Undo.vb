@@ -286,7 +286,6 @@ Erase1:
                 ReDim Preserve Undotext41(UndoText)
                 ReDim Preserve Undotext51(UndoText)
                 ReDim Preserve Undotext52(UndoText)
-                ReDim Preserve Undotext52(UndoText)
                 ReDim Preserve UndoText_Visible(UndoText)
                 If LastLine <= 0 Then
                     Me.UndoDrawToolStripMenuItem.Enabled = False

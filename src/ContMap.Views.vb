@@ -686,8 +686,7 @@ Line0:
             SymbStrike = GlobStrikeVal
             SymbSelected = GlobStrikePat
 
-            ' Strike symbols are stored under the name "DrillSymbol", which GetNumberPats compares
-            ' when it finds the distinct patterns.
+            ' Strike symbols are drawn as characters of the DrillSymbol font.
             TextFont = "DrillSymbol"
             TextFontSize = GlobStrikeSize
             StrikeTextLabel = True
