@@ -181,7 +181,7 @@ Public Class DrawingTests
                    Dim text = Texts(map).Single()
                    Assert.Equal("Enter Text", text.Text)
                    Assert.Equal(Pixel(map, 40, 50).X, text.Left)
-                   map.TChart1.GetType().GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New KeyPressEventArgs("W"c)})
+                   Ui.Raise(map.TChart1, "OnKeyPress", New KeyPressEventArgs("W"c))
                    Assert.Equal("W", text.Text)
                    ' The tool places one text per click.
                    ClickAt(map, 70, 20)
@@ -339,7 +339,7 @@ Public Class DrawingTests
                    LineAndFilledBox(map)
                    map.ToolStripButton1.PerformClick()
                    ClickAt(map, 75, 40)
-                   Dim pressDelete = Sub() GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New KeyEventArgs(Keys.Delete)})
+                   Dim pressDelete = Sub() Ui.Raise(map.TChart1, "OnKeyDown", New KeyEventArgs(Keys.Delete))
                    map.ToolStripButton9.PerformClick()
                    ' A press away from the line ends its selection, and Delete then removes nothing.
                    ClickAt(map, 50, 12.5)

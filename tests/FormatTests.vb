@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Contour3DMS
 Imports Steema.TeeChart.Tools
 
@@ -10,11 +9,6 @@ Public Class FormatTests
     Private Shared Function Open() As ContMap
         Return Maps.Plot(Maps.DataFile(".csv", ","), 3)
     End Function
-
-    ' Calls a protected event raiser of a control, as the control does on user input.
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
-        c.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
-    End Sub
 
     Private Shared Function Title(ByVal map As ContMap) As Annotation
         Return map.TChart1.Tools.OfType(Of Annotation)().SingleOrDefault(Function(t) t.Active AndAlso t.Text <> "")

@@ -97,13 +97,6 @@ Public Class LegendHelpTests
         End Try
     End Sub
 
-    Private Shared Function X(ByVal args As String) As String
-        Dim p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-        Dim output = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return output.Trim()
-    End Function
-
     <Fact>
     Public Sub RockClassificationWizardStartsTheWizard()
         Dim found = ""
@@ -111,14 +104,14 @@ Public Class LegendHelpTests
                    Dim map = Maps.Plot(Maps.DataFile(".csv", ","), 3)
                    map.RockClassificationWizardToolStripMenuItem.PerformClick()
                    Ui.PumpUntil(Function()
-                                    found = X("search --name ""^Rock Classification Wizard$""")
+                                    found = Ui.Xdotool("search --name ""^Rock Classification Wizard$""")
                                     Return found <> ""
                                 End Function, 30)
                    Maps.CloseAll()
                End Sub)
         Assert.NotEqual("", found)
-        For Each window In found.Split(CChar(vbLf))
-            X("windowkill " & window)
+        For Each window In found.Split(ControlChars.Lf)
+            Ui.Xdotool("windowkill " & window)
         Next
     End Sub
 

@@ -1,5 +1,4 @@
 Imports System.Drawing.Drawing2D
-Imports System.Reflection
 Imports Steema.TeeChart.Tools
 
 ''' <summary>
@@ -37,7 +36,7 @@ Public Class MapFileTests
         map.ToolStripButton1.PerformClick()
         DrawingTests.ClickAt(map, 70, 80)
         For Each c In "Well"
-            GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New KeyPressEventArgs(c)})
+            Ui.Raise(map.TChart1, "OnKeyPress", New KeyPressEventArgs(c))
         Next
     End Sub
 

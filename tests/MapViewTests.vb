@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Steema.TeeChart.Tools
 
 ''' <summary>
@@ -14,7 +13,7 @@ Public Class MapViewTests
     ' Types the text into the toolbar or menu text box and presses Enter.
     Private Shared Sub Enter(ByVal box As ToolStripTextBox, ByVal text As String)
         box.Text = text
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box.TextBox, {New KeyPressEventArgs(ChrW(13))})
+        Ui.Raise(box.TextBox, "OnKeyPress", New KeyPressEventArgs(ControlChars.Cr))
     End Sub
 
     Private Shared Function Span(ByVal map As Contour3DMS.ContMap) As Double

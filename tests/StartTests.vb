@@ -1,11 +1,4 @@
 Public Class StartTests
-    Private Shared Function X(ByVal args As String) As String
-        Dim p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-        Dim output = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return output.Trim()
-    End Function
-
     <Fact>
     Public Sub LicenceIsRefusedAndTheProgramEnds()
         Dim exe = GetType(Contour3DMS.ContMap).Assembly.Location
@@ -13,15 +6,15 @@ Public Class StartTests
         Try
             Dim found = ""
             For i = 1 To 60
-                found = X("search --name ^Licence$")
+                found = Ui.Xdotool("search --name ^Licence$")
                 If found <> "" Then Exit For
                 Threading.Thread.Sleep(500)
             Next
             Assert.NotEqual("", found)
-            Assert.Equal("", X("search --name ^Contour3DMS$"))
-            X("key Return")
+            Assert.Equal("", Ui.Xdotool("search --name ^Contour3DMS$"))
+            Ui.Xdotool("key Return")
             Assert.True(program.WaitForExit(15000), "the program did not end")
-            Assert.Equal("", X("search --name ^Contour3DMS$"))
+            Assert.Equal("", Ui.Xdotool("search --name ^Contour3DMS$"))
         Finally
             If Not program.HasExited Then program.Kill()
         End Try

@@ -14,14 +14,14 @@ Public Module Ui
     Public AnswerRest As Action(Of Form)
 
     Private Sub Start()
-        Dim t As New Thread(AddressOf Loop1)
+        Dim t As New Thread(AddressOf MessageLoop)
         t.IsBackground = True
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         Ready.WaitOne()
     End Sub
 
-    Private Sub Loop1()
+    Private Sub MessageLoop()
         ' Mono's file dialogs open in the last folder used, and make thumbnails of the pictures
         ' there on a thread that fails, ending the run, if the dialog closes first: they are sent
         ' to a folder of the tests, which holds no pictures.
@@ -29,9 +29,9 @@ Public Module Ui
         If config IsNot Nothing Then config.GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "contour-tests")).FullName})
         Host = New Control()
         Dim handle = Host.Handle
-        Dim Timer1 As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler Timer1.Tick, AddressOf AnswerModal
-        Timer1.Start()
+        Dim answerTimer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler answerTimer.Tick, AddressOf AnswerModal
+        answerTimer.Start()
         Ready.Set()
         Application.Run()
     End Sub
@@ -108,6 +108,19 @@ Public Module Ui
             modal.Close()
         End If
     End Sub
+
+    ''' <summary>Calls a protected event raiser of a control, as the control does on user input.</summary>
+    Public Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>Runs xdotool with these arguments and returns what it prints.</summary>
+    Public Function Xdotool(ByVal args As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Dim output = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return output.Trim()
+    End Function
 
     ''' <summary>Lets the message loop run until the condition holds or the time runs out.</summary>
     Public Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 20) As Boolean

@@ -175,8 +175,7 @@ Public Class Axis
         Return {AutomaticMinimum, AutomaticMaximum, fMin, fMax}
     End Function
 
-    Friend Sub Restore(o As Object)
-        Dim a = CType(o, Object())
+    Friend Sub Restore(a As Object())
         AutomaticMinimum = CBool(a(0)) : AutomaticMaximum = CBool(a(1)) : fMin = CDbl(a(2)) : fMax = CDbl(a(3))
     End Sub
 

@@ -470,7 +470,7 @@ End Class
 <TypeConverter(GetType(ExpandableObjectConverter))>
 Public Class ChartZoom
     Private ReadOnly c As Chart
-    Private saved As Object()
+    Private saved As Object()()
     Public Property Direction As ZoomDirections = ZoomDirections.Both
     Public Property FullRepaint As Boolean
 
@@ -495,7 +495,7 @@ Public Class ChartZoom
         If Math.Abs(b.X - a.X) < 4 AndAlso Math.Abs(b.Y - a.Y) < 4 Then c.Invalidate() : Return
         If b.X < a.X OrElse b.Y < a.Y Then
             If saved IsNot Nothing Then
-                For i = 0 To 3
+                For i = 0 To saved.Length - 1
                     c.Axes.All(i).Restore(saved(i))
                 Next
                 saved = Nothing
@@ -516,7 +516,7 @@ Public Class ChartZoom
     End Sub
 
     Private Sub Keep()
-        If saved Is Nothing Then saved = Array.ConvertAll(c.Axes.All, Function(x) CObj(x.Snapshot()))
+        If saved Is Nothing Then saved = Array.ConvertAll(c.Axes.All, Function(x) x.Snapshot())
     End Sub
 End Class
 

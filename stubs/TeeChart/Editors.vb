@@ -28,7 +28,7 @@ Public Class ExportEditor
             If d.ShowDialog(Me) <> DialogResult.OK Then Return
             Dim formats = {ImageFormat.Png, ImageFormat.Bmp, ImageFormat.Jpeg, ImageFormat.Gif}
             Using b = c.Parent.Snapshot()
-                b.Save(d.FileName, formats(Math.Max(0, Math.Min(3, d.FilterIndex - 1))))
+                b.Save(d.FileName, formats(Math.Max(0, Math.Min(formats.Length - 1, d.FilterIndex - 1))))
             End Using
         End Using
     End Sub

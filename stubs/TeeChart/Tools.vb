@@ -65,8 +65,6 @@ End Class
 ' Lines, boxes and ellipses whose ends are kept in axis values (Bottom, Left).
 Public Class DrawLine
     Inherits Tool
-    Public Sub New()
-    End Sub
 
     Public ReadOnly Property Lines As New List(Of DrawLineItem)
     Public ReadOnly Property Pen As New ChartPen
@@ -377,10 +375,10 @@ Public Class Annotation
     ' Typing while editing: the first key replaces the text, Backspace deletes.
     Friend Sub EditKey(k As Char)
         Select Case k
-            Case ChrW(13), ChrW(27)
+            Case ControlChars.Cr, ChrW(27)
                 EndEdit()
                 Return
-            Case ChrW(8)
+            Case ControlChars.Back
                 Text = If(fresh OrElse Text.Length = 0, "", Text.Substring(0, Text.Length - 1))
             Case Else
                 If Char.IsControl(k) Then Return
@@ -415,8 +413,6 @@ End Class
 ' Mouse rotation of 3D views; this plain renderer draws grid series from above only.
 Public Class Rotate
     Inherits Tool
-    Public Sub New()
-    End Sub
     Public Property Speed As Integer
 End Class
 
@@ -424,8 +420,6 @@ End Class
 ' one line (repeating while held, with AutoRepeat) and raises Scrolled.
 Public Class LegendScrollBar
     Inherits Tool
-    Public Sub New()
-    End Sub
     Friend Const BarWidth As Integer = 14
     Public Property AutoRepeat As Boolean
     Public Property DrawStyle As ScrollBarDrawStyle = ScrollBarDrawStyle.WhenNeeded
@@ -478,8 +472,6 @@ End Class
 ' Dragging next to an axis (in its labels' area) scrolls that axis' range.
 Public Class AxisScroll
     Inherits Tool
-    Public Sub New()
-    End Sub
     Private held As Axis, last As Point
 
     Friend Overrides Function MouseDown(e As MouseEventArgs) As Boolean
@@ -517,21 +509,12 @@ End Class
 ' An image drawn behind the series in the plot rectangle.
 Public Class ChartImage
     Inherits Tool
-    Public Sub New()
-    End Sub
     Public Property Image As Image
     Public Property ImageMode As ImageMode = ImageMode.Stretch
 
     Friend Overrides Sub Draw(g As Graphics, back As Boolean)
         If Not back OrElse Image Is Nothing Then Return
-        Dim r = ch.PlotRect
-        If ImageMode = ImageMode.Stretch Then
-            g.DrawImage(Image, r)
-        Else
-            g.SetClip(r)
-            g.DrawImage(Image, r.Left, r.Top, Image.Width, Image.Height)
-            g.ResetClip()
-        End If
+        g.DrawImage(Image, ch.PlotRect)
     End Sub
 End Class
 

@@ -279,11 +279,10 @@ int InvDstSetGrid(int nColumn, double *pCoordX, int nRow, double *pCoordY)
     if (nColumn < 1 || nRow < 1 || !pCoordX || !pCoordY) return -1;
     nn = (size_t)nColumn * nRow;
     D->gx = malloc(nColumn * sizeof(double)); D->gy = malloc(nRow * sizeof(double));
-    D->val = malloc(nn * sizeof(double));
+    D->val = calloc(nn, sizeof(double));
     if (!D->gx || !D->gy || !D->val) { free_grid(D); return -1; }
     memcpy(D->gx, pCoordX, nColumn * sizeof(double)); memcpy(D->gy, pCoordY, nRow * sizeof(double));
     D->nc = nColumn; D->nr = nRow;
-    while (nn--) D->val[nn] = 0;
     return 0;
 }
 

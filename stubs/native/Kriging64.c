@@ -326,6 +326,13 @@ static void stop_run(Krig *k) /* cancel a running calculation and wait for it */
     if (k->has_thread) { pthread_join(k->th, NULL); k->has_thread = 0; }
 }
 
+static void free_grid(Krig *k)
+{
+    free(k->gx); free(k->gy); free(k->val);
+    k->gx = k->gy = k->val = NULL;
+    k->nc = k->nr = 0; k->finished = 0;
+}
+
 static int begin(Krig *k) /* prepare a run; -1 if it cannot start */
 {
     size_t i;
@@ -356,7 +363,7 @@ int KrigingDelete(void)
     if (!K) return -2;
     stop_run(K);
     index_free(&K->ix);
-    free(K->gx); free(K->gy); free(K->val);
+    free_grid(K);
     free(K); K = NULL;
     return 0;
 }
@@ -382,16 +389,11 @@ int KrigingSetGridCoordinate(int nX, double *pX, int nY, double *pY)
 {
     if (!K) return -2;
     stop_run(K);
-    free(K->gx); free(K->gy); free(K->val);
-    K->gx = K->gy = K->val = NULL;
-    K->nc = K->nr = 0; K->finished = 0;
+    free_grid(K);
     if (nX < 1 || nY < 1 || !pX || !pY) return -1;
     K->gx = malloc(nX * sizeof(double)); K->gy = malloc(nY * sizeof(double));
     K->val = calloc((size_t)nX * nY, sizeof(double));
-    if (!K->gx || !K->gy || !K->val) {
-        free(K->gx); free(K->gy); free(K->val); K->gx = K->gy = K->val = NULL;
-        return -1;
-    }
+    if (!K->gx || !K->gy || !K->val) { free_grid(K); return -1; }
     memcpy(K->gx, pX, nX * sizeof(double)); memcpy(K->gy, pY, nY * sizeof(double));
     K->nc = nX; K->nr = nY;
     return 0;
