@@ -19,7 +19,7 @@ Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
     ' Moving Symbol Variables
-    Dim Counter As Integer
+    Dim HighlightedPoint As Integer
     'Variables for Symbols
     Dim SymbChar() As Single
     Dim ContColorsColor() As Color
@@ -78,13 +78,12 @@ Partial Public Class ContMap
                 ' The previous point gets its own colour back before the new one turns red, so
                 ' only one point is highlighted at a time. This runs even when the typed value is
                 ' then rejected.
-                Contour1(Counter).Color = ContColorsColor(Counter)
+                Contour1(HighlightedPoint).Color = ContColorsColor(HighlightedPoint)
                 i = CInt(ToolStripTextBox2.Text) - 1
                 If i >= 0 And i < ContNumPoints Then
                     Contour1(i).Color = Color.Red
-                    ' Counter holds the highlighted index so the next selection can restore its
-                    ' colour.
-                    Counter = i
+                    ' HighlightedPoint lets the next selection restore this point's colour.
+                    HighlightedPoint = i
                     XPos = Contour1.CalcXPos(i)
                     YPos = Contour1.CalcYPos(i)
                     MoveSymbol(i, XPos, YPos)
@@ -111,11 +110,11 @@ L0:
 
     Private Sub Grid1_RowColChange(ByVal sender As Object, ByVal e As FlexCell.Grid.RowColChangeEventArgs)
         On Error GoTo L0
-        Contour1(Counter).Color = ContColorsColor(Counter)
+        Contour1(HighlightedPoint).Color = ContColorsColor(HighlightedPoint)
         ' Grid row r selects point r - 1. Any error, such as an index out of range, is ignored.
         Dim i As Integer = e.Row - 1
         Contour1(i).Color = Color.Red
-        Counter = i
+        HighlightedPoint = i
 L0:
     End Sub
 
@@ -195,7 +194,7 @@ L0:
                 g.Font.Color = CompObjectColor(i)
                 Dim LineHeight, CharWidth, CharHeight, RotWidth, RotHeight, RotWidth1, RotHeight1, AngleRad, NormalRad As Single
                 Dim TextFamily As New FontFamily(CompFont(i))
-                Dim TextFont As New System.Drawing.Font(TextFamily, CompTextSize(i), FontStyle.Regular, GraphicsUnit.Pixel)
+                Dim CharFont As New System.Drawing.Font(TextFamily, CompTextSize(i), FontStyle.Regular, GraphicsUnit.Pixel)
                 Dim TextOrigin As New PointF(10.0F, 10.0F)
                 Dim LineSpacing As Integer = CInt(TextFamily.GetLineSpacing(g.Font.Style) * g.Font.Size / TextFamily.GetEmHeight(g.Font.Style))
                 Dim Descent As Integer = CInt(TextFamily.GetCellDescent(g.Font.Style) * g.Font.Size / TextFamily.GetEmHeight(g.Font.Style))
@@ -247,7 +246,7 @@ L0:
                 ValXOrd(i) = XPos
                 ValYOrd(i) = YPos
                 g.RotateLabel(Convert.ToInt32(XPos), Convert.ToInt32(YPos), CStr(Chr(CInt(SymbCharCode(i)))), -CompAngle(i))
-                TextFont.Dispose()
+                CharFont.Dispose()
                 TextFamily.Dispose()
             End If
         Next

@@ -28,7 +28,7 @@ Partial Public Class ContMap
     Dim FontColors1 As Color
     Dim ScaleRatioX As Single
     Dim ScaleRatioY As Single
-    Dim RedrowChart As Boolean
+    Dim RedrawChart As Boolean
     Dim Xval() As Single
     Dim Yval() As Single
     Dim ReviseViewX As Single
@@ -575,7 +575,7 @@ DialogFail:
             TChart1.Location = DummyLeft
 
 
-            If RedrowChart = True Then
+            If RedrawChart = True Then
                 For increment = 1 To BoxCount
 
 
@@ -621,7 +621,7 @@ DialogFail:
 
 
 
-            If RedrowChart = True Then
+            If RedrawChart = True Then
 
 
                 AnnLine3(1).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
@@ -666,7 +666,7 @@ DialogFail:
         End If
 
         ' Any error jumps to ChartSizeError, which skips the remaining placement and PlotTitle.
-        If RedrowChart = True Then
+        If RedrawChart = True Then
             PlotTitle()
         End If
         Exit Sub
@@ -714,7 +714,7 @@ ChartSizeError:
             TChart1.Location = DummyLeft
 
 
-            If RedrowChart = True Then
+            If RedrawChart = True Then
                 For increment = 1 To BoxCount
 
 
@@ -755,7 +755,7 @@ ChartSizeError:
 
 
 
-            If RedrowChart = True Then
+            If RedrawChart = True Then
 
 
                 AnnLine3(1).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
@@ -795,7 +795,7 @@ ChartSizeError:
 
         End If
 
-        If RedrowChart = True Then
+        If RedrawChart = True Then
             PlotTitle()
         End If
         Exit Sub
@@ -814,7 +814,7 @@ ChartSizeError:
             ReDim AnnLine3(1)
             AnnLine3(1) = New RectangleTool(TChart1.Chart)
             ' From now on a change of size places the title again.
-            RedrowChart = True
+            RedrawChart = True
         End If
         AnnLine3(1).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
         AnnLine3(1).AllowDrag = False

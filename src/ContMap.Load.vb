@@ -633,9 +633,9 @@ ErrHand:
     ''' give a segment from (2, 2) to (5, 5).
     ''' </summary>
     Public Sub PlotXYLine()
-        Dim DrawLine2() As DrawLineItem
+        Dim SegmentLines() As DrawLineItem
         On Error GoTo ErrHand
-        Dim X1 As Single, X2 As Single, Y1 As Single, Y2 As Single, i As Integer
+        Dim StartX As Single, StartY As Single, EndX As Single, EndY As Single, i As Integer
         Dim s As Integer = 0
         DrawLine3.Pen.Color = FillCol
         DrawLine3.Pen.Width = 1
@@ -646,17 +646,17 @@ ErrHand:
 
         For i = 0 To CountLevels - 2
             s = s + 1
-            ' The array index starts at 1, so DrawLine2(0) is never used.
-            ReDim Preserve DrawLine2(s)
+            ' The array index starts at 1, so SegmentLines(0) is never used.
+            ReDim Preserve SegmentLines(s)
             ' Xlow needs entries 0 to CountLevels - 1. A shorter array stops the loop at the first
             ' missing index, without any message.
-            X1 = Xlow(i)
-            X2 = Xlow(i)
-            Y1 = Xlow(i + 1)
-            Y2 = Xlow(i + 1)
-            DrawLine2(s) = New DrawLineItem(Me.DrawLine3)
-            DrawLine2(s).StartPos = New Steema.TeeChart.Drawing.PointDouble(X1, X2)
-            DrawLine2(s).EndPos = New Steema.TeeChart.Drawing.PointDouble(Y1, Y2)
+            StartX = Xlow(i)
+            StartY = Xlow(i)
+            EndX = Xlow(i + 1)
+            EndY = Xlow(i + 1)
+            SegmentLines(s) = New DrawLineItem(Me.DrawLine3)
+            SegmentLines(s).StartPos = New Steema.TeeChart.Drawing.PointDouble(StartX, StartY)
+            SegmentLines(s).EndPos = New Steema.TeeChart.Drawing.PointDouble(EndX, EndY)
             DrawLine3.EnableDraw = False
         Next i
         Exit Sub

@@ -64,25 +64,25 @@ Partial Public Class ContMap
     ''' previous text in place.
     ''' </summary>
     Private Sub TChart1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TChart1.MouseMove
-        Dim XScreen As Single
-        Dim YScreen As Single
+        Dim XValue As Single
+        Dim YValue As Single
         On Error GoTo ther
         If Contour1.Active = True Then
             ' Format rounds to ValueFormat1, and the string is then converted back to Single, so
             ' the toolbar shows the rounded value.
-            XScreen = Format(Contour1.XScreenToValue(e.X), ValueFormat1)
-            YScreen = Format(Contour1.YScreenToValue(e.Y), ValueFormat1)
+            XValue = Format(Contour1.XScreenToValue(e.X), ValueFormat1)
+            YValue = Format(Contour1.YScreenToValue(e.Y), ValueFormat1)
         ElseIf ColorGrid1.Active = True Then
-            XScreen = Format(ColorGrid1.XScreenToValue(e.X), ValueFormat1)
-            YScreen = Format(ColorGrid1.YScreenToValue(e.Y), ValueFormat1)
+            XValue = Format(ColorGrid1.XScreenToValue(e.X), ValueFormat1)
+            YValue = Format(ColorGrid1.YScreenToValue(e.Y), ValueFormat1)
         ElseIf Surface1.Active = True Then
             GoTo there
         ElseIf IsoSurface1.Active = True Then
             GoTo there
         End If
 there:
-        XToolStripTextBox1.Text = XScreen
-        YToolStripTextBox1.Text = YScreen
+        XToolStripTextBox1.Text = XValue
+        YToolStripTextBox1.Text = YValue
         Exit Sub
 ther:
     End Sub

@@ -707,7 +707,7 @@ Line0:
     ''' </summary>
     Sub GetNumberPats()
 
-        Dim EnterFlag As Boolean
+        Dim RepeatedLater As Boolean
         Dim tempValue1() As Single
         ' Short indices raise an overflow past 32767, and the handler then leaves the lists only
         ' partly built.
@@ -726,25 +726,25 @@ Line0:
             ' each repeated pair, the last occurrence survives. Example: values 5, 7, 5, 9 at
             ' entries 1 to 4 with equal names give NumSymbol2 = 3: entry 1 is skipped (entry 3
             ' repeats it) and entries 2, 3 and 4 count.
-            EnterFlag = False
+            RepeatedLater = False
             For j = (i + 2) To SymbolNum
 
                 If SymbolValue2(j) = SymbolValue2(i + 1) And StringArray2(j) = StringArray2(i + 1) Then
-                    EnterFlag = True
+                    RepeatedLater = True
 
                     Exit For
 
 
                 Else
-                    EnterFlag = False
+                    RepeatedLater = False
 
                 End If
 
             Next j
 
-            ' EnterFlag is cleared before the inner loop, which does not run for the last entry,
+            ' RepeatedLater is cleared before the inner loop, which does not run for the last entry,
             ' so here it only reflects whether a match ended that loop.
-            If EnterFlag = False Then
+            If RepeatedLater = False Then
 
 
                 ' The count rises before the resize, so slot 0 of the output arrays is never
