@@ -317,9 +317,9 @@ ErrorHandler2:
 
     End Sub
     ''' <summary>
-    ''' Restores the item last undone, chosen by LastUndoneKind, and pushes its kind onto the UndoAction stack
-    ''' so it can be undone again. If LastUndoneKind matches no kind, nothing is restored, but redo is still
-    ''' disabled.
+    ''' Restores the item last undone, chosen by LastUndoneKind, and pushes its kind onto the
+    ''' UndoAction stack so it can be undone again. If LastUndoneKind matches no kind, nothing is
+    ''' restored, but redo is still disabled.
     ''' </summary>
     Public Sub Redo1()
 

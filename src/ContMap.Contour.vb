@@ -216,8 +216,8 @@ Partial Public Class ContMap
                 Contour1.Chart.Axes.Top.Ticks.Visible = True
 
 
-                ' Minor ticks follow ShowContourMinorTicks1 only while tick marks are switched on. When
-                ' they are off, minor ticks are always hidden.
+                ' Minor ticks follow ShowContourMinorTicks1 only while tick marks are switched on.
+                ' When they are off, minor ticks are always hidden.
                 Contour1.Chart.Axes.Left.MinorTicks.Visible = ShowContourMinorTicks1
                 Contour1.Chart.Axes.Right.MinorTicks.Visible = ShowContourMinorTicks1
                 Contour1.Chart.Axes.Bottom.MinorTicks.Visible = ShowContourMinorTicks1
@@ -258,8 +258,8 @@ Partial Public Class ContMap
         End Select
 
 
-        ' ContourAxisTitles must have elements at indices 1 and 2. Otherwise the error handler exits here and
-        ' the axis steps below keep their old values.
+        ' ContourAxisTitles must have elements at indices 1 and 2. Otherwise the error handler exits
+        ' here and the axis steps below keep their old values.
         Contour1.Chart.Axes.Bottom.Title.Text = ContourAxisTitles(1)
         Contour1.Chart.Axes.Left.Title.Text = ContourAxisTitles(2)
 

@@ -167,8 +167,8 @@ Partial Public Class ContMap
         Me.IsoSurface1.Chart.Axes.Left.AxisPen.Width = BordSize1
         Me.IsoSurface1.Chart.Axes.Top.AxisPen.Width = BordSize1
 
-        ' IsolineBorderType picks the visible axes: 1 shows left and bottom, 2 adds right, and 3 shows all four.
-        ' Any other value leaves axis visibility unchanged.
+        ' IsolineBorderType picks the visible axes: 1 shows left and bottom, 2 adds right, and 3
+        ' shows all four. Any other value leaves axis visibility unchanged.
         Select Case IsolineBorderType
 
             Case 1
@@ -191,8 +191,8 @@ Partial Public Class ContMap
 
         End Select
 
-        ' IsolineAxisTitles must hold index 2; index 0 is unused. Only the bottom and left titles are set,
-        ' so the right and top titles keep their text.
+        ' IsolineAxisTitles must hold index 2; index 0 is unused. Only the bottom and left titles
+        ' are set, so the right and top titles keep their text.
         Me.IsoSurface1.Chart.Axes.Bottom.Title.Text = IsolineAxisTitles(1)
         Me.IsoSurface1.Chart.Axes.Left.Title.Text = IsolineAxisTitles(2)
         ' Each step is a tenth of Surface1's data range, which gives about ten labelled steps. For

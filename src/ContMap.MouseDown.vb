@@ -6,11 +6,11 @@ Partial Public Class ContMap
     Inherits System.Windows.Forms.Form
 
     ' Drawing state: the press position, the undo order, and one set of arrays per kind of item.
-    ' The undo order is LastLine/UndoAction (ContMap.Undo); the symbols (ScaleSymbol, ContMap.Undo) keep
-    ' their position in ContTextX/ContTextY, character in SymbCharCode, style in CompFont,
-    ' CompTextSize, CompBold, CompItalic, ContTextFontUnderline, CompObjectColor, angle in
-    ' CompAngle and visibility in UndoSym1 (ContMap.Undo, .ChartEvents and .OpenPlan); texts keep
-    ' their font name in AxTextFont and string in AxisText (ContMap.OpenPlan).
+    ' The undo order is LastLine/UndoAction (ContMap.Undo); the symbols (ScaleSymbol, ContMap.Undo)
+    ' keep their position in ContTextX/ContTextY, character in SymbCharCode, style in CompFont,
+    ' CompTextSize, CompBold, CompItalic, ContTextFontUnderline, CompObjectColor, angle in CompAngle
+    ' and visibility in UndoSym1 (ContMap.Undo, .ChartEvents and .OpenPlan); texts keep their font
+    ' name in AxTextFont and string in AxisText (ContMap.OpenPlan).
     Dim OldX, OldY As Single
     Dim UndoText, UndoLine As Integer
     Dim ItemDrawn As Boolean

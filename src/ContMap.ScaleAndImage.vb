@@ -78,8 +78,8 @@ Partial Public Class ContMap
 
     Private Sub ResizePlotToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem25.Click
 
-        ' Called first so ScreenDpiX and ScreenDpiY hold the DPI before they are divided by. The pixel to
-        ' centimetre round trip then hands the dialog the same size it already had.
+        ' Called first so ScreenDpiX and ScreenDpiY hold the DPI before they are divided by. The
+        ' pixel to centimetre round trip then hands the dialog the same size it already had.
         GetPapsize5()
 
         XplotSize = CSng((ReviseViewX / ScreenDpiX) * 2.54)
@@ -180,7 +180,8 @@ Partial Public Class ContMap
     End Sub
 
     Private Sub ScaleTicksToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem28.Click
-        ' Preloads the dialog with the last tick count; ScaleTickCount is 0 until a count has been chosen.
+        ' Preloads the dialog with the last tick count; ScaleTickCount is 0 until a count has been
+        ' chosen.
         NumTicks1 = ScaleTickCount
         SetTicks1.ShowDialog()
         ' CancelSelect is cleared so the next dialog starts uncancelled.
